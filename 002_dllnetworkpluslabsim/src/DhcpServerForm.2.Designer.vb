@@ -1,0 +1,54 @@
+Partial Class DhcpServerForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents grpservdefgateway As System.Windows.Forms.GroupBox
+    Friend WithEvents txtserdefgate4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtserdefgate1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblserdefgate3 As System.Windows.Forms.Label
+    Friend WithEvents lblserdefgate1 As System.Windows.Forms.Label
+    Friend WithEvents txtserdefgate3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtserdefgate2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblserdefgate2 As System.Windows.Forms.Label
+    Friend WithEvents grpservsubnetmask As System.Windows.Forms.GroupBox
+    Friend WithEvents txtservsubmask4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtservsubmask1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblservsubmask3 As System.Windows.Forms.Label
+    Friend WithEvents lblservsubmask1 As System.Windows.Forms.Label
+    Friend WithEvents txtservsubmask3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtservsubmask2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblservsubmask2 As System.Windows.Forms.Label
+    Friend WithEvents grpservipadd As System.Windows.Forms.GroupBox
+    Friend WithEvents txtservipadd4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtservipadd1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblservipadd3 As System.Windows.Forms.Label
+    Friend WithEvents lblservipadd1 As System.Windows.Forms.Label
+    Friend WithEvents txtservipadd3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtservipadd2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblservipadd2 As System.Windows.Forms.Label
+    Friend WithEvents lbldefgateway As System.Windows.Forms.Label
+    Friend WithEvents lblsubnetmask As System.Windows.Forms.Label
+    Friend WithEvents lblserveripadd As System.Windows.Forms.Label
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpdns2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtdns2add4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtdns2add1 As System.Windows.Forms.TextBox
+    Friend WithEvents lbldns2add3 As System.Windows.Forms.Label
+    Friend WithEvents lbldns2add1 As System.Windows.Forms.Label
+    Friend WithEvents txtdns2add3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtdns2add2 As System.Windows.Forms.TextBox
+    Friend WithEvents lbldns2add2 As System.Windows.Forms.Label
+    Friend WithEvents grpdns1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtdns1add4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtdns1add1 As System.Windows.Forms.TextBox
+    Friend WithEvents lbldns1add3 As System.Windows.Forms.Label
+    Friend WithEvents lbldns1add1 As System.Windows.Forms.Label
+    Friend WithEvents txtdns1add3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtdns1add2 As System.Windows.Forms.TextBox
+    Friend WithEvents lbldns1add2 As System.Windows.Forms.Label
+    Friend WithEvents grpdefgateway As System.Windows.Forms.GroupBox
+End Class

@@ -1,0 +1,426 @@
+Imports Microsoft.VisualBasic.PowerPacks
+
+Partial Public Class frmdesmain
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Each of the ten entries in ModNwdes.interfaces_selected is read as "name/count type". For
+    ''' example, "R1/2 Serial" inserts the rows R1/Serial0 and R1/Serial1. Entries without a "/", or
+    ''' without a space after it, add nothing.
+    ''' </summary>
+    Private Sub condfor_configurabledev()
+        For e = 0 To 9
+            Dim strededev As New OleDb.OleDbCommand
+            Dim intedit As Integer, intlen As Integer, intn As Integer, strntnme As String, strlnname As String, strstr() As String
+            Dim strmaxind As Integer, strinter As String, strcat As String
+
+            strinter = ModNwdes.interfaces_selected(e)
+
+            strstr = Split(strinter, "/")
+            If UBound(strstr) > 0 Then
+                strntnme = strstr(0)
+                strstr = Split(strstr(1), " ")
+
+                If UBound(strstr) > 0 Then
+                    intedit = CInt(strstr(0))
+                    strlnname = strstr(1)
+                    ' The "FastEthernet" type is stored with the category "Ethernet". Every other
+                    ' type name is stored as its own category.
+                    If strlnname = "FastEthernet" Then strcat = "Ethernet" Else strcat = strlnname
+
+                    ' New rows take ip_index values that continue from fetch_maxindex(), going up
+                    ' by one per row.
+                    strmaxind = fetch_maxindex()
+
+                    For n = 0 To (intedit - 1)
+                        strinter = strntnme & "/" & strlnname & n
+                        strmaxind = strmaxind + 1
+                        strededev = New OleDb.OleDbCommand("INSERT into ip (interfacetype,hostname,int_category,ip_index) values(?, ?, ?," & CStr(strmaxind) & ")", ModNwdes.con)
+                        strededev.Parameters.AddWithValue("?", strinter)
+                        strededev.Parameters.AddWithValue("?", ModNwdes.devicenet)
+                        strededev.Parameters.AddWithValue("?", strcat)
+                        strededev.ExecuteNonQuery()
+                    Next
+                End If
+            End If
+
+        Next
+    End Sub
+    ''' <summary>
+    ''' Line1 must already have a slot at index ModNwdes.ln. This routine does not advance
+    ''' ModNwdes.ln.
+    ''' </summary>
+    Private Sub create_linecontrol()
+        Try
+            Dim intln As Integer
+            ShapeCon = New ShapeContainer
+            ShapeCon.Name = "shapecon1"
+            ShapeCon.Parent = Me.picnetwork
+
+
+            intln = ModNwdes.ln + 1
+            Line1(ModNwdes.ln) = New LineShape
+            Line1(ModNwdes.ln).Name = "Lines" & (intln)
+            Line1(ModNwdes.ln).Parent = ShapeCon
+            Line1(ModNwdes.ln).Visible = True
+            ' Ethernet and Fast Ethernet both draw black. Any other seldev value keeps the
+            ' LineShape default colour and width.
+            If seldev = "Ethernet" Then
+                Line1(ModNwdes.ln).BorderColor = Color.Black
+                Line1(ModNwdes.ln).BorderWidth = 2
+            ElseIf seldev = "IsdnBri" Then
+                Line1(ModNwdes.ln).BorderColor = Color.LightPink
+                Line1(ModNwdes.ln).BorderWidth = 2
+            ElseIf seldev = "Frame Relay" Then
+                Line1(ModNwdes.ln).BorderColor = Color.LightGreen
+                Line1(ModNwdes.ln).BorderWidth = 2
+            ElseIf seldev = "Serial" Then
+                Line1(ModNwdes.ln).BorderColor = Color.Red
+                Line1(ModNwdes.ln).BorderWidth = 2
+            ElseIf seldev = "Fast Ethernet" Then
+                Line1(ModNwdes.ln).BorderColor = Color.Black
+                Line1(ModNwdes.ln).BorderWidth = 2
+            End If
+
+            Line1(ModNwdes.ln).BringToFront()
+            ShapeCon.BringToFront()
+
+            ' This grows the array by one, so a free slot exists at the next index.
+            ReDim Preserve Line1(UBound(Line1) + 1)
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub picnetwork_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles picnetwork.DragEnter
+        Try
+
+            ' Only bitmap data can be dropped on the canvas. Anything else refuses the drop.
+            If e.Data.GetDataPresent(DataFormats.Bitmap) Then
+                e.Effect = DragDropEffects.Copy
+            Else
+                e.Effect = DragDropEffects.None
+            End If
+        Catch
+            MessageBox.Show("Drag Enter error")
+        End Try
+    End Sub
+    Private Sub procto_remcon()
+        Dim strts As New OleDb.OleDbCommand
+        Dim strreco As OleDb.OleDbDataReader
+        Dim inti As Integer
+        Dim strtodev As String
+        Dim strlineno As Integer
+        Dim inttobed As Integer
+        Dim intdrawcount As Integer
+        ' Line numbers start at 1, and lineno 0 means the interface is not drawn. The line for
+        ' lineno n sits at Line1(n - 1).
+        strts = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = true and lineno <> 0 order by lineno ", ModNwdes.con)
+        strts.Parameters.AddWithValue("?", ModNwdes.devicenet)
+        strreco = strts.ExecuteReader
+        While strreco.Read
+            strts = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = true and lineno <> 0 order by lineno ", ModNwdes.con)
+            strts.Parameters.AddWithValue("?", ModNwdes.devicenet)
+            Dim strredio As OleDb.OleDbDataReader
+            Dim struninterto As String
+            ' Each pass queries again and takes the first row, which is the lowest remaining
+            ' lineno, because the previous pass deleted its own row.
+            strredio = strts.ExecuteReader
+            strredio.Read()
+            ' Columns are read by position, so the ip table must keep its column order.
+            strlineno = CInt(strredio(7))
+            struninterto = CStr(strredio(0))
+            If strlineno <> 0 Then
+                move_drawint(strlineno, ModNwdes.devicenet)
+
+                If intdrawcount <= 2 Then
+                    'get line array index
+                    move_drawint(strlineno, ModNwdes.devicenet)
+                    ' Each later line's geometry and colour is copied one slot down to close the
+                    ' gap, and then the last slot is dropped. For example, with ln = 3 and lineno
+                    ' 2 removed, Line1(1) takes Line1(2), Line1(2) is removed, and ln becomes 2.
+                    For intdrawl = strlineno To ModNwdes.ln - 1
+                        'test cases to remove err lines from imageline()
+                        inti = intdrawl - 1
+                        If Line1(inti + 1) IsNot Nothing Then
+                            Line1(inti).X1 = Line1(inti + 1).X1
+                            Line1(inti).X2 = Line1(inti + 1).X2
+                            Line1(inti).Y1 = Line1(inti + 1).Y1
+                            Line1(inti).Y2 = Line1(inti + 1).Y2
+                            Line1(inti).BorderColor = Line1(inti + 1).BorderColor
+                        End If
+
+                    Next
+                    ModNwdes.booldoinvoke = False
+                    Me.picnetwork.Invalidate()
+                    Me.picnetwork.Refresh()
+
+
+                    If ModNwdes.ln <> 0 Then
+                        ShapeCon.Shapes.Remove(Line1(ModNwdes.ln - 1))
+                        Line1(ModNwdes.ln - 1).Visible = False
+                        Line1(ModNwdes.ln - 1).Name = ""
+                        ModNwdes.ln = ModNwdes.ln - 1
+                        ReDim Preserve Line1(UBound(Line1) - 1)
+                    End If
+                    Dim struninter As String
+                    ' The far end is read before the reader is closed, because the statements
+                    ' below need these values.
+                    strtodev = CStr(strredio("todevice"))
+                    struninter = CStr(strredio("tointerface"))
+                    strredio.Close()
+                    ' The far interface is reset to unconnected rather than deleted, so it stays
+                    ' in the lab.
+                    strts = New OleDb.OleDbCommand("UPDATE ip SET connected = False,todevice = 'UA',tointerface = 'UA',lineno = 0,label_x = 0,label_y = 0 where hostname = ? and interfacetype = ? ", ModNwdes.con)
+                    strts.Parameters.AddWithValue("?", strtodev)
+                    strts.Parameters.AddWithValue("?", struninter)
+                    strts.ExecuteNonQuery()
+                    ' The delete must run before renumbering. Otherwise the rows of the next line
+                    ' would move down to this lineno and be deleted too.
+                    strts = New OleDb.OleDbCommand("delete * from ip where hostname = ? and lineno = " & CStr(strlineno) & " ", ModNwdes.con)
+                    strts.Parameters.AddWithValue("?", ModNwdes.devicenet)
+                    strts.ExecuteNonQuery()
+                    ' The ip and sub_int_det line numbers move down by one, matching the shift of
+                    ' Line1 above.
+                    strts = New OleDb.OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & CStr(strlineno), ModNwdes.con)
+                    strts.ExecuteNonQuery()
+
+                    strts = New OleDb.OleDbCommand("UPDATE sub_int_det SET lineno = lineno - 1 where lineno > 0 and lineno > " & CStr(strlineno), ModNwdes.con)
+                    strts.ExecuteNonQuery()
+                End If
+            End If
+        End While
+        strreco.Close()
+    End Sub
+    Private Sub procto_remove_allinterfaces()
+        Dim stredares As New OleDb.OleDbCommand
+        Dim y As Integer
+        Dim i As Integer, x As Integer
+        Dim strri As Integer, strrj As Integer
+        Dim c As Integer
+        Dim n As Integer
+        ' All interface rows of the device and its name row are removed.
+        stredares = New OleDb.OleDbCommand("delete * from ip where hostname = ?", ModNwdes.con)
+        stredares.Parameters.AddWithValue("?", ModNwdes.devicenet)
+        stredares.ExecuteNonQuery()
+
+        stredares = New OleDb.OleDbCommand("delete * from devicenames where hostname = ?", ModNwdes.con)
+        stredares.Parameters.AddWithValue("?", ModNwdes.devicenet)
+        stredares.ExecuteNonQuery()
+        y = Me.useddev(0, rec)
+        x = Me.useddev(1, rec)
+        strri = CInt(Me.useddev(0, rec) + 140)
+        strrj = CInt(Me.useddev(1, rec) + 140)
+        ' The device's column in useddev is removed by moving each later column one place left and
+        ' blanking the last one. For example, with DeviceCount = 3 and rec = 0, columns 1 and 2
+        ' move to 0 and 1, column 2 is blanked, and the count becomes 2. rec must be below
+        ' DeviceCount.
+        For i = rec To DeviceCount - 2
+            Me.useddev(0, i) = Me.useddev(0, i + 1)
+            Me.useddev(1, i) = Me.useddev(1, i + 1)
+            Me.useddev(2, i) = Me.useddev(2, i + 1)
+            Me.useddev(3, i) = Me.useddev(3, i + 1)
+            Me.useddev(4, i) = Me.useddev(4, i + 1)
+
+        Next
+        Me.useddev(0, DeviceCount - 1) = ""
+        Me.useddev(1, DeviceCount - 1) = ""
+        Me.useddev(2, DeviceCount - 1) = ""
+        Me.useddev(3, DeviceCount - 1) = ""
+        Me.useddev(4, DeviceCount - 1) = ""
+        DeviceCount = DeviceCount - 1
+        MsgBox("The device and all its connections have been removed successfully", , "Device Removal Success")
+        stredares = New OleDb.OleDbCommand("select hostname from devicenames", ModNwdes.con)
+        Dim streddr As OleDb.OleDbDataReader
+        streddr = stredares.ExecuteReader
+        n = 0
+        ' The loop only checks whether any device remains, so it stops after the first row.
+        While streddr.Read()
+            n = n + 1
+            Exit While
+        End While
+        streddr.Close()
+        If n = 0 Then
+            ' With no devices left, the cursor and port reset and picedit goes False, so New will
+            ' not ask to save.
+            CursorRow = 0
+
+            CursorColumn = 0
+            DevicePort = 0
+            picedit = False
+        End If
+    End Sub
+
+    Private Sub procto_remsubinterface()
+        Dim strt As New OleDb.OleDbCommand
+        Dim streddr, streddr1 As OleDb.OleDbDataReader
+        Dim u As Integer, strlineno As Integer
+        Dim c1 As Integer
+        Dim intref As Integer
+        Dim strdevice, strint As String
+        Dim cnt As Integer
+
+        strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true order by [sub_int_det].[lineno] ", ModNwdes.con)
+        strt.Parameters.AddWithValue("?", ModNwdes.devicenet)
+        streddr = strt.ExecuteReader
+        While streddr.Read()
+            strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true order by [sub_int_det].[lineno] ", ModNwdes.con)
+            strt.Parameters.AddWithValue("?", ModNwdes.devicenet)
+            Dim streddr2 As OleDb.OleDbDataReader
+            Dim intli As Integer
+
+            streddr2 = strt.ExecuteReader
+            streddr2.Read()
+            ' Columns of the joined row are read by position, so both tables must keep their
+            ' column order.
+            strlineno = CInt(streddr2(16))
+            c1 = CInt(streddr2(13))
+
+            If strlineno <> 0 Then
+                Dim strinit As New OleDb.OleDbCommand
+                strinit = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].lineno = " & strlineno & " ", ModNwdes.con)
+                streddr1 = strinit.ExecuteReader
+                cnt = 0
+                While streddr.Read()
+                    cnt = cnt + 1
+                End While
+                streddr1.Close()
+
+
+                If cnt <= 2 Then
+                    move_drawint(strlineno, ModNwdes.devicenet)
+                    For intdrawl = 0 To (UBound(Line1) - 1)
+                        'test cases to remove err lines from imageline()
+
+                        If Line1(intdrawl + 1) IsNot Nothing Then
+                            Line1(intdrawl).X1 = Line1(intdrawl + 1).X1
+                            Line1(intdrawl).X2 = Line1(intdrawl + 1).X2
+                            Line1(intdrawl).Y1 = Line1(intdrawl + 1).Y1
+                            Line1(intdrawl).Y2 = Line1(intdrawl + 1).Y2
+                            Line1(intdrawl).BorderColor = Line1(intdrawl + 1).BorderColor
+                        End If
+                    Next
+                    If ModNwdes.ln <> 0 Then
+                        ShapeCon.Shapes.Remove(Line1(ModNwdes.ln - 1))
+                        Line1(ModNwdes.ln - 1).Visible = False
+                        ModNwdes.ln = ModNwdes.ln - 1
+
+                    End If
+                End If
+                strdevice = CStr(streddr2(14))
+                strint = CStr(streddr2(15))
+                u = CInt(streddr2(21))
+                streddr2.Close()
+                ' If no row matches, intref keeps its value from an earlier pass, or 0.
+                strt = New OleDb.OleDbCommand("SELECT ip_index FROM ip where hostname = ? and interfacetype = ? ", ModNwdes.con)
+                strt.Parameters.AddWithValue("?", strdevice)
+                strt.Parameters.AddWithValue("?", strint)
+                streddr1 = strt.ExecuteReader
+                If streddr1.HasRows Then
+                    streddr1.Read()
+                    intref = CInt(streddr1(0))
+                End If
+                streddr1.Close()
+
+                strt = New OleDb.OleDbCommand("delete * from sub_int_det where ref = " & intref & " and sun_int_num = " & u, ModNwdes.con)
+                strt.ExecuteNonQuery()
+
+                strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[interfacetype] = ? ", ModNwdes.con)
+                strt.Parameters.AddWithValue("?", strdevice)
+                strt.Parameters.AddWithValue("?", strint)
+                streddr1 = strt.ExecuteReader
+                ' The far interface is marked unconnected only once none of its sub-interface rows
+                ' remain. Otherwise it stays connected for the others.
+                If Not (streddr1.HasRows) Then
+                    strt = New OleDb.OleDbCommand("UPDATE ip SET connected = False where hostname = ? and interfacetype = ? ", ModNwdes.con)
+                    strt.Parameters.AddWithValue("?", strdevice)
+                    strt.Parameters.AddWithValue("?", strint)
+                    strt.ExecuteNonQuery()
+                End If
+                streddr1.Close()
+
+                strt = New OleDb.OleDbCommand("delete * from sub_int_det where lineno = " & CStr(strlineno) & " and sun_int_num =  " & CStr(c1), ModNwdes.con)
+                strt.ExecuteNonQuery()
+                ' Renumbering happens only when the line was taken off the canvas, which keeps the
+                ' stored numbers in step with the Line1 indexes.
+                If cnt <= 2 Then
+                    strt = New OleDb.OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & CStr(strlineno), ModNwdes.con)
+                    strt.ExecuteNonQuery()
+
+                    strt = New OleDb.OleDbCommand("UPDATE sub_int_det SET lineno = lineno - 1 where lineno > 0 and lineno > " & CStr(strlineno), ModNwdes.con)
+                    strt.ExecuteNonQuery()
+                End If
+
+            End If
+        End While
+        streddr.Close()
+    End Sub
+    Private Sub mnunew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnunew.Click
+        Dim msgdlg As Integer
+        ' The prompt appears only for an edited lab that has not been saved. Only Yes saves, and
+        ' No and Cancel both go on to clear the lab.
+        If picedit And (Not mnusave_file) Then
+            msgdlg = MsgBox("Do you want to save the network", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Save the Network?")
+            If CBool(msgdlg = MsgBoxResult.Yes) Then
+                proctoquitwith_saving()
+            End If
+        End If
+        Me.picnetwork.Image = Nothing
+        Me.picnetwork.Refresh()
+        ' Lines must be taken out of the container before ln is reset, because ln bounds this
+        ' loop.
+        For i = 0 To ln - 1
+            Me.ShapeCon.Shapes.Remove(Line1(i))
+            Line1(i).Visible = False
+            Line1(i).Name = ""
+        Next
+
+        booldoinvoke = True
+        blncancelclk = False
+        ModNwdes.endcon = False
+        picedit = False
+        init_txtclk = False
+        init_txtclk1 = False
+        CursorRow = 0
+        pgmexit()
+        DeviceCount = 0
+        CursorColumn = 0
+        DevicePort = 0
+        ln = 0
+        ' useddev keeps five rows per device, with one empty column to start.
+        ReDim useddev(4, DeviceCount)
+
+        Me.nodeclick = False
+        Me.mnusave_file = False
+        ' A single empty slot gives create_linecontrol the index 0 it needs for the first line.
+        ReDim Line1(0)
+        ReDim strint_text(0)
+        seldevcat = ""
+
+        Me.txtnetlabel.Text = ""
+        Me.txtnetlabel.Text = "Enter the Lab Title here"
+        Me.txtnetdes.Text = ""
+        Me.txtnetdes.Text = "Please enter the description of the lab here"
+    End Sub
+    Private Sub checkfor_netdefileexists()
+        Dim cmdnetdestmp As OleDb.OleDbCommand
+        Dim redtempfl As OleDb.OleDbDataReader
+        Dim statusofnetdes As Boolean
+        Dim strint As String
+
+        ' With no rows, the flag stays False.
+        cmdnetdestmp = New OleDb.OleDbCommand("select statusof_netdes from tempnetdes", con)
+        redtempfl = cmdnetdestmp.ExecuteReader
+        If redtempfl.HasRows Then
+            redtempfl.Read()
+            statusofnetdes = CBool(redtempfl(0))
+        End If
+        redtempfl.Close()
+        If statusofnetdes = True Then
+            statusofnetdes = False
+            ' Clearing the flag updates every row of tempnetdes.
+            cmdnetdestmp = New OleDb.OleDbCommand("update tempnetdes set statusof_netdes=No", con)
+            cmdnetdestmp.ExecuteNonQuery()
+        End If
+    End Sub
+End Class
