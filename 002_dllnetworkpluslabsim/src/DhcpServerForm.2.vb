@@ -1,7 +1,7 @@
 Partial Public Class DhcpServerForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub butok_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub butok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butok.Click
         Dim cmd As OleDb.OleDbCommand
         Dim sql As String
         Dim ldr As OleDb.OleDbDataReader
@@ -130,6 +130,23 @@ Partial Public Class DhcpServerForm
         cmd.Parameters.AddWithValue("@interfacetype", strintno)
         cmd.ExecuteNonQuery()
 
+    End Sub
+    'Stores the login typed on the Add Users tab for this server
+    Private Sub proctoupdate_userlogin()
+        Dim cmd As OleDb.OleDbCommand
+        If txtusername.Text = "" Then Exit Sub
+        cmd = New OleDb.OleDbCommand("delete * from dhcp_userlogin where hostname=? and username=?", con)
+        cmd.Parameters.AddWithValue("@hostname", devicenet)
+        cmd.Parameters.AddWithValue("@username", txtusername.Text)
+        cmd.ExecuteNonQuery()
+        cmd = New OleDb.OleDbCommand("insert into dhcp_userlogin(hostname,username,password) values(?,?,?)", con)
+        cmd.Parameters.AddWithValue("@hostname", devicenet)
+        cmd.Parameters.AddWithValue("@username", txtusername.Text)
+        cmd.Parameters.AddWithValue("@password", txtpassword.Text)
+        cmd.ExecuteNonQuery()
+    End Sub
+    Private Sub butcancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butcancel.Click
+        Me.Close()
     End Sub
     'If TAB is clicked then it focusses the information
     Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click

@@ -69,13 +69,13 @@ Partial Public Class frmdesmain
         ' Images are added in the order the nodes below refer to them: 0 router, 1 switch, 2 PC, 3
         ' connector, 4 server, 5 access point, 6 wireless. Inserting an icon shifts every later
         ' index. A missing file throws and stops Load.
-        imgl.Images.Add(Image.FromFile(gstrpath & "\router.ico"))
-        imgl.Images.Add(Image.FromFile(gstrpath & "\switch.ico"))
-        imgl.Images.Add(Image.FromFile(gstrpath & "\Pc04.ico"))
-        imgl.Images.Add(Image.FromFile(gstrpath & "\serial.ico"))
-        imgl.Images.Add(Image.FromFile(gstrpath & "\app-server.ico"))
-        imgl.Images.Add(Image.FromFile(gstrpath & "\access-point.ico"))
-        imgl.Images.Add(Image.FromFile(gstrpath & "\wireless.ico"))
+        imgl.Images.Add(Image.FromStream(File.OpenRead(gstrpath & "\router.ico")))
+        imgl.Images.Add(Image.FromStream(File.OpenRead(gstrpath & "\switch.ico")))
+        imgl.Images.Add(Image.FromStream(File.OpenRead(gstrpath & "\Pc04.ico")))
+        imgl.Images.Add(Image.FromStream(File.OpenRead(gstrpath & "\serial.ico")))
+        imgl.Images.Add(Image.FromStream(File.OpenRead(gstrpath & "\app-server.ico")))
+        imgl.Images.Add(Image.FromStream(File.OpenRead(gstrpath & "\access-point.ico")))
+        imgl.Images.Add(Image.FromStream(File.OpenRead(gstrpath & "\wireless.ico")))
         treDevices.ImageList = imgl
         treDevices.ImageIndex = 0
         treDevices.SelectedImageIndex = 0
@@ -441,7 +441,7 @@ Partial Public Class frmdesmain
                     strico = gstrpath & "\wireless.ico"
                 End If
 
-                b = New Bitmap(strico)
+                b = New Bitmap(File.OpenRead(strico))
                 ' DoDragDrop does not return until the drop ends or is cancelled.
                 tree.DoDragDrop(b, DragDropEffects.Copy)
 

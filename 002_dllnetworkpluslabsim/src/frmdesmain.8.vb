@@ -546,7 +546,7 @@ Partial Public Class frmdesmain
         If strico <> "" Then
             For i = 0 To DeviceCount
                 If useddev(0, i) <> "" And useddev(1, i) <> "" Then
-                    Dim bmp As New Bitmap(useddev(4, i))
+                    Dim bmp As New Bitmap(File.OpenRead(useddev(4, i)))
                     x_int = useddev(0, i)
                     y_int = useddev(1, i)
                     e.Graphics.DrawImage(bmp, x_int, y_int)

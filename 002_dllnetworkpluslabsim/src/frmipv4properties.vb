@@ -783,21 +783,6 @@ Public Class frmipv4properties
         End If
     End Sub
 
-    Function CreateMacAddr() As String
-        Dim psw As String = ""
-        Dim iCount As Integer
-        Randomize()
-        For iCount = 0 To 1
-            psw = psw & RandomHexLetter() + zerotoNine()
-        Next
-        CreateMacAddr = psw
-    End Function
-    Function RandomHexLetter() As String
-        RandomHexLetter = Chr(97 + Rnd() * 862150000 Mod 6)
-    End Function
-    Function zerotoNine() As String
-        zerotoNine = Chr(48 + Rnd() * 862150000 Mod 10)
-    End Function
     Dim strdns1 As String = ""
     Dim strdns2 As String = ""
     Dim blnexist As Boolean
