@@ -131,6 +131,24 @@ Partial Public Class DhcpServerForm
         cmd.ExecuteNonQuery()
 
     End Sub
+    'Shows what is stored for this server
+    Private Sub DhcpServerForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim boxes() As String = {"txtservipadd", "txtservsubmask", "txtserdefgate", "txtstartipadd", "txtendipadd", "txtsubmask", "txtdefgate", "txtdns1add", "txtdns2add"}
+        Dim cmd As New OleDb.OleDbCommand("select * from dhcpserver_tbl where hostname=?", con)
+        cmd.Parameters.AddWithValue("@hostname", devicenet)
+        Dim ldr As OleDb.OleDbDataReader = cmd.ExecuteReader
+        If ldr.Read() Then
+            For col As Integer = 0 To 8
+                Dim octets() As String = Split(ldr(col), ".")
+                If UBound(octets) = 3 Then
+                    For i As Integer = 0 To 3
+                        Controls.Find(boxes(col) & (i + 1), True)(0).Text = octets(i)
+                    Next
+                End If
+            Next
+        End If
+        ldr.Close()
+    End Sub
     'Stores the login typed on the Add Users tab for this server
     Private Sub proctoupdate_userlogin()
         Dim cmd As OleDb.OleDbCommand

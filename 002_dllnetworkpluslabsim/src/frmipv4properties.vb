@@ -890,7 +890,7 @@ Public Class frmipv4properties
                 blncon = True
                 Exit For
             Else
-                cmdfetchservernode = New OleDbCommand("select todevice from ip where hostname=? and todevice <>? and todevice<>null", con)
+                cmdfetchservernode = New OleDbCommand("select todevice from ip where hostname=? and todevice <>? and todevice is not null", con)
                 AddParam(cmdfetchservernode, strdev(cn))
                 AddParam(cmdfetchservernode, curdev)
                 rdfetchservernode = cmdfetchservernode.ExecuteReader()
@@ -1035,6 +1035,8 @@ Public Class frmipv4properties
                     Exit For
                 End If
             Next
+            ' A pool that is used up gives no address.
+            If cn > spart Then clientip = ""
             assignipadd1 = clientip
         End If
     End Function
@@ -1073,6 +1075,7 @@ Public Class frmipv4properties
                 Exit For
             End If
         Next
+        If cn > spart Then clientip = "UA"
         assignipadd = clientip
     End Function
     Private Function checkfor_serverip(ByVal clientip As String) As Boolean
@@ -1176,7 +1179,7 @@ Public Class frmipv4properties
         Dim sta1 As String = ""
         Dim accpoint_name As String = ""
         blncon = False
-        Dim cmdidentfyssid As New OleDbCommand("select todevice from ip where hostname=? and todevice<>null", con)
+        Dim cmdidentfyssid As New OleDbCommand("select todevice from ip where hostname=? and todevice is not null", con)
         AddParam(cmdidentfyssid, devicenet)
         Dim rdidentfyssid As OleDbDataReader = cmdidentfyssid.ExecuteReader()
         While rdidentfyssid.Read()
