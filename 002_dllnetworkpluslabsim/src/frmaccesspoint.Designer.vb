@@ -257,7 +257,7 @@ Partial Class frmaccesspoint
         Me.optpermit.Location = New System.Drawing.Point(15, 25)
         Me.optpermit.Name = "optpermit"
         Me.optpermit.TabIndex = 11
-        Me.optpermit.Text = "Permit only the PCs listed"
+        Me.optpermit.Text = "Permit the PCs listed"
         '
         'optdeny
         '
