@@ -145,6 +145,12 @@ Public Class DialogTests
         End Using
         Assert.Equal("d", wmacpdeny)
         Assert.Equal({"AP1", "00A0.c914.a1b2", "False", "True"}, Rows("select devname,clientmacaddr,permit,deny from accpoint_macfilter")(0))
+        Using list As New frmmacaddfilterlist
+            list.Show()
+            Assert.Equal("00A0.c914.a1b2", list.Panel1.Controls.Find("txtmac1", True)(0).Text)
+            list.butsave.PerformClick()
+        End Using
+        Assert.Equal(10, Rows("select * from accpoint_macfilter where devname='AP1'").Count)
         Assert.Equal("UA", Rows("select ipadd from accpoint_setup_staticip where hostname='AP1'")(0)(0))
     End Sub
 

@@ -13,6 +13,10 @@ Public Class frmmacaddfilterlist
         ElseIf wmacpdeny = "d" Then
             macdeny = True
         End If
+        ' The list replaces the one stored for this access point.
+        cmd = New OleDbCommand("delete * from accpoint_macfilter where devname=?", con)
+        cmd.Parameters.AddWithValue("?", If(devicenet, ""))
+        cmd.ExecuteNonQuery()
         ' The "- 1" stops at index 9 and skips that trailing empty slot.
         For i2 = 0 To UBound(txtmac) - 1
             ' A blank box still inserts a row, stored as "NA".
@@ -57,6 +61,15 @@ Public Class frmmacaddfilterlist
             ReDim Preserve txtmac(UBound(txtmac) + 1)
             AddHandler txtmac(i).KeyPress, AddressOf txtmac_KeyPress
         Next
+        ' The stored list comes back in its boxes.
+        Dim cmd As New OleDbCommand("select clientmacaddr from accpoint_macfilter where devname=?", con)
+        cmd.Parameters.AddWithValue("?", If(devicenet, ""))
+        Dim rd As OleDbDataReader = cmd.ExecuteReader()
+        For i = 0 To 9
+            If Not rd.Read() Then Exit For
+            txtmac(i).Text = IIf(rd(0) = "NA", "", rd(0))
+        Next
+        rd.Close()
     End Sub
     Private Sub txtmac_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
