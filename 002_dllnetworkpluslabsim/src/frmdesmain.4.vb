@@ -266,11 +266,11 @@ Partial Public Class frmdesmain
                     Me.txtnetdes.Text = Me.txtnetdes.Text & vbCrLf & sr
                 Loop
                 rr.Close()
-                If Me.txtnetdes.Text = "Please enter the Description of the Network here" & vbCrLf Then
+                If Me.txtnetdes.Text = "Please enter the description of the lab here" Then
                     init_txtclk = False
                 End If
                 If Me.txtnetdes.Text = "" Then
-                    Me.txtnetdes.Text = "Please enter the Description of the Network here" & vbCrLf
+                    Me.txtnetdes.Text = "Please enter the description of the lab here"
                     init_txtclk = False
                 End If
             End If
@@ -285,6 +285,8 @@ Partial Public Class frmdesmain
         If ln1 > 0 Then
             Me.txtnetdes.Text = Mid(strds, 1, ln1 - 1)
             Me.txtnetlabel.Text = Mid(strds, ln1 + 1)
+        Else
+            Me.txtnetdes.Text = strds
         End If
     End Sub
 

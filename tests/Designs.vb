@@ -1,0 +1,104 @@
+' Helpers of the save/open/export tests: answering modal dialogs, reaching private members, and a
+' small design built through the designer's own placing routines.
+Public Module Designs
+
+    Private ReadOnly answers As New Queue(Of String)
+    Private ReadOnly unexpected As New List(Of String)
+    Private WithEvents ticker As Timer
+
+    ' The modal dialogs the next job opens are answered in turn: a file dialog gets the path typed
+    ' in its file name box and its Save/Open button pressed; any other dialog gets the button with
+    ' the answer as text pressed. A dialog with no answer left is closed and reported by Answered.
+    Public Sub Answer(ByVal ParamArray texts() As String)
+        If ticker IsNot Nothing Then ticker.Dispose()
+        ticker = New Timer With {.Interval = 50, .Enabled = True}
+        answers.Clear()
+        unexpected.Clear()
+        For Each t In texts
+            answers.Enqueue(t)
+        Next
+    End Sub
+
+    Private Sub ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles ticker.Tick
+        For Each f As Form In Application.OpenForms
+            If Not f.Modal Then Continue For
+            Dim a As String = If(answers.Count > 0, answers.Dequeue(), "")
+            Dim box = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
+            Dim button As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = a)
+            If box IsNot Nothing And a <> "" Then
+                box.Text = a
+                button = CType(f.AcceptButton, Button)
+            End If
+            If button Is Nothing Then
+                unexpected.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                f.Close()
+                Exit For
+            End If
+            ' Pressed after this tick returns, so a dialog the press opens is answered by the next.
+            f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
+            Exit For
+        Next
+    End Sub
+
+    ' Fails when a dialog came that no answer was given for, or an answer was left unused.
+    Public Sub Answered()
+        Assert.Empty(unexpected)
+        Assert.Empty(answers)
+    End Sub
+
+    Public Function Field(ByVal frm As frmdesmain, ByVal name As String) As Object
+        Return GetType(frmdesmain).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
+    End Function
+
+    Public Sub SetField(ByVal frm As frmdesmain, ByVal name As String, ByVal value As Object)
+        GetType(frmdesmain).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, value)
+    End Sub
+
+    Public Function Run(ByVal frm As frmdesmain, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return GetType(frmdesmain).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, args)
+    End Function
+
+    ' R1 and R-2 (2501) and SW1 (2950) placed by the placing routines; R1 Serial0 - R2 Serial0
+    ' (serial, red line) and R1 Ethernet0 - SW1 FastEthernet0/1 (Ethernet, black line) joined as
+    ' frminterfaces and create_linecontrol join them; a sub-interface on the serial link; title
+    ' and description.
+    Public Sub Design(ByVal frm As frmdesmain)
+        Place(frm, "2501", "R1", 100, 80)
+        Place(frm, "2501", "R-2", 400, 80)
+        Place(frm, "2950", "SW1", 100, 300)
+        SetField(frm, "CursorRow", 2)
+        SetField(frm, "CursorColumn", 1)
+        Execute("update ip set ipadd = ?, maskadd = ? where hostname = ? and interfacetype = ?", "10.0.0.1", "255.0.0.0", "R1", "Serial0")
+        Execute("update ip set ipadd = ?, maskadd = ? where hostname = ? and interfacetype = ?", "10.0.0.2", "255.0.0.0", "R-2", "Serial0")
+        Execute("update ip set ipadd = ?, maskadd = ? where hostname = ? and interfacetype = ?", "192.168.1.1", "255.255.255.0", "R1", "Ethernet0")
+        Link(frm, "Serial", "R1", "Serial0", "R-2", "Serial0", 130, 95, 430, 95)
+        Link(frm, "Ethernet", "R1", "Ethernet0", "SW1", "FastEthernet0/1", 130, 95, 130, 315)
+        Execute("insert into sub_int_det values(1, 'R-2', 'Serial0', 1, 200, 110, (select ip_index from ip where hostname = 'R1' and interfacetype = 'Serial0'), 'Serial0', 1)")
+        frm.txtnetlabel.Text = "Lab one"
+        frm.txtnetdes.Text = "Two routers and a switch"
+        SetField(frm, "pic_refresh", True)
+        Run(frm, "paintpic", "")
+    End Sub
+
+    Private Sub Place(ByVal frm As frmdesmain, ByVal model As String, ByVal host As String, ByVal x As Integer, ByVal y As Integer)
+        SetField(frm, "seldev", model)
+        SetField(frm, "dragdevice", model)
+        devicenet = host
+        drag_device_cat = ""
+        Run(frm, "insert_devicenamestable")
+        If model = "2950" Then frm.portsadd_ip(host) Else Run(frm, "insert_selected_interfaceto_table")
+        Execute("update devicenames set xpos = ?, ypos = ? where hostname = ?", x, y, host)
+        SetField(frm, "picedit", True)
+    End Sub
+
+    Private Sub Link(ByVal frm As frmdesmain, ByVal cable As String, ByVal host1 As String, ByVal int1 As String, ByVal host2 As String, ByVal int2 As String,
+                     ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
+        SetField(frm, "seldev", cable)
+        Run(frm, "create_linecontrol")
+        frm.Line1(ln).X1 = x1 : frm.Line1(ln).Y1 = y1 : frm.Line1(ln).X2 = x2 : frm.Line1(ln).Y2 = y2
+        ln += 1
+        Dim sql As String = "update ip set todevice = ?, tointerface = ?, lineno = ?, connected = true, conn_type = 'DTE', label_x = ?, label_y = ? where hostname = ? and interfacetype = ?"
+        Execute(sql, host2, int2, ln, x1 + 20, y1 + 10, host1, int1)
+        Execute(sql, host1, int1, ln, x2 - 20, y2 - 10, host2, int2)
+    End Sub
+End Module
