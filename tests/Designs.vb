@@ -6,9 +6,10 @@ Public Module Designs
     Private ReadOnly unexpected As New List(Of String)
     Private WithEvents ticker As Timer
 
-    ' The modal dialogs the next job opens are answered in turn: a file dialog gets the path typed
-    ' in its file name box and its Save/Open button pressed; any other dialog gets the button with
-    ' the answer as text pressed. A dialog with no answer left is closed and reported by Answered.
+    ' The modal dialogs the next job opens are answered in turn: a file dialog gets the answer typed
+    ' in its file name box and its Save/Open button pressed; a message box gets the button with the
+    ' answer ("OK", "Yes", "No") as text pressed. A dialog with no fitting answer is closed and
+    ' reported by Answered.
     Public Sub Answer(ByVal ParamArray texts() As String)
         If ticker IsNot Nothing Then ticker.Dispose()
         ticker = New Timer With {.Interval = 50, .Enabled = True}
@@ -25,7 +26,7 @@ Public Module Designs
             Dim a As String = If(answers.Count > 0, answers.Dequeue(), "")
             Dim box = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
             Dim button As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = a)
-            If box IsNot Nothing And a <> "" Then
+            If box IsNot Nothing And Not {"", "OK", "Yes", "No"}.Contains(a) Then
                 box.Text = a
                 button = CType(f.AcceptButton, Button)
             End If

@@ -33,9 +33,9 @@ Public Class SaveOpenExportTests
             Design(frm)
             Dim picture As String = Path.ChangeExtension(Exp, "jpeg")
             File.Delete(Exp)
-            Answer(Exp) : frm.cmdexpconf.PerformClick()
+            Answer("lab") : frm.cmdexpconf.PerformClick()
             File.Delete(Exp) : File.Delete(picture)
-            Answer(Exp) : frm.mnuexportconfig.PerformClick()
+            Answer("lab") : frm.mnuexportconfig.PerformClick()
             Dim lines = File.ReadAllLines(Exp)
             Dim text = String.Join(vbLf, lines)
             Dim tags = {"<routing information>", "<ospf information>", "<eigrp information>", "<description>", "<bgp information>", "<switchmacaddress>", "<dev_coordinates>", "<dev_conntype>",
@@ -87,7 +87,7 @@ Public Class SaveOpenExportTests
             SaveNewOpen(frm)
             Assert.Equal("Lab one", frm.txtnetlabel.Text)
             File.Delete(Exp)
-            Answer("No", Exp) : frm.cmdexpconf.PerformClick()
+            Answer("No", "lab") : frm.cmdexpconf.PerformClick()
             Assert.Equal(" #Lab one", File.ReadAllLines(Exp).SkipWhile(Function(l) l <> "<description>").ElementAt(1))
         End Using
         Answered()
@@ -108,7 +108,7 @@ Public Class SaveOpenExportTests
             Answer("Yes") : frm.cmdexpconf.PerformClick()
             Assert.False(File.Exists(Exp))
             Assert.Equal("", frm.txtnetlabel.Text)
-            Answer("No", "No", Exp) : frm.cmdexpconf.PerformClick()
+            Answer("No", "No", "lab") : frm.cmdexpconf.PerformClick()
             Assert.Equal(" ", File.ReadAllLines(Exp).SkipWhile(Function(l) l <> "<description>").ElementAt(1))
             For Each box In {frm.txtnetlabel, frm.txtnetdes}
                 Dim keys = "a#Z 1.".Select(Function(c) New KeyPressEventArgs(c)).ToArray()
@@ -135,10 +135,10 @@ Public Class SaveOpenExportTests
 
     Private Sub SaveNewOpen(ByVal frm As frmdesmain)
         File.Delete(Dgm)
-        Answer(Dgm) : frm.cmdsaveconf.PerformClick()
+        Answer("lab") : frm.cmdsaveconf.PerformClick()
         Answer() : frm.mnunew.PerformClick()
         Assert.Empty(Rows("select * from devicenames"))
-        Answer(Dgm) : frm.cmdopenconffile.PerformClick()
+        Answer("lab") : frm.cmdopenconffile.PerformClick()
     End Sub
 
     ' Everything the design holds and a .dgm carries, as text: devices, interfaces, sub-interfaces,

@@ -203,7 +203,7 @@ Partial Public Class frmdesmain
         picnetwork.DrawToBitmap(tmpb, picnetwork.ClientRectangle)
         ' The captured bitmap replaces the picture box's Image.
         picnetwork.Image = tmpb
-        picnetwork.Image.Save(nwimg)
+        picnetwork.Image.Save(nwimg.Replace("\"c, Path.DirectorySeparatorChar))
         picnetwork.Refresh()
     End Sub
     ''' <summary>
