@@ -1,5 +1,5 @@
 ' Issue 5: save a design to .dgm and open it again, export it to .exp; lab title and description.
-Public Class SaveOpenExportTests
+Partial Public Class SaveOpenExportTests
 
     Private ReadOnly Dgm As String = Path.Combine(Folder, "user_conf", "lab.dgm")
     Private ReadOnly Exp As String = Path.Combine(Folder, "user_conf", "lab.exp")

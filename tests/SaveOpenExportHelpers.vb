@@ -1,16 +1,16 @@
 ' Helpers of the save/open/export tests: answering modal dialogs, reaching private members, and a
 ' small design built through the designer's own placing routines.
-Public Module Designs
+Partial Public Class SaveOpenExportTests
 
-    Private ReadOnly answers As New Queue(Of String)
-    Private ReadOnly unexpected As New List(Of String)
-    Private WithEvents ticker As Timer
+    Private Shared ReadOnly answers As New Queue(Of String)
+    Private Shared ReadOnly unexpected As New List(Of String)
+    Private Shared WithEvents ticker As Timer
 
     ' The modal dialogs the next job opens are answered in turn: a file dialog gets the answer typed
     ' in its file name box and its Save/Open button pressed; a message box gets the button with the
     ' answer ("OK", "Yes", "No") as text pressed. A dialog with no fitting answer is closed and
     ' reported by Answered.
-    Public Sub Answer(ByVal ParamArray texts() As String)
+    Private Shared Sub Answer(ByVal ParamArray texts() As String)
         If ticker IsNot Nothing Then ticker.Dispose()
         ticker = New Timer With {.Interval = 50, .Enabled = True}
         answers.Clear()
@@ -20,7 +20,7 @@ Public Module Designs
         Next
     End Sub
 
-    Private Sub ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles ticker.Tick
+    Private Shared Sub ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles ticker.Tick
         For Each f As Form In Application.OpenForms
             If Not f.Modal Then Continue For
             Dim a As String = If(answers.Count > 0, answers.Dequeue(), "")
@@ -42,28 +42,28 @@ Public Module Designs
     End Sub
 
     ' Fails when a dialog came that no answer was given for, or an answer was left unused.
-    Public Sub Answered()
+    Private Shared Sub Answered()
         Assert.Empty(unexpected)
         Assert.Empty(answers)
     End Sub
 
-    Public Function Field(ByVal frm As frmdesmain, ByVal name As String) As Object
+    Private Shared Function Field(ByVal frm As frmdesmain, ByVal name As String) As Object
         Return GetType(frmdesmain).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
     End Function
 
-    Public Sub SetField(ByVal frm As frmdesmain, ByVal name As String, ByVal value As Object)
+    Private Shared Sub SetField(ByVal frm As frmdesmain, ByVal name As String, ByVal value As Object)
         GetType(frmdesmain).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, value)
     End Sub
 
-    Public Function Run(ByVal frm As frmdesmain, ByVal name As String, ByVal ParamArray args() As Object) As Object
+    Private Shared Function Run(ByVal frm As frmdesmain, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return GetType(frmdesmain).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, args)
     End Function
 
-    ' R1 and R-2 (2501) and SW1 (2950) placed by the placing routines; R1 Serial0 - R2 Serial0
+    ' R1 and R-2 (2501) and SW1 (2950) placed by the placing routines; R1 Serial0 - R-2 Serial0
     ' (serial, red line) and R1 Ethernet0 - SW1 FastEthernet0/1 (Ethernet, black line) joined as
-    ' frminterfaces and create_linecontrol join them; a sub-interface on the serial link; title
+    ' create_linecontrol and frminterfaces join them; a sub-interface on the serial link; title
     ' and description.
-    Public Sub Design(ByVal frm As frmdesmain)
+    Private Shared Sub Design(ByVal frm As frmdesmain)
         Place(frm, "2501", "R1", 100, 80)
         Place(frm, "2501", "R-2", 400, 80)
         Place(frm, "2950", "SW1", 100, 300)
@@ -81,7 +81,7 @@ Public Module Designs
         Run(frm, "paintpic", "")
     End Sub
 
-    Private Sub Place(ByVal frm As frmdesmain, ByVal model As String, ByVal host As String, ByVal x As Integer, ByVal y As Integer)
+    Private Shared Sub Place(ByVal frm As frmdesmain, ByVal model As String, ByVal host As String, ByVal x As Integer, ByVal y As Integer)
         SetField(frm, "seldev", model)
         SetField(frm, "dragdevice", model)
         devicenet = host
@@ -92,7 +92,7 @@ Public Module Designs
         SetField(frm, "picedit", True)
     End Sub
 
-    Private Sub Link(ByVal frm As frmdesmain, ByVal cable As String, ByVal host1 As String, ByVal int1 As String, ByVal host2 As String, ByVal int2 As String,
+    Private Shared Sub Link(ByVal frm As frmdesmain, ByVal cable As String, ByVal host1 As String, ByVal int1 As String, ByVal host2 As String, ByVal int2 As String,
                      ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
         SetField(frm, "seldev", cable)
         Run(frm, "create_linecontrol")
@@ -102,4 +102,4 @@ Public Module Designs
         Execute(sql, host2, int2, ln, x1 + 20, y1 + 10, host1, int1)
         Execute(sql, host1, int1, ln, x2 - 20, y2 - 10, host2, int2)
     End Sub
-End Module
+End Class
