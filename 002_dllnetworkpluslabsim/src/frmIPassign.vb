@@ -144,7 +144,7 @@ Public Class frmIPassign
             Exit Sub
         End If
         'implicit interfaces
-        If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" Then
+        If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" And ipassign_dev <> "2970G-24T" Then
             strintname = lblintname.Text
             ' Any row joined through sub_int_det.ref to this interface's ip_index means it has
             ' subinterfaces, and assignment is refused.
@@ -168,7 +168,7 @@ Public Class frmIPassign
             strintname = "Ethernet0"
         ElseIf ipassign_dev = "2960-24TT-L" Then
             strintname = "FastEthernet1"
-        ElseIf ipassign_dev = "2960-8TC-L" Then
+        ElseIf ipassign_dev = "2960-8TC-L" Or ipassign_dev = "2970G-24T" Then
             strintname = "FastEthernet1"
         End If
 
@@ -203,7 +203,7 @@ Public Class frmIPassign
         txtmaskaddress.Text = ""
 
         'UPDATE THE LIST
-        If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" Then
+        If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" And ipassign_dev <> "2970G-24T" Then
             'Refreshing the List and displaying the information
             If lstipaddress.Items.Item(list_sel_index) <> "" Then
                 lstipaddress.Items.Remove(list_sel_index)
@@ -286,9 +286,9 @@ Public Class frmIPassign
         Else
 
             For cnt = 0 To UBound(ip_add_array)
-                ' Each part is a string compared with numbers, so Visual Basic converts it to a
-                ' number first.
-                If ip_add_array(cnt) >= ZERO And ip_add_array(cnt) <= TWO_FIFTY_FIVE Then
+                ' IsNumeric goes first so the range test only sees numbers: an empty part, as in
+                ' "10..0.1", is refused.
+                If IsNumeric(ip_add_array(cnt)) AndAlso (ip_add_array(cnt) >= ZERO And ip_add_array(cnt) <= TWO_FIFTY_FIVE) Then
                     condto_checkipandmask = True
                 Else
                     condto_checkipandmask = False

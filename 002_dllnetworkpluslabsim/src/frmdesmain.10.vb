@@ -96,7 +96,7 @@ Partial Public Class frmdesmain
         Try
 
             ' Only bitmap data can be dropped on the canvas. Anything else refuses the drop.
-            If e.Data.GetDataPresent(DataFormats.Bitmap) Then
+            If e.Data.GetDataPresent(GetType(Bitmap)) Then
                 e.Effect = DragDropEffects.Copy
             Else
                 e.Effect = DragDropEffects.None

@@ -272,7 +272,9 @@ Partial Public Class frmdesmain
             End If
             ' condfor_picdragtrue must run before useddev(0/1, rec) is updated here, because it
             ' finds the attached link ends by the device's old position. It also empties those two
-            ' cells, and the assignments below refill them with the new position.
+            ' cells, and the assignments below refill them with the new position. It places the
+            ' link ends at localmouseposition, so that is the pointer here.
+            localmouseposition = e.Location
             condfor_picdragtrue(e.X, e.Y)
 
             useddev(0, rec) = e.X

@@ -340,7 +340,7 @@ spaddturn1:
 
         ElseIf seldev = "2501" Or seldev = "2503" Or seldev = "2610" Or seldev = "2620" Or seldev = "805" Or seldev = "806" Or seldev = "1710" Or seldev = "1720" Or seldev = "2621" Or seldev = "3620" Or seldev = "3640" Then
             CursorRow = CursorRow - 1
-        ElseIf seldev = "2950" Or seldev = "1912" Or seldev = "2960-24TT-L" Or seldev = "2960-8TC-L" Then
+        ElseIf seldev = "2950" Or seldev = "1912" Or seldev = "2960-24TT-L" Or seldev = "2960-8TC-L" Or seldev = "2970G-24T" Then
             CursorColumn = CursorColumn - 1
         ElseIf seldev = "PC" Then
             DevicePort = DevicePort - 1
@@ -469,8 +469,8 @@ Or seldev = "3640" Then
 
         'assigning nme to the device
         Dim finds As Integer
-        ' Only the first two space-separated parts are kept and joined: "my router" becomes
-        ' "myrouter".
+        ' Every space-separated part is kept and joined: "my core router" becomes
+        ' "mycorerouter".
         finds = InStr(devicenet, " ")
         If finds > 0 Then
             Dim spacearray() As String
@@ -478,7 +478,7 @@ Or seldev = "3640" Then
             spacearray(0) = Trim(spacearray(0))
             spacearray(1) = Trim(spacearray(1))
 
-            devicenet = spacearray(0) & spacearray(1)
+            devicenet = Join(spacearray, "")
         End If
     End Sub
 
