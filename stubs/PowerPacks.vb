@@ -38,8 +38,19 @@ Namespace Global.Microsoft.VisualBasic.PowerPacks
         Public BorderColor As System.Drawing.Color = System.Drawing.SystemColors.WindowText
         Public BorderWidth As Integer = 1
         Public Name As String = ""
-        Public Visible As Boolean = True
+        Private shown As Boolean = True
         Private container As ShapeContainer
+
+        ''' <summary>As in PowerPacks, hiding or showing a line repaints the area it is drawn on.</summary>
+        Public Property Visible() As Boolean
+            Get
+                Return shown
+            End Get
+            Set(ByVal value As Boolean)
+                shown = value
+                If container IsNot Nothing AndAlso container.Parent IsNot Nothing Then container.Parent.Invalidate()
+            End Set
+        End Property
 
         Public Property Parent() As ShapeContainer
             Get

@@ -141,6 +141,8 @@ Partial Public Class frmdesmain
             Exit Sub
         End If
 
+        ' Mono centres a CenterScreen form after Load, over the restored place, unless it is Manual.
+        StartPosition = FormStartPosition.Manual
         Left = lft
         Top = tp
         Width = wdth
