@@ -30,11 +30,11 @@ Public Class frmremcon
 
         While drcon.Read()
             intcheck = True
-            ' Each row adds three items in a fixed order: the local subinterface, the remote
-            ' device, then the remote subinterface.
+            ' Each row adds one item to each list: the local subinterface, the remote device,
+            ' then the remote subinterface.
             frm.lstintname.Items.Add(rem_int_sel & "." & drcon(0))
-            frm.lstintname.Items.Add(drcon(1))
-            frm.lstintname.Items.Add(drcon(2) & "." & drcon(3))
+            frm.lstcondevname.Items.Add(drcon(1))
+            frm.lstintsubif.Items.Add(drcon(2) & "." & drcon(3))
         End While
         drcon.Close()
 

@@ -16,11 +16,13 @@ Public Class frmSubintProp
             cmd.Parameters.AddWithValue("?", devicenet)
             cmd.Parameters.AddWithValue("?", rem_int_sel)
             dr = cmd.ExecuteReader
-            Dim frmtmp As New frmremcon
+            ' The open frmremcon that showed this dialog: an interface left with no link goes from
+            ' its list, one still linked is deselected.
+            Dim frmtmp As frmremcon = Application.OpenForms("frmremcon")
             If dr.HasRows = False Then
-                frmtmp.lstRemInt.Items.Remove(frmtmp.lstRemInt.SelectedIndex)
+                frmtmp.lstRemInt.Items.RemoveAt(frmtmp.lstRemInt.SelectedIndex)
             Else
-                frmtmp.lstRemInt.SelectedItem(frmtmp.lstRemInt.SelectedIndex) = False
+                frmtmp.lstRemInt.SetSelected(frmtmp.lstRemInt.SelectedIndex, False)
             End If
             from_rem_con = False
         End If
@@ -38,7 +40,8 @@ Public Class frmSubintProp
         Dim stfrmdev, stfrmint As String
         stfrmdev = ""
         stfrmint = ""
-        Dim frmobjtmp As New frmdesmain
+        ' The open design, whose lines are shifted and hidden below.
+        Dim frmobjtmp As frmdesmain = Application.OpenForms("frmdesmain")
         Dim strsplit, stint() As String
         Dim istinval As Integer
         strsplit = lstintname.Text
@@ -87,8 +90,8 @@ Public Class frmSubintProp
             cmd.Parameters.AddWithValue("?", CInt(stsubintnum))
             cmd.ExecuteNonQuery()
             Dim i As Integer
-            ' This moves each later line one slot down so the numbering stays contiguous.
-            ' ModNwdes.ln is the line count.
+            ' This moves each later line one slot down so the numbering stays contiguous: line
+            ' number i is drawn by Line1(i - 1). ModNwdes.ln is the line count.
             For i = ln To ModNwdes.ln - 1
                 Dim iln, sln As Integer
                 iln = ln + 1
@@ -97,15 +100,14 @@ Public Class frmSubintProp
                 cmd.ExecuteNonQuery()
                 cmd = New OleDbCommand("UPDATE sub_int_det SET lineno = " & sln & " where lineno = " & iln, con)
                 cmd.ExecuteNonQuery()
-                frmobjtmp.Line1(i).X1 = frmobjtmp.Line1(i + 1).X1
-                frmobjtmp.Line1(i).X2 = frmobjtmp.Line1(i + 1).X2
-                frmobjtmp.Line1(i).Y1 = frmobjtmp.Line1(i + 1).Y1
-                frmobjtmp.Line1(i).Y2 = frmobjtmp.Line1(i + 1).Y2
-                frmobjtmp.Line1(i).BorderColor = frmobjtmp.Line1(i + 1).BorderColor
+                frmobjtmp.Line1(i - 1).X1 = frmobjtmp.Line1(i).X1
+                frmobjtmp.Line1(i - 1).X2 = frmobjtmp.Line1(i).X2
+                frmobjtmp.Line1(i - 1).Y1 = frmobjtmp.Line1(i).Y1
+                frmobjtmp.Line1(i - 1).Y2 = frmobjtmp.Line1(i).Y2
+                frmobjtmp.Line1(i - 1).BorderColor = frmobjtmp.Line1(i).BorderColor
             Next
-            frmobjtmp.Controls.Remove(frmobjtmp.ShapeCon)
-            ' The count is lowered only after the shift, which reads slot i + 1 up to the old
-            ' count.
+            frmobjtmp.Line1(ModNwdes.ln - 1).Visible = False
+            ' The count is lowered only after the shift, which reads slot i up to the old count.
             ModNwdes.ln = ModNwdes.ln - 1
             cmd = New OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & ln, con)
             cmd.ExecuteNonQuery()

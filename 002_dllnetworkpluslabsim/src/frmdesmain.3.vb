@@ -194,15 +194,16 @@ Partial Public Class frmdesmain
         Dim remcon As New frmremcon
         remcon.ShowDialog()
         ' booldoinvoke is cleared before the repaint. An empty selinterface means no connection
-        ' was chosen, so nothing is removed.
+        ' was chosen, so nothing is removed here. The labels are read again either way, as a
+        ' sub-interface link may have been removed from the dialog itself.
         booldoinvoke = False
         picnetwork.Invalidate()
         picnetwork.Refresh()
         If selinterface <> "" Then
             remove_interfaceconnection()
-            pic_refresh = True
-            paintpic("")
         End If
+        pic_refresh = True
+        paintpic("")
     End Sub
 
     Private Sub mnuremdev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuremdev.Click
