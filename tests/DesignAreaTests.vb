@@ -1,0 +1,424 @@
+' The design area (issue 4): place, connect, address, inspect, remove and move devices; New and Exit.
+' Each test works the open designer through its own handlers, as the mouse, the tree and the menus
+' reach them; Dialogs answers the dialogs they open.
+Public Class DesignAreaTests
+    Implements IDisposable
+
+    Private ReadOnly frm As New frmdesmain
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Public Sub New()
+        Database()
+        frm.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        frm.Dispose()
+    End Sub
+
+    Private Function Run(ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return GetType(frmdesmain).GetMethod(name, Hidden).Invoke(frm, args)
+    End Function
+
+    Private Function Field(ByVal name As String) As Object
+        Return GetType(frmdesmain).GetField(name, Hidden).GetValue(frm)
+    End Function
+
+    Private Shared Sub Click(ByVal dialog As Form, ByVal handler As String, ByVal list As ListBox, ByVal item As String)
+        list.SelectedItem = item
+        dialog.GetType().GetMethod(handler, Hidden).Invoke(dialog, {list, EventArgs.Empty})
+    End Sub
+
+    ' A tree item dropped at (x, y) of the design area: what treDevices_MouseDown sets, then the drop
+    Private Sub Drop(ByVal item As String, ByVal x As Integer, ByVal y As Integer)
+        Dim icon As String = "serial.ico"
+        Select Case item
+            Case "2501", "3620" : icon = "router.ico"
+            Case "2950", "2970G-24T" : icon = "switch.ico"
+            Case "PC", "Wireless PC" : icon = "Pc04.ico"
+            Case "Server" : icon = "app-server.ico"
+            Case "AccessPoint" : icon = "access-point.ico"
+        End Select
+        GetType(frmdesmain).GetField("seldev", Hidden).SetValue(frm, item)
+        GetType(frmdesmain).GetField("strico", Hidden).SetValue(frm, gstrpath & "\" & icon)
+        seldevcat = item
+        Cursor.Position = frm.picnetwork.PointToScreen(New Point(x, y))
+        Run("picnetwork_DragDrop", frm.picnetwork, New DragEventArgs(Nothing, 0, Cursor.Position.X, Cursor.Position.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
+    Private Sub Mouse(ByVal handler As String, ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+        Run(handler, frm.picnetwork, New MouseEventArgs(button, 1, x, y, 0))
+    End Sub
+
+    ' Right-click on a device, then an item of its menu
+    Private Sub Menu(ByVal x As Integer, ByVal y As Integer, ByVal item As ToolStripMenuItem)
+        Mouse("picnetwork_MouseDown", MouseButtons.Right, x, y)
+        item.PerformClick()
+    End Sub
+
+    ' Devices (item, x, y, ...) dropped with their default hostname, their settings dialog closed
+    Private Sub Place(ByVal ParamArray drops() As Object)
+        For i As Integer = 0 To drops.Length - 1 Step 3
+            Using New Dialogs(Dialogs.Press("OK"), Sub(f) f.Close())
+                Drop(drops(i), drops(i + 1), drops(i + 2))
+            End Using
+        Next
+    End Sub
+
+    ' Picks an interface in frminterfaces
+    Private Shared Function Pick(ByVal name As String, Optional ByVal dce As Boolean = False) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim d As frminterfaces = f
+                   d.lstFreeInterfaces.SelectedItem = name
+                   d.optdce.Checked = dce
+                   d.cmdselect.PerformClick()
+               End Sub
+    End Function
+
+    ' A cable dropped on the device at (x1, y1), then a click on the one at (x2, y2)
+    Private Sub Connect(ByVal cable As String, ByVal x1 As Integer, ByVal y1 As Integer, ByVal if1 As String, ByVal x2 As Integer, ByVal y2 As Integer, ByVal if2 As String)
+        Using New Dialogs(Pick(if1), Pick(if2))
+            Drop(cable, x1 + 10, y1 + 10)
+            Mouse("picnetwork_MouseDown", MouseButtons.Left, x2 + 10, y2 + 10)
+        End Using
+    End Sub
+
+    Private Function Line(ByVal i As Integer) As String
+        Dim l As LineShape = frm.Line1(i)
+        Return String.Join(",", l.X1, l.Y1, l.X2, l.Y2, l.Visible)
+    End Function
+
+    Private Function Labels() As String()
+        Return CType(Field("strint_text"), String()).Where(Function(t) t <> "").Select(Function(t) t.Split("#"c)(0)).ToArray()
+    End Function
+
+    ' R1, R2, R3 (2501): line 1 R1 Serial0-R2 Serial0, line 2 R2 Serial1-R3 Serial0, line 3 R1-R3 Ethernet0
+    Private Sub ThreeRouters()
+        Place("2501", 40, 40, "2501", 240, 40, "2501", 140, 240)
+        Connect("Serial", 40, 40, "Serial0", 240, 40, "Serial0")
+        Connect("Serial", 240, 40, "Serial1", 140, 240, "Serial0")
+        Connect("Ethernet", 40, 40, "Ethernet0", 140, 240, "Ethernet0")
+    End Sub
+
+    ' Three 2501s from a .dgm, opened as procto_openconf does: R1's Serial0 carries two Frame Relay
+    ' sub-interface links, Serial0.1 to R2 (line 1) and Serial0.2 to R3 (line 2); R1 Ethernet0 has an address
+    Private Sub OpenFrameRelayLab()
+        Dim lab As New List(Of String)
+        Dim index As Integer = 0
+        For Each router As String In {"R1 100 100", "R2 400 100", "R3 250 300"}
+            Dim p() As String = router.Split(" "c)
+            lab.AddRange({"<2501>", "[" & p(0) & "]", p(1), p(2)})
+            For Each intf As String In {"Ethernet0", "Serial0", "Serial1", "Console0"}
+                index += 1
+                Dim address As String = If(index = 1, "10.0.0.1", "")
+                lab.AddRange({intf, address, If(index = 1, "255.0.0.0", ""), (intf = "Serial0").ToString(), "", "", "0", intf.TrimEnd("0"c, "1"c), "0", "0", index.ToString()})
+            Next
+        Next
+        lab.Add("<sub_int_inforamtion>")
+        lab.AddRange("1 R2 Serial0 1 150 95 2 UA 1 EOR 1 R1 Serial0 1 380 95 6 UA 1 EOR 2 R3 Serial0 2 140 140 2 UA 1 EOR 1 R1 Serial0 2 265 270 10 UA 2 EOR".Split(" "c))
+        lab.AddRange({"<deviceindex>", "3", "0", "0", "<description>", "lab#title", "<connectors>"})
+        lab.AddRange({"130", "430", "115", "115", "Color [LightGreen]", "130", "280", "115", "315", "Color [LightGreen]"})
+        Dim dgm As String = Path.Combine(Folder, "user_conf", "fr.dgm")
+        File.WriteAllLines(dgm, lab)
+        Run("pgmexit")
+        frm.opennetmap(dgm)
+        Run("subint_infofromfile", dgm)
+        Run("paintpic", dgm)
+    End Sub
+
+    <Fact>
+    Public Sub PlaceEachDevice()
+        Dim dragged As New DragEventArgs(New DataObject(New Bitmap(1, 1)), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+        Run("picnetwork_DragEnter", frm.picnetwork, dragged)
+        Assert.Equal(DragDropEffects.Copy, dragged.Effect)
+
+        Dim items() As String = {"2501", "3620", "2950", "2970G-24T", "PC", "Server", "AccessPoint", "Wireless PC"}
+        Dim offered As New List(Of String)
+        Dim settings As New List(Of String)
+        For i As Integer = 0 To items.Length - 1
+            Dim answers As New List(Of Action(Of Form))
+            answers.Add(Sub(f)
+                            offered.Add(Dialogs.Find(Of TextBox)(f).First().Text)
+                            Dialogs.Press("OK")(f)
+                        End Sub)
+            If items(i) = "3620" Then answers.Add(Dialogs.Press("OK"))
+            answers.Add(Sub(f)
+                            settings.Add(f.GetType().Name)
+                            f.Close()
+                        End Sub)
+            Using d As New Dialogs(answers.ToArray())
+                Drop(items(i), 40 + 60 * i, 100)
+                Assert.Empty(d.Unexpected)
+            End Using
+        Next
+        Assert.Equal({"R1", "R2", "SW1", "SW2", "PC1", "SR1", "AP1", "WP1"}, offered)
+        Assert.Equal({"frmIPassign", "frmIPassign", "frmIPassign", "frmIPassign", "frmipv4properties", "DhcpServerForm", "frmaccesspoint", "frmipv4properties"}, settings)
+        Assert.Equal({"R1:40:100", "R2:100:100", "SW1:160:100", "SW2:220:100", "PC1:280:100", "SR1:340:100", "AP1:400:100", "WP1:460:100"},
+                     Rows("select hostname,xpos,ypos from devicenames order by dev_id").Select(Function(r) String.Join(":", r)))
+        Assert.Equal({"AP1:5", "PC1:2", "R1:4", "R2:2", "SR1:1", "SW1:13", "SW2:27", "WP1:1"},
+                     Rows("select hostname,count(*) from ip group by hostname order by hostname").Select(Function(r) String.Join(":", r)))
+        ' What Paint draws: each icon with its name at its place
+        Dim useddev(,) As String = Field("useddev")
+        Assert.Equal({"460", "100", "Wireless PC", "WP1", gstrpath & "\Pc04.ico"}, Enumerable.Range(0, 5).Select(Function(k) useddev(k, 7)))
+    End Sub
+
+    <Fact>
+    Public Sub EmptyOrUsedHostnameIsRefused()
+        Place("2970G-24T", 40, 40)
+        Using d As New Dialogs(Dialogs.Type("SW1"), Dialogs.Press("OK"), Dialogs.Press("Cancel"))
+            Drop("2970G-24T", 140, 40)
+            Drop("2970G-24T", 240, 40)
+            Assert.Equal("MessageBoxForm: This hostname is already used,Please choose another name", d.Seen(1))
+        End Using
+        Dim offered As String = ""
+        Using New Dialogs(Sub(f)
+                              offered = Dialogs.Find(Of TextBox)(f).First().Text
+                              Dialogs.Type("lab core switch")(f)
+                          End Sub, Sub(f) f.Close())
+            Drop("2970G-24T", 340, 40)
+        End Using
+        Assert.Equal("SW2", offered)
+        Assert.Equal({"SW1", "labcoreswitch"}, Rows("select hostname from devicenames order by dev_id").Select(Function(r) r(0)))
+    End Sub
+
+    <Fact>
+    Public Sub ChooseRouterModules()
+        Using New Dialogs(Dialogs.Press("OK"), Sub(f)
+                                                   Dialogs.Find(Of ComboBox)(f).First(Function(c) c.Visible AndAlso c.Enabled).Text = "4 Serial"
+                                                   Dialogs.Press("OK")(f)
+                                               End Sub, Sub(f) f.Close())
+            Drop("3620", 40, 40)
+        End Using
+        Assert.Equal({"Ethernet0:Ethernet", "Console0:Console", "Slot 0/Serial0:Serial", "Slot 0/Serial1:Serial", "Slot 0/Serial2:Serial", "Slot 0/Serial3:Serial"},
+                     Rows("select interfacetype,int_category from ip where hostname='R1'").Select(Function(r) String.Join(":", r)))
+    End Sub
+
+    <Fact>
+    Public Sub ConnectTwoDevices()
+        Place("2501", 40, 40, "2501", 240, 40)
+        Using New Dialogs(Pick("Serial0", dce:=True), Pick("Serial0"))
+            Drop("Serial", 50, 50)
+            Mouse("picnetwork_MouseMove", MouseButtons.None, 150, 120)
+            Assert.Equal("50,50,140,130,True", Line(0))
+            Mouse("picnetwork_MouseDown", MouseButtons.Left, 250, 50)
+        End Using
+        Assert.Equal({"Serial0:R1:True:R2:Serial0:1:DCE (Data Circuit - Terminating Equipment)", "Serial0:R2:True:R1:Serial0:1:DTE (Data Terminal Equipment)"},
+                     Rows("select interfacetype,hostname,connected,todevice,tointerface,lineno,conn_type from ip where connected=true order by hostname").Select(Function(r) String.Join(":", r)))
+        Assert.Equal("50,50,250,50,True", Line(0))
+        Assert.Equal({"S0", "S0"}, Labels())
+        ' The line is drawn over the design area in the cable's colour
+        Using picture As New Bitmap(frm.picnetwork.Width, frm.picnetwork.Height)
+            frm.picnetwork.DrawToBitmap(picture, New Rectangle(Point.Empty, picture.Size))
+            Assert.Equal(Color.Red.ToArgb(), picture.GetPixel(150, 50).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AbandonAConnection()
+        Place("2501", 40, 40)
+        Using New Dialogs(Dialogs.Press("cmdclose"), Pick("Serial0"), Dialogs.Press("Cancel"))
+            Drop("Serial", 50, 50)
+            Assert.Equal(0, ln)
+            Drop("Serial", 50, 50)
+            Assert.Equal(1, ln)
+            Mouse("picnetwork_MouseDown", MouseButtons.Left, 300, 200)
+        End Using
+        Assert.Equal(0, ln)
+        Assert.False(Field("conmove"))
+        Assert.Empty(frm.picnetwork.Controls.OfType(Of ShapeContainer)())
+        Assert.Empty(Rows("select * from ip where connected=true or lineno<>0"))
+    End Sub
+
+    <Fact>
+    Public Sub AssignAddresses()
+        Place("2501", 40, 40, "2950", 240, 40, "2970G-24T", 440, 40)
+        Dim listed As String = ""
+        Using d As New Dialogs(Sub(f)
+                                   Dim a As frmIPassign = f
+                                   Click(a, "lstintname_Click", a.lstintname, "Serial0")
+                                   a.txtipaddress.Text = "10..0.1"
+                                   a.txtmaskaddress.Text = "255.0.0.0"
+                                   a.cmdipassign.PerformClick()
+                                   a.txtipaddress.Text = "10.0.0.1"
+                                   a.cmdipassign.PerformClick()
+                                   listed = a.lstipaddress.Items(1)
+                                   a.cmdclose.PerformClick()
+                               End Sub, Dialogs.Press("OK"), Dialogs.Press("OK"))
+            Menu(45, 45, frm.mnuconfigdev)
+            Assert.Equal({"frmIPassign: IP Address assign", "MessageBoxForm: Invalid IP address", "MessageBoxForm: Invalid IPaddress"}, d.Seen)
+        End Using
+        Assert.Equal("10.0.0.1", listed)
+        For Each sw As String In {"245 192.168.1.2", "445 192.168.1.3"}
+            Using New Dialogs(Sub(f)
+                                  Dim a As frmIPassign = f
+                                  a.txtipaddress.Text = sw.Split(" "c)(1)
+                                  a.txtmaskaddress.Text = "255.255.255.0"
+                                  a.cmdipassign.PerformClick()
+                                  a.cmdclose.PerformClick()
+                              End Sub)
+                Menu(CInt(sw.Split(" "c)(0)), 45, frm.mnuconfigdev)
+            End Using
+        Next
+        Assert.Equal({"R1:Serial0:10.0.0.1:255.0.0.0", "SW1:FastEthernet1:192.168.1.2:255.255.255.0", "SW2:FastEthernet1:192.168.1.3:255.255.255.0"},
+                     Rows("select hostname,interfacetype,ipadd,maskadd from ip where ipadd like '1%' order by hostname").Select(Function(r) String.Join(":", r)))
+    End Sub
+
+    <Fact>
+    Public Sub AddressCheck()
+        devicenet = "R1"
+        Execute("insert into ip(interfacetype,ipadd,hostname) values('Serial0','10.0.0.1','R1')")
+        Dim check As MethodInfo = GetType(frmIPassign).GetMethod("condto_checkipandmask", Hidden)
+        Dim repeat As MethodInfo = GetType(frmIPassign).GetMethod("check_iprepeat", Hidden)
+        Using assign As New frmIPassign, d As New Dialogs(Dialogs.Press("OK"), Dialogs.Press("OK"), Dialogs.Press("OK"))
+            Assert.Equal({False, False, False, True}, {"10..0.1", "256.0.0.1", "10.0.0", "10.0.0.2"}.Select(Function(a) CBool(check.Invoke(assign, {a, "IP"}))))
+            Assert.Equal({"MessageBoxForm: Invalid IP address", "MessageBoxForm: Invalid IP address", "MessageBoxForm: wrong IP address format"}, d.Seen)
+            Assert.Equal({True, False}, {"Serial1", "Serial0"}.Select(Function(i) CBool(repeat.Invoke(assign, {"10.0.0.1", i}))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ViewProperties()
+        OpenFrameRelayLab()
+        Place("2950", 100, 250)
+        Dim shown As New List(Of String)
+        Using New Dialogs(Sub(f)
+                              Dim s As frmdevicestats = f
+                              shown.Add(s.lblDeviceName.Text)
+                              shown.Add(s.lstInterfaces.Items(0) & " " & s.lstIpAddress.Items(0) & " " & s.lstMaskAddress.Items(0))
+                              Click(s, "lstInterfaces_Click", s.lstInterfaces, "Serial0")
+                              f.Close()
+                          End Sub, Sub(f)
+                                       Dim p As frmSubintProp = f
+                                       For Each list As ListBox In {p.lstintname, p.lstcondevname, p.lstintsubif}
+                                           shown.Add(String.Join(" ", list.Items.Cast(Of Object)()))
+                                       Next
+                                       f.Close()
+                                   End Sub, Sub(f)
+                                                Dim s As frmSwdevicestats = f
+                                                shown.Add(s.lblDeviceName.Text & s.lstports.Items.Count & " " & s.lstConStat.Items(0))
+                                                f.Close()
+                                            End Sub)
+            Mouse("picnetwork_MouseDown", MouseButtons.Left, 100, 100)
+            Run("picnetwork_DoubleClick", frm.picnetwork, EventArgs.Empty)
+            Menu(105, 255, frm.mnudevprop)
+        End Using
+        Assert.Equal({"R1(2501) Interface Configuration Details ", "Ethernet0 10.0.0.1 255.0.0.0", "Serial0.1 Serial0.2", "R2 R3", "Serial0.1 Serial0.1", "SW1(2950) Properties 12 Not Connected"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub RemoveAConnection()
+        Place("2501", 40, 40, "2501", 240, 40)
+        Connect("Serial", 40, 40, "Serial0", 240, 40, "Serial0")
+        Using New Dialogs(Sub(f)
+                              Dim r As frmremcon = f
+                              r.lstRemInt.SelectedItem = "Serial0"
+                              r.cmdremove.PerformClick()
+                          End Sub, Dialogs.Press("Yes"), Dialogs.Press("OK"))
+            Menu(45, 45, frm.mnuremcon)
+        End Using
+        Assert.Equal({"R1:False:UA:0", "R2:False:UA:0"}, Rows("select hostname,connected,todevice,lineno from ip where interfacetype='Serial0' order by hostname").Select(Function(r) String.Join(":", r)))
+        Assert.Equal(0, ln)
+        Assert.False(frm.Line1(0).Visible)
+        Assert.Empty(Labels())
+    End Sub
+
+    <Fact>
+    Public Sub RemoveASubInterfaceLink()
+        OpenFrameRelayLab()
+        Using New Dialogs(Sub(f)
+                              Dim r As frmremcon = f
+                              Click(r, "lstRemInt_Click", r.lstRemInt, "Serial0")
+                              r.cmdclose.PerformClick()
+                          End Sub, Sub(f)
+                                       Dim p As frmSubintProp = f
+                                       p.lstintname.SelectedItem = "Serial0.1"
+                                       p.cmdremove.PerformClick()
+                                       p.cmdclose.PerformClick()
+                                   End Sub, Dialogs.Press("OK"))
+            Menu(105, 105, frm.mnuremcon)
+        End Using
+        Assert.Equal({"2:R3:Serial0:1", "1:R1:Serial0:1"}, Rows("select sun_int_num,todevice,tointerface,lineno from sub_int_det").Select(Function(r) String.Join(":", r)))
+        Assert.Equal({"R1:True", "R2:False", "R3:True"}, Rows("select hostname,connected from ip where interfacetype='Serial0' order by hostname").Select(Function(r) String.Join(":", r)))
+        Assert.Equal(1, ln)
+        Assert.Equal({"130,115,280,315,True", "130,115,280,315,False"}, {Line(0), Line(1)})
+        Assert.Equal(2, Labels().Length)
+    End Sub
+
+    <Fact>
+    Public Sub RemovingALinkRenumbersTheLaterOnes()
+        ThreeRouters()
+        Dim third As String = Line(2)
+        Using New Dialogs(Sub(f)
+                              Dim r As frmremcon = f
+                              r.lstRemInt.SelectedItem = "Serial1"
+                              r.cmdremove.PerformClick()
+                          End Sub, Dialogs.Press("Yes"), Dialogs.Press("OK"))
+            Menu(245, 45, frm.mnuremcon)
+        End Using
+        Assert.Equal({"R1:Serial0:1", "R1:Ethernet0:2", "R2:Serial0:1", "R3:Ethernet0:2"},
+                     Rows("select hostname,interfacetype,lineno from ip where lineno<>0 order by hostname,lineno").Select(Function(r) String.Join(":", r)))
+        Assert.Equal(2, ln)
+        Assert.Equal(third, Line(1))
+        Assert.False(frm.Line1(2).Visible)
+        Assert.Equal({"E0", "E0", "S0", "S0"}, Labels().OrderBy(Function(t) t))
+    End Sub
+
+    <Fact>
+    Public Sub RemoveADevice()
+        ThreeRouters()
+        Dim third As String = Line(2)
+        Using New Dialogs(Dialogs.Press("Yes"), Dialogs.Press("OK"))
+            Menu(245, 45, frm.mnuremdev)
+        End Using
+        Assert.Equal({"R1", "R3"}, Rows("select hostname from devicenames order by hostname").Select(Function(r) r(0)))
+        Assert.Empty(Rows("select * from ip where hostname='R2' or todevice='R2'"))
+        Assert.Equal({"R1:Ethernet0:1", "R3:Ethernet0:1"}, Rows("select hostname,interfacetype,lineno from ip where lineno<>0 order by hostname").Select(Function(r) String.Join(":", r)))
+        Assert.Equal(1, ln)
+        Assert.Equal(third, Line(0))
+        Assert.Equal(2, Field("DeviceCount"))
+        Assert.Equal({"E0", "E0"}, Labels())
+    End Sub
+
+    <Fact>
+    Public Sub MoveADevice()
+        Place("2501", 40, 40, "2501", 240, 40)
+        Connect("Serial", 40, 40, "Serial0", 240, 40, "Serial0")
+        Mouse("picnetwork_MouseDown", MouseButtons.Left, 240, 40)
+        Mouse("picnetwork_MouseMove", MouseButtons.Left, 300, 200)
+        Mouse("picnetwork_MouseUp", MouseButtons.Left, 300, 200)
+        Assert.Equal("50,50,310,210,True", Line(0))
+        Assert.Equal({"300", "200"}, Rows("select xpos,ypos from devicenames where hostname='R2'")(0))
+        Dim label() As String = Rows("select label_x,label_y from ip where hostname='R2' and interfacetype='Serial0'")(0)
+        Assert.InRange(CInt(label(0)), 250, 350)
+        Assert.InRange(CInt(label(1)), 150, 250)
+    End Sub
+
+    <Fact>
+    Public Sub NewDesignAndExit()
+        Place("2501", 40, 40, "2501", 240, 40)
+        Connect("Serial", 40, 40, "Serial0", 240, 40, "Serial0")
+        Using New Dialogs(Dialogs.Press("No"))
+            frm.mnunew.PerformClick()
+        End Using
+        Assert.Empty(Rows("select * from devicenames"))
+        Assert.Equal(0, ln)
+        Assert.Equal("Enter the Lab Title here", frm.txtnetlabel.Text)
+        Place("2501", 40, 40)
+        Assert.Equal("R1", Rows("select hostname from devicenames")(0)(0))
+
+        Using d As New Dialogs(Dialogs.Press("Cancel"))
+            frm.cmdexit.PerformClick()
+            Assert.Equal("MessageBoxForm: Do you want to save the network", d.Seen.Single())
+        End Using
+        Assert.False(frm.IsDisposed)
+        frm.Bounds = New Rectangle(30, 40, 900, 600)
+        frm.cmdcancel.PerformClick()
+        Assert.True(frm.IsDisposed)
+        Assert.Empty(Rows("select * from devicenames"))
+        Using again As New frmdesmain
+            again.Show()
+            Assert.Equal(New Rectangle(30, 40, 900, 600), again.Bounds)
+        End Using
+        DeleteSetting("Networkpluslabsim")
+    End Sub
+End Class
