@@ -146,9 +146,8 @@ Public Class DesignAreaTests
                             settings.Add(f.GetType().Name)
                             f.Close()
                         End Sub)
-            Using d As New Dialogs(answers.ToArray())
+            Using New Dialogs(answers.ToArray())
                 Drop(items(i), 40 + 60 * i, 100)
-                Assert.Empty(d.Unexpected)
             End Using
         Next
         Assert.Equal({"R1", "R2", "SW1", "SW2", "PC1", "SR1", "AP1", "WP1"}, offered)

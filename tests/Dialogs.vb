@@ -1,6 +1,7 @@
 ' Answers the modal dialogs (InputBox, MsgBox, ShowDialog) that a routine opens: each step acts on
-' the next dialog shown, in order. A dialog left without a step is closed and noted in Unexpected,
-' so no run waits on it. Seen holds "form type: text" of every dialog met (a MsgBox gives its message).
+' the next dialog shown, in order. A dialog left without a step, or whose step throws, is closed and
+' noted, so no run waits on it, and the test fails when the helper is disposed. Seen holds
+' "form type: text" of every dialog met (a MsgBox gives its message).
 Public Class Dialogs
     Implements IDisposable
 
@@ -25,15 +26,25 @@ Public Class Dialogs
                 Seen.Add(f.GetType().Name & ": " & If(message Is Nothing, f.Text, message.GetValue(f)))
                 Dim answer As Action(Of Form) = Sub(d As Form) d.Close()
                 If steps.Count > 0 Then answer = steps.Dequeue() Else Unexpected.Add(Seen.Last())
-                ' Posted, so that a dialog the answer opens in turn is met by a later tick
-                f.BeginInvoke(answer, f)
+                ' Posted, so that a dialog the answer opens in turn is met by a later tick; an
+                ' answer that throws is noted and its dialog closed
+                f.BeginInvoke(Sub()
+                                  Try
+                                      answer(f)
+                                  Catch ex As Exception
+                                      Unexpected.Add(ex.GetBaseException().Message)
+                                      f.Close()
+                                  End Try
+                              End Sub)
                 Exit For
             End If
         Next
     End Sub
 
+    ' Fails the test when a dialog went unanswered or its answer threw
     Public Sub Dispose() Implements IDisposable.Dispose
         ticker.Dispose()
+        If Unexpected.Count > 0 Then Throw New Exception("Dialogs: " & String.Join(" | ", Unexpected))
     End Sub
 
     ' Clicks the button of that name, or of that text as shown (without its access key)
