@@ -324,18 +324,21 @@ Public Class DesignAreaTests
     <Fact>
     Public Sub RemoveASubInterfaceLink()
         OpenFrameRelayLab()
+        Dim far As String = ""
         Using New Dialogs(Sub(f)
                               Dim r As frmremcon = f
                               Click(r, "lstRemInt_Click", r.lstRemInt, "Serial0")
                               r.cmdclose.PerformClick()
                           End Sub, Sub(f)
                                        Dim p As frmSubintProp = f
+                                       far = String.Join(" ", p.lstcondevname.Items.Cast(Of Object)())
                                        p.lstintname.SelectedItem = "Serial0.1"
                                        p.cmdremove.PerformClick()
                                        p.cmdclose.PerformClick()
                                    End Sub, Dialogs.Press("OK"))
             Menu(105, 105, frm.mnuremcon)
         End Using
+        Assert.Equal("R2 R3", far)
         Assert.Equal({"2:R3:Serial0:1", "1:R1:Serial0:1"}, Rows("select sun_int_num,todevice,tointerface,lineno from sub_int_det").Select(Function(r) String.Join(":", r)))
         Assert.Equal({"R1:True", "R2:False", "R3:True"}, Rows("select hostname,connected from ip where interfacetype='Serial0' order by hostname").Select(Function(r) String.Join(":", r)))
         Assert.Equal(1, ln)
