@@ -247,6 +247,9 @@ Public Class DesignAreaTests
             Assert.Equal({"frmIPassign: IP Address assign", "MessageBoxForm: Invalid IP address", "MessageBoxForm: Invalid IPaddress"}, d.Seen)
         End Using
         Assert.Equal("10.0.0.1", listed)
+        ' A closed dialog that showed messages is finalized without taking the program down
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         For Each sw As String In {"245 192.168.1.2", "445 192.168.1.3"}
             Using New Dialogs(Sub(f)
                                   Dim a As frmIPassign = f
@@ -385,12 +388,13 @@ Public Class DesignAreaTests
     Public Sub MoveADevice()
         Place("2501", 40, 40, "2501", 240, 40)
         Connect("Serial", 40, 40, "Serial0", 240, 40, "Serial0")
-        Mouse("picnetwork_MouseDown", MouseButtons.Left, 240, 40)
+        ' R1 taken by its middle: the end of the line on R1 keeps its place on the icon
+        Mouse("picnetwork_MouseDown", MouseButtons.Left, 55, 55)
         Mouse("picnetwork_MouseMove", MouseButtons.Left, 300, 200)
         Mouse("picnetwork_MouseUp", MouseButtons.Left, 300, 200)
-        Assert.Equal("50,50,310,210,True", Line(0))
-        Assert.Equal({"300", "200"}, Rows("select xpos,ypos from devicenames where hostname='R2'")(0))
-        Dim label() As String = Rows("select label_x,label_y from ip where hostname='R2' and interfacetype='Serial0'")(0)
+        Assert.Equal("310,210,250,50,True", Line(0))
+        Assert.Equal({"300", "200"}, Rows("select xpos,ypos from devicenames where hostname='R1'")(0))
+        Dim label() As String = Rows("select label_x,label_y from ip where hostname='R1' and interfacetype='Serial0'")(0)
         Assert.InRange(CInt(label(0)), 250, 350)
         Assert.InRange(CInt(label(1)), 150, 250)
     End Sub

@@ -43,6 +43,7 @@ Public Class frmremcon
             frm.lbltext.Text = "Please select the Subinterface to remove"
             from_rem_con = True
             frm.ShowDialog()
+            frm.Dispose()
 
         End If
 

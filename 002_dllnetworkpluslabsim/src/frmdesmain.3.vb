@@ -172,6 +172,7 @@ Partial Public Class frmdesmain
         End If
         Dim ipdlg1 As New frmIPassign
         ipdlg1.ShowDialog()
+        ipdlg1.Dispose()
     End Sub
 
     Private Sub mnudevprop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnudevprop.Click
@@ -193,6 +194,7 @@ Partial Public Class frmdesmain
     Private Sub mnuremcon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuremcon.Click
         Dim remcon As New frmremcon
         remcon.ShowDialog()
+        remcon.Dispose()
         ' booldoinvoke is cleared before the repaint. An empty selinterface means no connection
         ' was chosen, so nothing is removed here. The labels are read again either way, as a
         ' sub-interface link may have been removed from the dialog itself.

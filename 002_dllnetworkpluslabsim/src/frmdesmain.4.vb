@@ -9,21 +9,26 @@ Partial Public Class frmdesmain
         If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" And ipassign_dev <> "2970G-24T" And ipassign_dev <> "AccessPoint" And ipassign_dev <> "PC" And ipassign_dev <> "Wireless PC" And ipassign_dev <> "Server" Then
             Dim frm = New frmdevicestats
             frm.ShowDialog()
+            frm.Dispose()
         ElseIf ipassign_dev = "AccessPoint" Then
             blndevprop = True
             Dim frm = New frmaccesspoint
             frm.ShowDialog()
+            frm.Dispose()
         ElseIf ipassign_dev = "Server" Then
             blndevprop = True
             Dim frm = New DhcpServerForm
             frm.ShowDialog()
+            frm.Dispose()
         ElseIf ipassign_dev = "Wireless PC" Or ipassign_dev = "PC" Then
             blndevprop = True
             Dim frm = New frmipv4properties
             frm.ShowDialog()
+            frm.Dispose()
         Else
             Dim frm = New frmSwdevicestats
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 

@@ -238,8 +238,9 @@ Partial Public Class frmdesmain
         Dim i As Integer
         For i = 0 To DeviceCount - 1
 
-            ' The hit box here is 50 x 50 px. The first device hit is moved so its top-left corner
-            ' lands on the click point. A model not listed keeps the icon chosen last.
+            ' The hit box here is 50 x 50 px. The first device hit stays where it is until it is
+            ' dragged: MouseMove finds its link ends around its stored corner. A model not listed
+            ' keeps the icon chosen last.
             If xcord >= useddev(0, i) And xcord <= useddev(0, i) + 50 _
           And ycord >= useddev(1, i) And ycord <= useddev(1, i) + 50 Then
                 seldev = useddev(2, i)
@@ -259,8 +260,6 @@ Partial Public Class frmdesmain
                     strico = gstrPath & "\" & "access-point.ico"
                 End If
 
-                useddev(0, i) = xcord
-                useddev(1, i) = ycord
                 useddev(2, i) = seldev
                 useddev(3, i) = devicenet
                 useddev(4, i) = strico
@@ -460,6 +459,7 @@ Partial Public Class frmdesmain
                 picnetwork.Refresh()
 
                 conaddinterface.ShowDialog()
+                conaddinterface.Dispose()
 
                 Exit For
             Else

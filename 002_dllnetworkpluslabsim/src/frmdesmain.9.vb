@@ -196,6 +196,7 @@ Partial Public Class frmdesmain
 
 
                 interfaceoptions.ShowDialog()
+                interfaceoptions.Dispose()
 
                 ' concancel is set by the interface dialog and must be reset here, or the next
                 ' cable drop would be treated as cancelled too.
@@ -299,16 +300,22 @@ spaddturn1:
                 ' The MAC is stored before the IPv4 dialog opens, so it already exists for the new
                 ' PC.
                 Call genandsavemacadd()
+                ' Each dialog is disposed once closed: under Mono, one left to the finalizer takes
+                ' the program down when it owns a message box it showed.
                 ipv4propfrm.ShowDialog()
+                ipv4propfrm.Dispose()
 
             ElseIf seldev = "Server" Then
 
                 dhcpserversettings.ShowDialog()
+                dhcpserversettings.Dispose()
             ElseIf seldev = "AccessPoint" Then
                 friendlydevoptions.ShowDialog()
+                friendlydevoptions.Dispose()
             Else
 
                 ipassignfrm.ShowDialog()
+                ipassignfrm.Dispose()
 
             End If
 
@@ -531,6 +538,7 @@ Or seldev = "3640" Then
                 drag_device_cat = dragdevice
 
                 frmslotsel.ShowDialog()
+                frmslotsel.Dispose()
 
 
             End If

@@ -37,6 +37,7 @@ Public Class frmdevicestats
         If atfound = True Then
             frm.lbltext.Text = "Sub Interface Configuration Details"
             frm.ShowDialog()
+            frm.Dispose()
         End If
 
     End Sub
