@@ -417,14 +417,17 @@ Public Class DesignAreaTests
             Assert.Equal("MessageBoxForm: Do you want to save the network", d.Seen.Single())
         End Using
         Assert.False(frm.IsDisposed)
-        frm.Bounds = New Rectangle(30, 40, 900, 600)
-        frm.cmdcancel.PerformClick()
-        Assert.True(frm.IsDisposed)
-        Assert.Empty(Rows("select * from devicenames"))
-        Using again As New frmdesmain
-            again.Show()
-            Assert.Equal(New Rectangle(30, 40, 900, 600), again.Bounds)
-        End Using
-        DeleteSetting("Networkpluslabsim")
+        Try
+            frm.Bounds = New Rectangle(30, 40, 900, 600)
+            frm.cmdcancel.PerformClick()
+            Assert.True(frm.IsDisposed)
+            Assert.Empty(Rows("select * from devicenames"))
+            Using again As New frmdesmain
+                again.Show()
+                Assert.Equal(New Rectangle(30, 40, 900, 600), again.Bounds)
+            End Using
+        Finally
+            DeleteSetting("Networkpluslabsim")
+        End Try
     End Sub
 End Class
