@@ -213,6 +213,23 @@ Public Class DesignAreaTests
     End Sub
 
     <Fact>
+    Public Sub OnlyFreeInterfacesOfTheCableAreOffered()
+        Place("2950", 40, 40, "PC", 240, 40)
+        Connect("Ethernet", 240, 40, "Ethernet0", 40, 40, "FastEthernet0/1")
+        Dim offered As New List(Of String)
+        Using d As New Dialogs(Sub(f)
+                                   offered.AddRange(CType(f, frminterfaces).lstFreeInterfaces.Items.Cast(Of String)())
+                                   Dialogs.Press("cmdclose")(f)
+                               End Sub, Dialogs.Press("OK"))
+            Drop("Fast Ethernet", 50, 50)
+            Drop("Serial", 50, 50)
+            Assert.Equal("MessageBoxForm: There are no free interfaces for this device", d.Seen(1))
+        End Using
+        Assert.Equal(Enumerable.Range(2, 11).Select(Function(n) "FastEthernet0/" & n), offered)
+        Assert.Equal(1, ln)
+    End Sub
+
+    <Fact>
     Public Sub AbandonAConnection()
         Place("2501", 40, 40)
         Using New Dialogs(Dialogs.Press("cmdclose"), Pick("Serial0"), Dialogs.Press("Cancel"))
