@@ -141,6 +141,8 @@ Partial Public Class frmdesmain
             Exit Sub
         End If
 
+        ' Mono centres a CenterScreen form after Load, over the restored place, unless it is Manual.
+        StartPosition = FormStartPosition.Manual
         Left = lft
         Top = tp
         Width = wdth
@@ -170,6 +172,7 @@ Partial Public Class frmdesmain
         End If
         Dim ipdlg1 As New frmIPassign
         ipdlg1.ShowDialog()
+        ipdlg1.Dispose()
     End Sub
 
     Private Sub mnudevprop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnudevprop.Click
@@ -191,16 +194,18 @@ Partial Public Class frmdesmain
     Private Sub mnuremcon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuremcon.Click
         Dim remcon As New frmremcon
         remcon.ShowDialog()
+        remcon.Dispose()
         ' booldoinvoke is cleared before the repaint. An empty selinterface means no connection
-        ' was chosen, so nothing is removed.
+        ' was chosen, so nothing is removed here. The labels are read again either way, as a
+        ' sub-interface link may have been removed from the dialog itself.
         booldoinvoke = False
         picnetwork.Invalidate()
         picnetwork.Refresh()
         If selinterface <> "" Then
             remove_interfaceconnection()
-            pic_refresh = True
-            paintpic("")
         End If
+        pic_refresh = True
+        paintpic("")
     End Sub
 
     Private Sub mnuremdev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuremdev.Click

@@ -196,6 +196,7 @@ Partial Public Class frmdesmain
 
 
                 interfaceoptions.ShowDialog()
+                interfaceoptions.Dispose()
 
                 ' concancel is set by the interface dialog and must be reset here, or the next
                 ' cable drop would be treated as cancelled too.
@@ -299,16 +300,22 @@ spaddturn1:
                 ' The MAC is stored before the IPv4 dialog opens, so it already exists for the new
                 ' PC.
                 Call genandsavemacadd()
+                ' Each dialog is disposed once closed: under Mono, one left to the finalizer takes
+                ' the program down when it owns a message box it showed.
                 ipv4propfrm.ShowDialog()
+                ipv4propfrm.Dispose()
 
             ElseIf seldev = "Server" Then
 
                 dhcpserversettings.ShowDialog()
+                dhcpserversettings.Dispose()
             ElseIf seldev = "AccessPoint" Then
                 friendlydevoptions.ShowDialog()
+                friendlydevoptions.Dispose()
             Else
 
                 ipassignfrm.ShowDialog()
+                ipassignfrm.Dispose()
 
             End If
 
@@ -340,7 +347,7 @@ spaddturn1:
 
         ElseIf seldev = "2501" Or seldev = "2503" Or seldev = "2610" Or seldev = "2620" Or seldev = "805" Or seldev = "806" Or seldev = "1710" Or seldev = "1720" Or seldev = "2621" Or seldev = "3620" Or seldev = "3640" Then
             CursorRow = CursorRow - 1
-        ElseIf seldev = "2950" Or seldev = "1912" Or seldev = "2960-24TT-L" Or seldev = "2960-8TC-L" Then
+        ElseIf seldev = "2950" Or seldev = "1912" Or seldev = "2960-24TT-L" Or seldev = "2960-8TC-L" Or seldev = "2970G-24T" Then
             CursorColumn = CursorColumn - 1
         ElseIf seldev = "PC" Then
             DevicePort = DevicePort - 1
@@ -469,8 +476,8 @@ Or seldev = "3640" Then
 
         'assigning nme to the device
         Dim finds As Integer
-        ' Only the first two space-separated parts are kept and joined: "my router" becomes
-        ' "myrouter".
+        ' Every space-separated part is kept and joined: "my core router" becomes
+        ' "mycorerouter".
         finds = InStr(devicenet, " ")
         If finds > 0 Then
             Dim spacearray() As String
@@ -478,7 +485,7 @@ Or seldev = "3640" Then
             spacearray(0) = Trim(spacearray(0))
             spacearray(1) = Trim(spacearray(1))
 
-            devicenet = spacearray(0) & spacearray(1)
+            devicenet = Join(spacearray, "")
         End If
     End Sub
 
@@ -531,6 +538,7 @@ Or seldev = "3640" Then
                 drag_device_cat = dragdevice
 
                 frmslotsel.ShowDialog()
+                frmslotsel.Dispose()
 
 
             End If
