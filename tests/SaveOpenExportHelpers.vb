@@ -43,6 +43,7 @@ Partial Public Class SaveOpenExportTests
 
     ' Fails when a dialog came that no answer was given for, or an answer was left unused.
     Private Shared Sub Answered()
+        ticker.Dispose()
         Assert.Empty(unexpected)
         Assert.Empty(answers)
     End Sub
