@@ -5,7 +5,6 @@ Public Class DesignAreaTests
     Implements IDisposable
 
     Private ReadOnly frm As New frmdesmain
-    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     Public Sub New()
         Database()
@@ -15,14 +14,6 @@ Public Class DesignAreaTests
     Public Sub Dispose() Implements IDisposable.Dispose
         frm.Dispose()
     End Sub
-
-    Private Function Run(ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return GetType(frmdesmain).GetMethod(name, Hidden).Invoke(frm, args)
-    End Function
-
-    Private Function Field(ByVal name As String) As Object
-        Return GetType(frmdesmain).GetField(name, Hidden).GetValue(frm)
-    End Function
 
     Private Shared Sub Click(ByVal dialog As Form, ByVal handler As String, ByVal list As ListBox, ByVal item As String)
         list.SelectedItem = item
@@ -39,15 +30,15 @@ Public Class DesignAreaTests
             Case "Server" : icon = "app-server.ico"
             Case "AccessPoint" : icon = "access-point.ico"
         End Select
-        GetType(frmdesmain).GetField("seldev", Hidden).SetValue(frm, item)
-        GetType(frmdesmain).GetField("strico", Hidden).SetValue(frm, gstrpath & "\" & icon)
+        SetField(frm, "seldev", item)
+        SetField(frm, "strico", gstrpath & "\" & icon)
         seldevcat = item
         Cursor.Position = frm.picnetwork.PointToScreen(New Point(x, y))
-        Run("picnetwork_DragDrop", frm.picnetwork, New DragEventArgs(Nothing, 0, Cursor.Position.X, Cursor.Position.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+        Run(frm, "picnetwork_DragDrop", frm.picnetwork, New DragEventArgs(Nothing, 0, Cursor.Position.X, Cursor.Position.Y, DragDropEffects.Copy, DragDropEffects.Copy))
     End Sub
 
     Private Sub Mouse(ByVal handler As String, ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
-        Run(handler, frm.picnetwork, New MouseEventArgs(button, 1, x, y, 0))
+        Run(frm, handler, frm.picnetwork, New MouseEventArgs(button, 1, x, y, 0))
     End Sub
 
     ' Right-click on a device, then an item of its menu
@@ -89,7 +80,7 @@ Public Class DesignAreaTests
     End Function
 
     Private Function Labels() As String()
-        Return CType(Field("strint_text"), String()).Where(Function(t) t <> "").Select(Function(t) t.Split("#"c)(0)).ToArray()
+        Return CType(Field(frm, "strint_text"), String()).Where(Function(t) t <> "").Select(Function(t) t.Split("#"c)(0)).ToArray()
     End Function
 
     ' R1, R2, R3 (2501): line 1 R1 Serial0-R2 Serial0, line 2 R2 Serial1-R3 Serial0, line 3 R1-R3 Ethernet0
@@ -120,16 +111,16 @@ Public Class DesignAreaTests
         lab.AddRange({"130", "430", "115", "115", "Color [LightGreen]", "130", "280", "115", "315", "Color [LightGreen]"})
         Dim dgm As String = Path.Combine(Folder, "user_conf", "fr.dgm")
         File.WriteAllLines(dgm, lab)
-        Run("pgmexit")
+        Run(frm, "pgmexit")
         frm.opennetmap(dgm)
-        Run("subint_infofromfile", dgm)
-        Run("paintpic", dgm)
+        Run(frm, "subint_infofromfile", dgm)
+        Run(frm, "paintpic", dgm)
     End Sub
 
     <Fact>
     Public Sub PlaceEachDevice()
         Dim dragged As New DragEventArgs(New DataObject(New Bitmap(1, 1)), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
-        Run("picnetwork_DragEnter", frm.picnetwork, dragged)
+        Run(frm, "picnetwork_DragEnter", frm.picnetwork, dragged)
         Assert.Equal(DragDropEffects.Copy, dragged.Effect)
 
         Dim items() As String = {"2501", "3620", "2950", "2970G-24T", "PC", "Server", "AccessPoint", "Wireless PC"}
@@ -157,7 +148,7 @@ Public Class DesignAreaTests
         Assert.Equal({"AP1:5", "PC1:2", "R1:4", "R2:2", "SR1:1", "SW1:13", "SW2:27", "WP1:1"},
                      Rows("select hostname,count(*) from ip group by hostname order by hostname").Select(Function(r) String.Join(":", r)))
         ' What Paint draws: each icon with its name at its place
-        Dim useddev(,) As String = Field("useddev")
+        Dim useddev(,) As String = Field(frm, "useddev")
         Assert.Equal({"460", "100", "Wireless PC", "WP1", gstrpath & "\Pc04.ico"}, Enumerable.Range(0, 5).Select(Function(k) useddev(k, 7)))
     End Sub
 
@@ -240,7 +231,7 @@ Public Class DesignAreaTests
             Mouse("picnetwork_MouseDown", MouseButtons.Left, 300, 200)
         End Using
         Assert.Equal(0, ln)
-        Assert.False(Field("conmove"))
+        Assert.False(Field(frm, "conmove"))
         Assert.Empty(frm.picnetwork.Controls.OfType(Of ShapeContainer)())
         Assert.Empty(Rows("select * from ip where connected=true or lineno<>0"))
     End Sub
@@ -318,7 +309,7 @@ Public Class DesignAreaTests
                                                 f.Close()
                                             End Sub)
             Mouse("picnetwork_MouseDown", MouseButtons.Left, 100, 100)
-            Run("picnetwork_DoubleClick", frm.picnetwork, EventArgs.Empty)
+            Run(frm, "picnetwork_DoubleClick", frm.picnetwork, EventArgs.Empty)
             Menu(105, 255, frm.mnudevprop)
         End Using
         Assert.Equal({"R1(2501) Interface Configuration Details ", "Ethernet0 10.0.0.1 255.0.0.0", "Serial0.1 Serial0.2", "R2 R3", "Serial0.1 Serial0.1", "SW1(2950) Properties 12 Not Connected"}, shown)
@@ -397,7 +388,7 @@ Public Class DesignAreaTests
         Assert.Equal({"R1:Ethernet0:1", "R3:Ethernet0:1"}, Rows("select hostname,interfacetype,lineno from ip where lineno<>0 order by hostname").Select(Function(r) String.Join(":", r)))
         Assert.Equal(1, ln)
         Assert.Equal(third, Line(0))
-        Assert.Equal(2, Field("DeviceCount"))
+        Assert.Equal(2, Field(frm, "DeviceCount"))
         Assert.Equal({"E0", "E0"}, Labels())
     End Sub
 

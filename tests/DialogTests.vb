@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Access point, wireless and DHCP server dialogs (issue 3)
 Public Class DialogTests
     Implements IDisposable
@@ -14,21 +12,6 @@ Public Class DialogTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         designer.Dispose()
-    End Sub
-
-    ' A device placed through the drop's own routines (without its hostname prompt and dialog)
-    Private Sub Place(ByVal model As String, ByVal host As String)
-        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        GetType(frmdesmain).GetField("seldev", flags).SetValue(designer, model)
-        GetType(frmdesmain).GetField("dragdevice", flags).SetValue(designer, model)
-        devicenet = host
-        GetType(frmdesmain).GetMethod("insert_devicenamestable", flags).Invoke(designer, Nothing)
-        If model = "2950" Then
-            designer.portsadd_ip(host)
-        Else
-            GetType(frmdesmain).GetMethod("insert_selected_interfaceto_table", flags).Invoke(designer, Nothing)
-            GetType(frmdesmain).GetMethod("genandsavemacadd", flags).Invoke(designer, Nothing)
-        End If
     End Sub
 
     ' Both ends stored as connected, as frminterfaces stores a link
@@ -98,7 +81,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub ConfigureDhcpServerStoresAndShowsItAgain()
-        Place("Server", "SR1")
+        Place(designer, "Server", "SR1")
         ConfigureServer("SR1")
         Assert.Equal({"10.0.0.1", "255.255.255.0", "UA", "10.0.0.10", "10.0.0.11"}, Rows("select * from dhcpserver_tbl where hostname=?", "SR1")(0).Take(5))
         Assert.Equal("10.0.0.1", Rows("select ipadd from ip where hostname=? and interfacetype='Ethernet0'", "SR1")(0)(0))
@@ -111,7 +94,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub AddDhcpUserLogin()
-        Place("Server", "SR1")
+        Place(designer, "Server", "SR1")
         Using dlg As New DhcpServerForm
             dlg.Show()
             dlg.txtusername.Text = "student"
@@ -123,7 +106,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub ConfigureAccessPointStoresAndShowsItAgain()
-        Place("AccessPoint", "AP1")
+        Place(designer, "AccessPoint", "AP1")
         ConfigureAccessPoint("AP1", "5")
         Using dlg As New frmaccesspoint
             dlg.Show()
@@ -156,7 +139,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub WirelessSettingsComeBack()
-        Place("Wireless PC", "WP1")
+        Place(designer, "Wireless PC", "WP1")
         JoinWireless("WP1", "lab")
         Assert.Equal({"lab", "secret"}, Rows("select ssid,wirelesskey from pcwirelessconf where hostname='WP1'")(0))
         Using dlg As New frmwireless
@@ -167,11 +150,11 @@ Public Class DialogTests
 
     <Fact>
     Public Sub PcBehindServerObtainsAddressFromItsScopeUntilUsedUp()
-        Place("Server", "SR1")
-        Place("2950", "SW1")
-        Place("PC", "PC1")
-        Place("PC", "PC2")
-        Place("PC", "PC3")
+        Place(designer, "Server", "SR1")
+        Place(designer, "2950", "SW1")
+        Place(designer, "PC", "PC1")
+        Place(designer, "PC", "PC2")
+        Place(designer, "PC", "PC3")
         ConfigureServer("SR1")
         Connect("SR1", "Ethernet0", "SW1", "FastEthernet0/1")
         Connect("PC1", "Ethernet0", "SW1", "FastEthernet0/2")
@@ -185,9 +168,9 @@ Public Class DialogTests
 
     <Fact>
     Public Sub WirelessPcJoinedToAccessPointObtainsAddressFromItsPool()
-        Place("AccessPoint", "AP1")
-        Place("Wireless PC", "WP1")
-        Place("Wireless PC", "WP2")
+        Place(designer, "AccessPoint", "AP1")
+        Place(designer, "Wireless PC", "WP1")
+        Place(designer, "Wireless PC", "WP2")
         ConfigureAccessPoint("AP1", "1")
         Connect("WP1", "Wireless0", "AP1", "Wireless0")
         Connect("WP2", "Wireless0", "AP1", "Wireless1")
@@ -200,9 +183,9 @@ Public Class DialogTests
 
     <Fact>
     Public Sub WirelessPcWithOtherSsidOrDeniedMacGetsNoAddress()
-        Place("AccessPoint", "AP1")
-        Place("Wireless PC", "WP1")
-        Place("Wireless PC", "WP2")
+        Place(designer, "AccessPoint", "AP1")
+        Place(designer, "Wireless PC", "WP1")
+        Place(designer, "Wireless PC", "WP2")
         ConfigureAccessPoint("AP1", "5")
         Connect("WP1", "Wireless0", "AP1", "Wireless0")
         Connect("WP2", "Wireless0", "AP1", "Wireless1")

@@ -41,9 +41,10 @@ Public Class Dialogs
         Next
     End Sub
 
-    ' Fails the test when a dialog went unanswered or its answer threw
+    ' Fails the test when a dialog went unanswered, its answer threw, or an answer was left unused
     Public Sub Dispose() Implements IDisposable.Dispose
         ticker.Dispose()
+        If steps.Count > 0 Then Unexpected.Add(steps.Count & " answers unused")
         If Unexpected.Count > 0 Then Throw New Exception("Dialogs: " & String.Join(" | ", Unexpected))
     End Sub
 
@@ -57,6 +58,14 @@ Public Class Dialogs
         Return Sub(f As Form)
                    Find(Of TextBox)(f).First().Text = text
                    Press("OK")(f)
+               End Sub
+    End Function
+
+    ' Types a file name into a file dialog, then presses its Save or Open button
+    Public Shared Function FileName(ByVal name As String) As Action(Of Form)
+        Return Sub(f As Form)
+                   Find(Of ComboBox)(f).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = name
+                   CType(f.AcceptButton, Button).PerformClick()
                End Sub
     End Function
 

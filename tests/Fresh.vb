@@ -30,6 +30,36 @@ Public Module Fresh
         Return result
     End Function
 
+    ' Private members of the designer, reached as its own handlers reach them
+    Public Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    Public Function Run(ByVal frm As frmdesmain, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return GetType(frmdesmain).GetMethod(name, Hidden).Invoke(frm, args)
+    End Function
+
+    Public Function Field(ByVal frm As frmdesmain, ByVal name As String) As Object
+        Return GetType(frmdesmain).GetField(name, Hidden).GetValue(frm)
+    End Function
+
+    Public Sub SetField(ByVal frm As frmdesmain, ByVal name As String, ByVal value As Object)
+        GetType(frmdesmain).GetField(name, Hidden).SetValue(frm, value)
+    End Sub
+
+    ' A device placed through the drop's own routines, without its hostname prompt and dialog
+    Public Sub Place(ByVal frm As frmdesmain, ByVal model As String, ByVal host As String)
+        SetField(frm, "seldev", model)
+        SetField(frm, "dragdevice", model)
+        devicenet = host
+        drag_device_cat = ""
+        Run(frm, "insert_devicenamestable")
+        If model = "2950" Then
+            frm.portsadd_ip(host)
+        Else
+            Run(frm, "insert_selected_interfaceto_table")
+            If model.EndsWith("PC") Then Run(frm, "genandsavemacadd")
+        End If
+    End Sub
+
     Public Sub Execute(ByVal sql As String, ByVal ParamArray values() As Object)
         Dim cmd As New OleDbCommand(sql, con)
         For Each v As Object In values

@@ -1,64 +1,6 @@
-' Helpers of the save/open/export tests: answering modal dialogs, reaching private members, and a
-' small design built through the designer's own placing routines.
+' Helper of the save/open/export tests: a small design built through the designer's own placing
+' routines.
 Partial Public Class SaveOpenExportTests
-
-    Private Shared ReadOnly answers As New Queue(Of String)
-    Private Shared ReadOnly unexpected As New List(Of String)
-    Private Shared WithEvents ticker As Timer
-
-    ' The modal dialogs the next job opens are answered in turn: a file dialog gets the answer typed
-    ' in its file name box and its Save/Open button pressed; a message box gets the button with the
-    ' answer ("OK", "Yes", "No") as text pressed. A dialog with no fitting answer is closed and
-    ' reported by Answered.
-    Private Shared Sub Answer(ByVal ParamArray texts() As String)
-        If ticker IsNot Nothing Then ticker.Dispose()
-        ticker = New Timer With {.Interval = 50, .Enabled = True}
-        answers.Clear()
-        unexpected.Clear()
-        For Each t In texts
-            answers.Enqueue(t)
-        Next
-    End Sub
-
-    Private Shared Sub ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles ticker.Tick
-        For Each f As Form In Application.OpenForms
-            If Not f.Modal Then Continue For
-            Dim a As String = If(answers.Count > 0, answers.Dequeue(), "")
-            Dim box = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
-            Dim button As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = a)
-            If box IsNot Nothing And Not {"", "OK", "Yes", "No"}.Contains(a) Then
-                box.Text = a
-                button = CType(f.AcceptButton, Button)
-            End If
-            If button Is Nothing Then
-                unexpected.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                f.Close()
-                Exit For
-            End If
-            ' Pressed after this tick returns, so a dialog the press opens is answered by the next.
-            f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
-            Exit For
-        Next
-    End Sub
-
-    ' Fails when a dialog came that no answer was given for, or an answer was left unused.
-    Private Shared Sub Answered()
-        ticker.Dispose()
-        Assert.Empty(unexpected)
-        Assert.Empty(answers)
-    End Sub
-
-    Private Shared Function Field(ByVal frm As frmdesmain, ByVal name As String) As Object
-        Return GetType(frmdesmain).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
-    End Function
-
-    Private Shared Sub SetField(ByVal frm As frmdesmain, ByVal name As String, ByVal value As Object)
-        GetType(frmdesmain).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, value)
-    End Sub
-
-    Private Shared Function Run(ByVal frm As frmdesmain, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return GetType(frmdesmain).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, args)
-    End Function
 
     ' R1 and R-2 (2501) and SW1 (2950) placed by the placing routines; R1 Serial0 - R-2 Serial0
     ' (serial, red line) and R1 Ethernet0 - SW1 FastEthernet0/1 (Ethernet, black line) joined as
@@ -83,12 +25,7 @@ Partial Public Class SaveOpenExportTests
     End Sub
 
     Private Shared Sub Place(ByVal frm As frmdesmain, ByVal model As String, ByVal host As String, ByVal x As Integer, ByVal y As Integer)
-        SetField(frm, "seldev", model)
-        SetField(frm, "dragdevice", model)
-        devicenet = host
-        drag_device_cat = ""
-        Run(frm, "insert_devicenamestable")
-        If model = "2950" Then frm.portsadd_ip(host) Else Run(frm, "insert_selected_interfaceto_table")
+        Fresh.Place(frm, model, host)
         Execute("update devicenames set xpos = ?, ypos = ? where hostname = ?", x, y, host)
         SetField(frm, "picedit", True)
     End Sub

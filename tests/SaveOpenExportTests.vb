@@ -20,7 +20,6 @@ Partial Public Class SaveOpenExportTests
             Assert.Equal("Lab one", frm.txtnetlabel.Text)
             Assert.Equal("Two routers and a switch", frm.txtnetdes.Text)
         End Using
-        Answered()
     End Sub
 
     ' Two exports in one run (configdata is dropped and made again each time); the second file is
@@ -33,9 +32,9 @@ Partial Public Class SaveOpenExportTests
             Design(frm)
             Dim picture As String = Path.ChangeExtension(Exp, "jpeg")
             File.Delete(Exp)
-            Answer("lab") : frm.cmdexpconf.PerformClick()
+            Using New Dialogs(Dialogs.FileName("lab")) : frm.cmdexpconf.PerformClick() : End Using
             File.Delete(Exp) : File.Delete(picture)
-            Answer("lab") : frm.mnuexportconfig.PerformClick()
+            Using New Dialogs(Dialogs.FileName("lab")) : frm.mnuexportconfig.PerformClick() : End Using
             Dim lines = File.ReadAllLines(Exp)
             Dim text = String.Join(vbLf, lines)
             Dim tags = {"<routing information>", "<ospf information>", "<eigrp information>", "<description>", "<bgp information>", "<switchmacaddress>", "<dev_coordinates>", "<dev_conntype>",
@@ -67,7 +66,6 @@ Partial Public Class SaveOpenExportTests
                 Assert.Equal(frm.picnetwork.Size, image.Size)
             End Using
         End Using
-        Answered()
     End Sub
 
     ' The .dgm keeps "description#title" on one line, so a title left empty writes the description
@@ -87,10 +85,9 @@ Partial Public Class SaveOpenExportTests
             SaveNewOpen(frm)
             Assert.Equal("Lab one", frm.txtnetlabel.Text)
             File.Delete(Exp)
-            Answer("No", "lab") : frm.cmdexpconf.PerformClick()
+            Using New Dialogs(Dialogs.Press("No"), Dialogs.FileName("lab")) : frm.cmdexpconf.PerformClick() : End Using
             Assert.Equal(" #Lab one", File.ReadAllLines(Exp).SkipWhile(Function(l) l <> "<description>").ElementAt(1))
         End Using
-        Answered()
     End Sub
 
     ' Placeholders count as empty: export asks for the title (Yes stops it and empties the box for
@@ -105,20 +102,19 @@ Partial Public Class SaveOpenExportTests
             frm.txtnetlabel.Text = "Enter the Lab Title here"
             frm.txtnetdes.Text = "Please enter the description of the lab here"
             File.Delete(Exp)
-            Answer("Yes") : frm.cmdexpconf.PerformClick()
+            Using New Dialogs(Dialogs.Press("Yes")) : frm.cmdexpconf.PerformClick() : End Using
             Assert.False(File.Exists(Exp))
             Assert.Equal("", frm.txtnetlabel.Text)
-            Answer("No", "No", "lab") : frm.cmdexpconf.PerformClick()
+            Using New Dialogs(Dialogs.Press("No"), Dialogs.Press("No"), Dialogs.FileName("lab")) : frm.cmdexpconf.PerformClick() : End Using
             Assert.Equal(" ", File.ReadAllLines(Exp).SkipWhile(Function(l) l <> "<description>").ElementAt(1))
             For Each box In {frm.txtnetlabel, frm.txtnetdes}
                 Dim keys = "a#Z 1.".Select(Function(c) New KeyPressEventArgs(c)).ToArray()
                 For Each k In keys
-                    GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {k})
+                    GetType(Control).GetMethod("OnKeyPress", Hidden).Invoke(box, {k})
                 Next
                 Assert.Equal({False, True, False, False, False, False}, keys.Select(Function(k) k.Handled))
             Next
         End Using
-        Answered()
     End Sub
 
     <Fact>
@@ -126,19 +122,17 @@ Partial Public Class SaveOpenExportTests
         Database()
         Using frm As New frmdesmain
             frm.Show()
-            Answer("OK") : frm.cmdsaveconf.PerformClick()
-            Answered()
-            Answer("OK") : frm.mnuexportconfig.PerformClick()
+            Using New Dialogs(Dialogs.Press("OK")) : frm.cmdsaveconf.PerformClick() : End Using
+            Using New Dialogs(Dialogs.Press("OK")) : frm.mnuexportconfig.PerformClick() : End Using
         End Using
-        Answered()
     End Sub
 
     Private Sub SaveNewOpen(ByVal frm As frmdesmain)
         File.Delete(Dgm)
-        Answer("lab") : frm.cmdsaveconf.PerformClick()
-        Answer() : frm.mnunew.PerformClick()
+        Using New Dialogs(Dialogs.FileName("lab")) : frm.cmdsaveconf.PerformClick() : End Using
+        Using New Dialogs() : frm.mnunew.PerformClick() : End Using
         Assert.Empty(Rows("select * from devicenames"))
-        Answer("lab") : frm.cmdopenconffile.PerformClick()
+        Using New Dialogs(Dialogs.FileName("lab")) : frm.cmdopenconffile.PerformClick() : End Using
     End Sub
 
     ' Everything the design holds and a .dgm carries, as text: devices, interfaces, sub-interfaces,
