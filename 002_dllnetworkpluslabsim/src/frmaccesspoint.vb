@@ -56,6 +56,7 @@ Public Class frmaccesspoint
         wmacpdeny = IIf(optdeny.Checked, "d", "p")
         Dim frm As New frmmacaddfilterlist
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub butok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butok.Click

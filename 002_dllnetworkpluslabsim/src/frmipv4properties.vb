@@ -685,6 +685,7 @@ Public Class frmipv4properties
     Private Sub butwireless_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butwireless.Click
         Dim wp As New frmwireless
         wp.ShowDialog()
+        wp.Dispose()
     End Sub
     Private Sub butok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butok.Click
         ' With a manual IP and any empty IP octet, the handler stops here. Nothing is saved and
