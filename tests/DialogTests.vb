@@ -116,15 +116,12 @@ Public Class DialogTests
             Assert.Equal("", dlg.txtstaticip.Text)
             dlg.optdeny.Checked = True
             wmacpdeny = ""
-            Dim filter As New Timer With {.Interval = 100}
-            AddHandler filter.Tick, Sub()
-                                        filter.Stop()
-                                        Dim list As frmmacaddfilterlist = Application.OpenForms.OfType(Of frmmacaddfilterlist)().First()
-                                        list.Panel1.Controls.Find("txtmac1", True)(0).Text = "00A0.c914.a1b2"
-                                        list.butsave.PerformClick()
-                                    End Sub
-            filter.Start()
-            dlg.butmacfilter.PerformClick()
+            Using New Dialogs(Sub(f)
+                                  Dialogs.Find(Of TextBox)(f).First().Text = "00A0.c914.a1b2"
+                                  Dialogs.Press("butsave")(f)
+                              End Sub)
+                dlg.butmacfilter.PerformClick()
+            End Using
         End Using
         Assert.Equal("d", wmacpdeny)
         Assert.Equal({"AP1", "00A0.c914.a1b2", "False", "True"}, Rows("select devname,clientmacaddr,permit,deny from accpoint_macfilter")(0))
