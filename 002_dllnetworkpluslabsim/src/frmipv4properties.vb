@@ -1076,6 +1076,7 @@ Public Class frmipv4properties
                 Exit For
             End If
         Next
+        ' A pool that is used up gives no address.
         If cn > spart Then clientip = "UA"
         assignipadd = clientip
     End Function
