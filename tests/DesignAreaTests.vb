@@ -295,6 +295,7 @@ Public Class DesignAreaTests
                               Dim s As frmdevicestats = f
                               shown.Add(s.lblDeviceName.Text)
                               shown.Add(s.lstInterfaces.Items(0) & " " & s.lstIpAddress.Items(0) & " " & s.lstMaskAddress.Items(0))
+                              shown.Add(s.lstConnections.Items(1))
                               Click(s, "lstInterfaces_Click", s.lstInterfaces, "Serial0")
                               f.Close()
                           End Sub, Sub(f)
@@ -302,8 +303,11 @@ Public Class DesignAreaTests
                                        For Each list As ListBox In {p.lstintname, p.lstcondevname, p.lstintsubif}
                                            shown.Add(String.Join(" ", list.Items.Cast(Of Object)()))
                                        Next
-                                       f.Close()
-                                   End Sub, Sub(f)
+                                       ' Remove, shown here too, takes the link to R2 away
+                                       p.lstintname.SelectedItem = "Serial0.1"
+                                       p.cmdremove.PerformClick()
+                                       p.cmdclose.PerformClick()
+                                   End Sub, Dialogs.Press("OK"), Sub(f)
                                                 Dim s As frmSwdevicestats = f
                                                 shown.Add(s.lblDeviceName.Text & s.lstports.Items.Count & " " & s.lstConStat.Items(0))
                                                 f.Close()
@@ -312,7 +316,11 @@ Public Class DesignAreaTests
             Run(frm, "picnetwork_DoubleClick", frm.picnetwork, EventArgs.Empty)
             Menu(105, 255, frm.mnudevprop)
         End Using
-        Assert.Equal({"R1(2501) Interface Configuration Details ", "Ethernet0 10.0.0.1 255.0.0.0", "Serial0.1 Serial0.2", "R2 R3", "Serial0.1 Serial0.1", "SW1(2950) Properties 12 Not Connected"}, shown)
+        Assert.Equal({"R1(2501) Interface Configuration Details ", "Ethernet0 10.0.0.1 255.0.0.0", "Please Click on the interface to view Subinterface details,", "Serial0.1 Serial0.2", "R2 R3", "Serial0.1 Serial0.1", "SW1(2950) Properties 12 Not Connected"}, shown)
+        Assert.Equal({"R1:True", "R2:False", "R3:True"}, Rows("select hostname,connected from ip where interfacetype='Serial0' order by hostname").Select(Function(r) String.Join(":", r)))
+        Assert.Equal({"2:R3", "1:R1"}, Rows("select sun_int_num,todevice from sub_int_det").Select(Function(r) String.Join(":", r)))
+        Assert.Equal(1, ln)
+        Assert.Equal(2, Labels().Length)
     End Sub
 
     <Fact>
@@ -411,6 +419,11 @@ Public Class DesignAreaTests
     Public Sub NewDesignAndExit()
         Place("2501", 40, 40, "2501", 240, 40)
         Connect("Serial", 40, 40, "Serial0", 240, 40, "Serial0")
+        Using New Dialogs(Dialogs.Press("Cancel"))
+            frm.mnunew.PerformClick()
+        End Using
+        Assert.Equal(2, Rows("select * from devicenames").Count)
+        Assert.Equal(1, ln)
         Using New Dialogs(Dialogs.Press("No"))
             frm.mnunew.PerformClick()
         End Using

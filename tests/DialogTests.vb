@@ -174,7 +174,7 @@ Public Class DialogTests
         JoinWireless("WP1", "lab")
         JoinWireless("WP2", "lab")
         Assert.Equal("192.168.1.100", ObtainAddress("Wireless PC", "WP1", "Wireless0"))
-        Assert.Equal("192.168.1.2", Rows("select pref_dns from pcipv4prop where hostname='WP1'")(0)(0))
+        Assert.Equal({"192.168.1.1", "192.168.1.2"}, Rows("select defgateway,pref_dns from pcipv4prop where hostname='WP1'")(0))
         Assert.Equal("UA", ObtainAddress("Wireless PC", "WP2", "Wireless0"))
     End Sub
 

@@ -357,12 +357,14 @@ Partial Public Class frmdesmain
     End Sub
     Private Sub mnunew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnunew.Click
         Dim msgdlg As Integer
-        ' The prompt appears only for an edited lab that has not been saved. Only Yes saves, and
-        ' No and Cancel both go on to clear the lab.
+        ' The prompt appears only for an edited lab that has not been saved. Only Yes saves, No
+        ' goes on to clear the lab and Cancel leaves it as it is.
         If picedit And (Not mnusave_file) Then
             msgdlg = MsgBox("Do you want to save the network", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Save the Network?")
             If CBool(msgdlg = MsgBoxResult.Yes) Then
                 proctoquitwith_saving()
+            ElseIf CBool(msgdlg = MsgBoxResult.Cancel) Then
+                Exit Sub
             End If
         End If
         Me.picnetwork.Image = Nothing

@@ -10,6 +10,9 @@ Partial Public Class frmdesmain
             Dim frm = New frmdevicestats
             frm.ShowDialog()
             frm.Dispose()
+            ' A sub-interface link may have been removed from the dialog, so the labels are read again.
+            pic_refresh = True
+            paintpic("")
         ElseIf ipassign_dev = "AccessPoint" Then
             blndevprop = True
             Dim frm = New frmaccesspoint

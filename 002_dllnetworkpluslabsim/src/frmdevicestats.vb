@@ -14,6 +14,7 @@ Public Class frmdevicestats
         Dim intname As String
         ' With nothing selected this is empty, the query returns no rows and no dialog opens.
         intname = lstInterfaces.Text
+        rem_int_sel = intname
 
         ' OleDb binds ? placeholders by position, not name, so the AddWithValue calls must stay in
         ' hostname, interfacetype order.
@@ -86,9 +87,9 @@ Public Class frmdevicestats
             '              to which the interface is connected to
             '-----------------------------------------------------------------------------------
             If ipread.Item(4) = True Then
-                ' A connected interface with no peer device is connected through its
-                ' sub-interfaces.
-                If ipread.Item(5) = "" Then
+                ' A connected interface with no peer device (empty, or UA as an opened design
+                ' stores it) is connected through its sub-interfaces.
+                If ipread.Item(5) = "" Or ipread.Item(5) = "UA" Then
                     tempconnectedto = "Please Click on the interface to view Subinterface details"
 
                 Else

@@ -1013,7 +1013,7 @@ Public Class frmipv4properties
             If assignedip = "" Then
                 assignedip = "UA"
             End If
-            insertupdatepcipv4table(assignedip, interfaceport, assignedip, mask)
+            insertupdatepcipv4table(assignedip, interfaceport, rdfetchdhcpinfofromaccpointtbl(1), mask)
         End If
         rdfetchdhcpinfofromaccpointtbl.Close()
     End Sub
