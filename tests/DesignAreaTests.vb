@@ -117,6 +117,15 @@ Public Class DesignAreaTests
         Run(frm, "paintpic", dgm)
     End Sub
 
+    ' After Serial0.1 (R1 to R2, line 1) went from that lab: both ends' rows, R2's link, the line and its labels
+    Private Sub FirstLinkRemoved()
+        Assert.Equal({"2:R3:Serial0:1", "1:R1:Serial0:1"}, Rows("select sun_int_num,todevice,tointerface,lineno from sub_int_det").Select(Function(r) String.Join(":", r)))
+        Assert.Equal({"R1:True", "R2:False", "R3:True"}, Rows("select hostname,connected from ip where interfacetype='Serial0' order by hostname").Select(Function(r) String.Join(":", r)))
+        Assert.Equal(1, ln)
+        Assert.Equal({"130,115,280,315,True", "130,115,280,315,False"}, {Line(0), Line(1)})
+        Assert.Equal(2, Labels().Length)
+    End Sub
+
     <Fact>
     Public Sub PlaceEachDevice()
         Dim dragged As New DragEventArgs(New DataObject(New Bitmap(1, 1)), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
@@ -317,10 +326,7 @@ Public Class DesignAreaTests
             Menu(105, 255, frm.mnudevprop)
         End Using
         Assert.Equal({"R1(2501) Interface Configuration Details ", "Ethernet0 10.0.0.1 255.0.0.0", "Please Click on the interface to view Subinterface details,", "Serial0.1 Serial0.2", "R2 R3", "Serial0.1 Serial0.1", "SW1(2950) Properties 12 Not Connected"}, shown)
-        Assert.Equal({"R1:True", "R2:False", "R3:True"}, Rows("select hostname,connected from ip where interfacetype='Serial0' order by hostname").Select(Function(r) String.Join(":", r)))
-        Assert.Equal({"2:R3", "1:R1"}, Rows("select sun_int_num,todevice from sub_int_det").Select(Function(r) String.Join(":", r)))
-        Assert.Equal(1, ln)
-        Assert.Equal(2, Labels().Length)
+        FirstLinkRemoved()
     End Sub
 
     <Fact>
@@ -358,11 +364,7 @@ Public Class DesignAreaTests
             Menu(105, 105, frm.mnuremcon)
         End Using
         Assert.Equal("R2 R3", far)
-        Assert.Equal({"2:R3:Serial0:1", "1:R1:Serial0:1"}, Rows("select sun_int_num,todevice,tointerface,lineno from sub_int_det").Select(Function(r) String.Join(":", r)))
-        Assert.Equal({"R1:True", "R2:False", "R3:True"}, Rows("select hostname,connected from ip where interfacetype='Serial0' order by hostname").Select(Function(r) String.Join(":", r)))
-        Assert.Equal(1, ln)
-        Assert.Equal({"130,115,280,315,True", "130,115,280,315,False"}, {Line(0), Line(1)})
-        Assert.Equal(2, Labels().Length)
+        FirstLinkRemoved()
     End Sub
 
     <Fact>
