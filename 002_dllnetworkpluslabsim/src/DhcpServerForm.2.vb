@@ -63,9 +63,12 @@ Partial Public Class DhcpServerForm
         sql = "select * from dhcpserver_tbl where hostname=?"
         cmd = New OleDb.OleDbCommand(sql, con)
         cmd.Parameters.AddWithValue("@hostname", devicenet)
-        ' The reader is used only to test whether a row for this host already exists.
+        ' The reader is used only to test whether a row for this host already exists, and is closed
+        ' before the update or insert runs on the same connection.
         ldr = cmd.ExecuteReader
-        If ldr.HasRows Then
+        Dim blnhostrow As Boolean = ldr.HasRows
+        ldr.Close()
+        If blnhostrow Then
             ' OLE DB binds "?" placeholders by position, not by parameter name. The AddWithValue
             ' calls must stay in the same order as the columns and the where clause.
             sql = "update dhcpserver_tbl set servipadd=?,servsubnetmask=?,serverdefgateway=?,dhcpstartadd=?,dhcpendadd=?,dhcpsubnetmask=?,dhcpdefgateway=?,dhcpdns1add=?,dhcpdns2add=? where hostname=?"
@@ -101,8 +104,6 @@ Partial Public Class DhcpServerForm
             cmd.Parameters.AddWithValue("@macaddr", mac)
             cmd.ExecuteNonQuery()
         End If
-        ' The reader is closed only after the update or insert has run on the same connection.
-        ldr.Close()
         'Calling the procedures which will update Router Table and user which logins
         proctoupdate_routiptable(strserver, strsubnetmask, mac)
         ' This runs after the DHCP row and interface are written, so it sees the saved values.

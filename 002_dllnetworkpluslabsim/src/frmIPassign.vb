@@ -112,9 +112,10 @@ Public Class frmIPassign
 
     End Sub
 
-    Private Sub lstintname_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstintname.Click
+    Private Sub lstintname_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstintname.Click, lstintname.SelectedIndexChanged
 
-        ' Clicks on empty space below the items leave the selection unchanged.
+        ' Clicks on empty space below the items leave the selection unchanged. A selection moved
+        ' with the arrow keys updates the label too.
         If lstintname.Text <> "" And lstintname.SelectedIndex > -1 Then
             lblintname.Text = lstintname.Text
             ' Remembers the row so the lists can be updated after an assign.

@@ -24,6 +24,7 @@ Public Class frmSubintProp
             Else
                 frmtmp.lstRemInt.SetSelected(frmtmp.lstRemInt.SelectedIndex, False)
             End If
+            dr.Close()
             from_rem_con = False
         End If
         Me.Close()
@@ -86,6 +87,7 @@ Public Class frmSubintProp
                 dr.Read()
                 ipindex = dr(0)
             End If
+            dr.Close()
             cmd = New OleDbCommand("DELETE * FROM sub_int_det WHERE sun_int_num = ? and ref = " & ipindex, con)
             cmd.Parameters.AddWithValue("?", CInt(stsubintnum))
             cmd.ExecuteNonQuery()

@@ -15,22 +15,24 @@ Public Class frmSwdevicestats
         cmd.Parameters.AddWithValue("@hostname", devicenet)
 
         Dim dr As OleDbDataReader = cmd.ExecuteReader
-        dr.Read()
-        ' An empty address or mask column is shown as unassigned.
-        If dr(1) = "" Then
-            txtipadd.Text = "unassigned"
-        Else
-            txtipadd.Text = dr(1)
-        End If
+        ' An empty address or mask column is shown as unassigned. A device with none of the three
+        ' interfaces shows nothing.
+        If dr.Read() Then
+            If dr(1) = "" Then
+                txtipadd.Text = "unassigned"
+            Else
+                txtipadd.Text = dr(1)
+            End If
 
-        If dr(2) = "" Then
-            txtmaskadd.Text = "unassigned"
-        Else
-            txtmaskadd.Text = dr(2)
+            If dr(2) = "" Then
+                txtmaskadd.Text = "unassigned"
+            Else
+                txtmaskadd.Text = dr(2)
+            End If
         End If
         dr.Close()
 
-        cmd = New OleDbCommand("select * from ip where hostname = ? and interfacetype <> '" & "FastEthernet1" & "' and interfacetype <> '" & "Ethernet0" & "' ", con)
+        cmd = New OleDbCommand("select * from ip where hostname = ? and interfacetype <> '" & "FastEthernet1" & "' and interfacetype <> '" & "Ethernet0" & "' and interfacetype <> '" & "GigabitEthernet1" & "' ", con)
         cmd.Parameters.AddWithValue("@hostname", devicenet)
         ' Columns come by position from select *, so the ip table's column order matters: 0 port,
         ' 4 connected flag, 5 and 6 peer host and port.

@@ -260,11 +260,11 @@ Partial Public Class frmdesmain
         Dim strdevice, strint As String
         Dim cnt As Integer
 
-        strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true order by [sub_int_det].[lineno] ", ModNwdes.con)
+        strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true and [sub_int_det].[lineno] <> 0 order by [sub_int_det].[lineno] ", ModNwdes.con)
         strt.Parameters.AddWithValue("?", ModNwdes.devicenet)
         streddr = strt.ExecuteReader
         While streddr.Read()
-            strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true order by [sub_int_det].[lineno] ", ModNwdes.con)
+            strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true and [sub_int_det].[lineno] <> 0 order by [sub_int_det].[lineno] ", ModNwdes.con)
             strt.Parameters.AddWithValue("?", ModNwdes.devicenet)
             Dim streddr2 As OleDb.OleDbDataReader
             Dim intli As Integer
@@ -281,7 +281,7 @@ Partial Public Class frmdesmain
                 strinit = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].lineno = " & strlineno & " ", ModNwdes.con)
                 streddr1 = strinit.ExecuteReader
                 cnt = 0
-                While streddr.Read()
+                While streddr1.Read()
                     cnt = cnt + 1
                 End While
                 streddr1.Close()
@@ -289,7 +289,9 @@ Partial Public Class frmdesmain
 
                 If cnt <= 2 Then
                     move_drawint(strlineno, ModNwdes.devicenet)
-                    For intdrawl = 0 To (UBound(Line1) - 1)
+                    ' Line number strlineno is drawn by Line1(strlineno - 1); the later lines move
+                    ' down one slot.
+                    For intdrawl = strlineno - 1 To (UBound(Line1) - 1)
                         'test cases to remove err lines from imageline()
 
                         If Line1(intdrawl + 1) IsNot Nothing Then
@@ -358,11 +360,11 @@ Partial Public Class frmdesmain
     Private Sub mnunew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnunew.Click
         Dim msgdlg As Integer
         ' The prompt appears only for an edited lab that has not been saved. Only Yes saves, No
-        ' goes on to clear the lab and Cancel leaves it as it is.
+        ' goes on to clear the lab and Cancel, or a dismissed save dialog, leaves it as it is.
         If picedit And (Not mnusave_file) Then
             msgdlg = MsgBox("Do you want to save the network", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Save the Network?")
             If CBool(msgdlg = MsgBoxResult.Yes) Then
-                proctoquitwith_saving()
+                If Not proctoquitwith_saving() Then Exit Sub
             ElseIf CBool(msgdlg = MsgBoxResult.Cancel) Then
                 Exit Sub
             End If

@@ -72,8 +72,7 @@ Partial Public Class frmdesmain
                         ' OkCancel (1) plus AbortRetryIgnore (2) gives style 3, the Yes/No/Cancel
                         ' set, which is why the result is compared with vbYes, vbNo and vbCancel.
                         res = MsgBox("Do you want to save the network", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question, "Save the Network?")
-                        If res = vbYes Then
-                            proctoquitwith_saving()
+                        If res = vbYes AndAlso proctoquitwith_saving() Then
                             checkfor_netdefileexists()
                             Thread.Sleep(5000)
                             Me.Cursor = Cursors.Default
@@ -87,9 +86,9 @@ Partial Public Class frmdesmain
                             Me.Cursor = Cursors.Default
                             Me.Dispose()
                             e.Cancel = False
-                        ElseIf res = vbCancel Then
-                            ' Keeps the form open. Exit Sub skips Dispose, and the tables are left
-                            ' as they are.
+                        Else
+                            ' Cancel, or a dismissed save dialog, keeps the form open. Exit Sub
+                            ' skips Dispose, and the tables are left as they are.
                             e.Cancel = True
                             evth = e.Cancel
                             Me.Cursor = Cursors.Default
@@ -124,7 +123,7 @@ Partial Public Class frmdesmain
         End If
 
     End Sub
-    Private Sub proctoquitwith_saving()
+    Private Function proctoquitwith_saving() As Boolean
         Dim mystream As Stream
         Dim savedialog1 As New SaveFileDialog()
         Dim filen As String = ""
@@ -144,13 +143,14 @@ Partial Public Class frmdesmain
 
                 End Using
             End If
+        Else
+            ' Cancelling the dialog keeps the lab and its working tables.
+            Return False
         End If
-        ' Runs whether or not a file was chosen, so cancelling the dialog still empties the
-        ' working tables.
         pgmexit()
+        Return True
 
-
-    End Sub
+    End Function
     Private Sub pgmexit()
         ' Each delete runs on the shared connection with no transaction. An exception stops the
         ' deletes that follow it. devicetemplate is not cleared because save_devcatdet joins
@@ -241,28 +241,29 @@ Partial Public Class frmdesmain
         Dim hname As String
         Dim sname As String
         Dim myvar As String
-        Dim mycmd As New OleDbCommand("SELECT devicetemplate.device, devicenames.hostname, ip.interfacetype, ip.ipadd, ip.maskadd,ip.connected,ip.todevice,ip.tointerface,ip.lineno,ip.int_category,ip.label_x,ip.label_y,ip.ip_index,devicenames.xpos,devicenames.ypos FROM (devicetemplate INNER JOIN devicenames ON devicetemplate.dev_index = devicenames.ref) INNER JOIN ip ON devicenames.hostname = ip.hostname", con)
+        Dim mycmd As New OleDbCommand("SELECT devicetemplate.device, devicenames.hostname, ip.interfacetype, ip.ipadd, ip.maskadd,ip.connected,ip.todevice,ip.tointerface,ip.lineno,ip.int_category,ip.label_x,ip.label_y,ip.ip_index,devicenames.xpos,devicenames.ypos FROM (devicetemplate INNER JOIN devicenames ON devicetemplate.dev_index = devicenames.ref) INNER JOIN ip ON devicenames.hostname = ip.hostname ORDER BY devicenames.dev_id, ip.ip_index", con)
         Dim myrd As OleDbDataReader
         myrd = mycmd.ExecuteReader
         ' Only the first row is read here to write the opening device and host headers. The second
         ' query starts again at that row, which matches both headers and so gets no repeated
-        ' header.
-        myrd.Read()
-        dev_index = myrd(0)
-        scat = "<" & dev_index & ">"
-        hname = myrd(1)
-        sname = "[" & hname & "]"
-        sw.WriteLine(scat)
-        sw.WriteLine(sname)
-        sw.WriteLine(myrd(13))
-        sw.WriteLine(myrd(14))
+        ' header. With no rows there is nothing to write.
+        If myrd.Read() Then
+            dev_index = myrd(0)
+            scat = "<" & dev_index & ">"
+            hname = myrd(1)
+            sname = "[" & hname & "]"
+            sw.WriteLine(scat)
+            sw.WriteLine(sname)
+            sw.WriteLine(myrd(13))
+            sw.WriteLine(myrd(14))
+        End If
         myrd.Close()
 
-        mycmd = New OleDbCommand("SELECT devicetemplate.device, devicenames.hostname, ip.interfacetype, ip.ipadd, ip.maskadd,ip.connected,ip.todevice,ip.tointerface,ip.lineno,ip.int_category,ip.label_x,ip.label_y,ip.ip_index, devicenames.xpos,devicenames.ypos FROM (devicetemplate INNER JOIN devicenames ON devicetemplate.dev_index = devicenames.ref) INNER JOIN ip ON devicenames.hostname = ip.hostname", con)
+        mycmd = New OleDbCommand("SELECT devicetemplate.device, devicenames.hostname, ip.interfacetype, ip.ipadd, ip.maskadd,ip.connected,ip.todevice,ip.tointerface,ip.lineno,ip.int_category,ip.label_x,ip.label_y,ip.ip_index, devicenames.xpos,devicenames.ypos FROM (devicetemplate INNER JOIN devicenames ON devicetemplate.dev_index = devicenames.ref) INNER JOIN ip ON devicenames.hostname = ip.hostname ORDER BY devicenames.dev_id, ip.ip_index", con)
         myrd = mycmd.ExecuteReader
         Do While myrd.Read
-            ' A header is written whenever device or host differs from the previous row. All rows
-            ' of one host must come together to give a single header.
+            ' A header is written whenever device or host differs from the previous row. The rows
+            ' come ordered by device, so all rows of one host come together under a single header.
             If dev_index = myrd(0) Then 'if the subsequent record have the same device index as the previous record
                 If hname = myrd(1) Then 'if the subsequent record have the same hostname as the previous record
                     ' Columns 2 to 12 give 11 lines per interface, interfacetype through ip_index.

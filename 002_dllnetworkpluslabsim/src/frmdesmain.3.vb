@@ -449,6 +449,7 @@ Partial Public Class frmdesmain
                 b = New Bitmap(File.OpenRead(strico))
                 ' DoDragDrop does not return until the drop ends or is cancelled.
                 tree.DoDragDrop(b, DragDropEffects.Copy)
+                b.Dispose()
 
             End If
         Catch ex As Exception

@@ -265,7 +265,7 @@ Partial Public Class frmdesmain
                     asstr = sr
                     Me.checkfornetlable(asstr)
                 End If
-                Do
+                Do While rr.Peek <> -1
                     sr = rr.ReadLine()
                     sr = Trim(sr)
                     If sr = "<connectors>" Then
@@ -420,51 +420,52 @@ Partial Public Class frmdesmain
         Dim fs As New FileStream(fname, FileMode.Open, FileAccess.Read)
         Dim strip As String
         Dim sr As String
-        Dim rr As New StreamReader(fs)
-        Do While rr.Peek <> -1
-            sr = rr.ReadLine()
-            sr = Trim(sr)
-            If sr = "<sub_int_inforamtion>" Then
-                rr.Close()
-                Exit Sub
-            End If
-            lnpos = InStr(sr, "<")
-            Dim brpos As Integer = InStr(sr, "[")
-            If lnpos = 1 Then
-                strdev = Microsoft.VisualBasic.Left(sr, Len(sr) - 1)
-                strdev = Microsoft.VisualBasic.Right(strdev, Len(strdev) - 1)
-                cmddev = New OleDbCommand("select dev_index,device from devicetemplate", con)
-                rddev = cmddev.ExecuteReader
-                Do While rddev.Read()
-                    If rddev(1) = strdev Then
-                        devindex = CInt(rddev(0))
-                        Exit Do
-                    End If
-                Loop
-                rddev.Close()
-            ElseIf brpos = 1 Then
-                strhost = Microsoft.VisualBasic.Left(sr, Len(sr) - 1)
-                strhost = Microsoft.VisualBasic.Right(strhost, Len(strhost) - 1)
+        Using rr As New StreamReader(fs)
+            Do While rr.Peek <> -1
                 sr = rr.ReadLine()
                 sr = Trim(sr)
-                Dim xpos As Integer = CInt(sr)
-                sr = rr.ReadLine()
-                sr = Trim(sr)
-                Dim ypos As Integer = CInt(sr)
-                insert_devicenames(strhost, xpos, ypos, devindex)
-            Else
-                strip = sr
-                If strip = "" Then
-                    strip = "UA"
+                If sr = "<sub_int_inforamtion>" Then
+                    rr.Close()
+                    Exit Sub
                 End If
-                insert_iptable(rr, strhost, strip)
-            End If
-            If sr = "<sub_int_inforamtion>" Then
-                rr.Close()
-                Exit Sub
-            End If
-        Loop
-        rr.Close()
+                lnpos = InStr(sr, "<")
+                Dim brpos As Integer = InStr(sr, "[")
+                If lnpos = 1 Then
+                    strdev = Microsoft.VisualBasic.Left(sr, Len(sr) - 1)
+                    strdev = Microsoft.VisualBasic.Right(strdev, Len(strdev) - 1)
+                    cmddev = New OleDbCommand("select dev_index,device from devicetemplate", con)
+                    rddev = cmddev.ExecuteReader
+                    Do While rddev.Read()
+                        If rddev(1) = strdev Then
+                            devindex = CInt(rddev(0))
+                            Exit Do
+                        End If
+                    Loop
+                    rddev.Close()
+                ElseIf brpos = 1 Then
+                    strhost = Microsoft.VisualBasic.Left(sr, Len(sr) - 1)
+                    strhost = Microsoft.VisualBasic.Right(strhost, Len(strhost) - 1)
+                    sr = rr.ReadLine()
+                    sr = Trim(sr)
+                    Dim xpos As Integer = CInt(sr)
+                    sr = rr.ReadLine()
+                    sr = Trim(sr)
+                    Dim ypos As Integer = CInt(sr)
+                    insert_devicenames(strhost, xpos, ypos, devindex)
+                Else
+                    strip = sr
+                    If strip = "" Then
+                        strip = "UA"
+                    End If
+                    insert_iptable(rr, strhost, strip)
+                End If
+                If sr = "<sub_int_inforamtion>" Then
+                    rr.Close()
+                    Exit Sub
+                End If
+            Loop
+            rr.Close()
+        End Using
     End Sub
 
 

@@ -203,7 +203,7 @@ Partial Public Class frmdesmain
         picnetwork.DrawToBitmap(tmpb, picnetwork.ClientRectangle)
         ' The captured bitmap replaces the picture box's Image.
         picnetwork.Image = tmpb
-        picnetwork.Image.Save(nwimg.Replace("\"c, Path.DirectorySeparatorChar))
+        picnetwork.Image.Save(nwimg.Replace("\"c, Path.DirectorySeparatorChar), Imaging.ImageFormat.Jpeg)
         picnetwork.Refresh()
     End Sub
     ''' <summary>
@@ -719,6 +719,7 @@ Partial Public Class frmdesmain
             sw.WriteLine(strvalue1)
             strvalue1 = "[" & objrd.GetName(i) & "]"
             sw.WriteLine(strvalue1)
+            objrd.Close()
             cmd = New OleDbCommand("select * from configdata ", con)
             objrd = cmd.ExecuteReader
 

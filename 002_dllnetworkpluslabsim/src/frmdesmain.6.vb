@@ -395,8 +395,8 @@ Partial Public Class frmdesmain
 
 
             End If
+            mnusave_file = True
         End If     'positive response ends here
-        mnusave_file = True
         Exit Sub
 
     End Sub
@@ -432,36 +432,39 @@ Partial Public Class frmdesmain
             cmd.Parameters.AddWithValue("@interfacetype", tointerface)
             cmd.ExecuteNonQuery()
             Dim line, newlineno, linenew, i As Integer
-
-            For i = connline To ln - 1
-                line = i - 1
-                newlineno = connline + 1
-                linenew = connline
-                cmd = New OleDbCommand("UPDATE ip SET lineno = " & linenew & " where lineno = " & newlineno, con)
-                cmd.ExecuteNonQuery()
-                If Line1(line + 1) IsNot Nothing Then
-                    If Line1(line + 1).Name <> "" And Line1(line + 1).Visible = True Then
-                        Line1(line).X1 = Line1(line + 1).X1
-                        Line1(line).X2 = Line1(line + 1).X2
-                        Line1(line).Y1 = Line1(line + 1).Y1
-                        Line1(line).Y2 = Line1(line + 1).Y2
-                        Line1(line).BorderColor = Line1(line + 1).BorderColor
+            ' Line number 0 (an interface connected through its sub-interfaces) has no line of its
+            ' own, so no line is removed and none renumbered.
+            If connline > 0 Then
+                For i = connline To ln - 1
+                    line = i - 1
+                    newlineno = connline + 1
+                    linenew = connline
+                    cmd = New OleDbCommand("UPDATE ip SET lineno = " & linenew & " where lineno = " & newlineno, con)
+                    cmd.ExecuteNonQuery()
+                    If Line1(line + 1) IsNot Nothing Then
+                        If Line1(line + 1).Name <> "" And Line1(line + 1).Visible = True Then
+                            Line1(line).X1 = Line1(line + 1).X1
+                            Line1(line).X2 = Line1(line + 1).X2
+                            Line1(line).Y1 = Line1(line + 1).Y1
+                            Line1(line).Y2 = Line1(line + 1).Y2
+                            Line1(line).BorderColor = Line1(line + 1).BorderColor
+                        End If
                     End If
-                End If
-            Next
-            booldoinvoke = False
-            picnetwork.Invalidate()
-            picnetwork.Refresh()
-            ' The last shape is removed and the array shrinks by one, so ln and UBound(Line1) stay
-            ' in step.
-            ShapeCon.Shapes.Remove(Line1(ln - 1))
-            Line1(ln - 1).Visible = False
-            Line1(ln - 1).Name = ""
-            ln = ln - 1
-            ReDim Preserve Line1(UBound(Line1) - 1)
+                Next
+                booldoinvoke = False
+                picnetwork.Invalidate()
+                picnetwork.Refresh()
+                ' The last shape is removed and the array shrinks by one, so ln and UBound(Line1) stay
+                ' in step.
+                ShapeCon.Shapes.Remove(Line1(ln - 1))
+                Line1(ln - 1).Visible = False
+                Line1(ln - 1).Name = ""
+                ln = ln - 1
+                ReDim Preserve Line1(UBound(Line1) - 1)
 
-            cmd = New OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & connline, con)
-            cmd.ExecuteNonQuery()
+                cmd = New OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & connline, con)
+                cmd.ExecuteNonQuery()
+            End If
             MsgBox("The Connection has been removed successfully", MsgBoxStyle.OkOnly, "Connection Removal Success")
         End If
     End Sub

@@ -100,6 +100,7 @@ Partial Public Class frmdesmain
             ip_na = CType(drr.Item(5), String)
             drr.Close()
         Else
+            drr.Close()
             string_num = New String(4) {}
             ' Fallback when ip has no row for this line number and host: the line number is looked
             ' up in sub_int_det, whose ref column points at ip.ip_index.
@@ -171,6 +172,7 @@ Partial Public Class frmdesmain
             line_st = CType(drr.Item(0), String)
             drr.Close()
         Else
+            drr.Close()
             string_num = New String(4) {}
             string_num(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = "
             string_num(1) = line_num
@@ -180,11 +182,13 @@ Partial Public Class frmdesmain
             cmd = New OleDbCommand(String.Concat(string_num), con)
             cmd.Parameters.AddWithValue("@hostname", If(ip_na, ""))
             drr = cmd.ExecuteReader
-            drr.Read()
-            pri = CType(drr.Item(17), Integer)
-            sec = CType(drr.Item(18), Integer)
-            line_st = CType(drr.Item(0), String)
-            ip_na = CType(drr.Item(14), String)
+            If drr.HasRows Then
+                drr.Read()
+                pri = CType(drr.Item(17), Integer)
+                sec = CType(drr.Item(18), Integer)
+                line_st = CType(drr.Item(0), String)
+                ip_na = CType(drr.Item(14), String)
+            End If
             drr.Close()
         End If
 
@@ -373,7 +377,7 @@ Partial Public Class frmdesmain
                     drr.Close()
 
                 Else
-
+                    drr.Close()
                     gf(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : gf(1) = el + 1 : gf(2) = " and  [ip].hostname = " : gf(3) = "?" : gf(4) = " "
                     cmd = New OleDbCommand(String.Concat(gf), con)
                     cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
@@ -381,7 +385,11 @@ Partial Public Class frmdesmain
 
                     frame_connection = True
 
-                    drr.Read()
+                    If Not drr.Read() Then
+                        ' No row of the dragged host for this line: the end is another device's.
+                        drr.Close()
+                        Continue For
+                    End If
                     line_st = CType(drr.Item(0), String)
                     ip_na = CType(drr.Item(14), String)
                     ip_na_des = CType(drr.Item(15), String)
@@ -422,6 +430,7 @@ Partial Public Class frmdesmain
                     ip_na_des = CType(drr.Item(6), String)
                     drr.Close()
                 Else
+                    drr.Close()
                     hr_param(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : hr_param(1) = el + 1 : hr_param(2) = " and  [ip].hostname = " : hr_param(3) = "?" : hr_param(4) = " "
                     cmd = New OleDbCommand(String.Concat(hr_param), con)
                     cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
@@ -464,11 +473,16 @@ Partial Public Class frmdesmain
                     drr.Close()
 
                 Else
+                    drr.Close()
                     gf(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : gf(1) = el + 1 : gf(2) = " and  [ip].hostname = " : gf(3) = "?" : gf(4) = " "
                     cmd = New OleDbCommand(String.Concat(gf), con)
                     cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                     drr = cmd.ExecuteReader
-                    drr.Read()
+                    If Not drr.Read() Then
+                        ' No row of the dragged host for this line: the end is another device's.
+                        drr.Close()
+                        Continue For
+                    End If
                     line_st = CType(drr.Item(0), String)
                     ip_na = CType(drr.Item(14), String)
                     ip_na_des = CType(drr.Item(15), String)
@@ -503,6 +517,7 @@ Partial Public Class frmdesmain
                     ip_na_des = CType(drr.Item(6), String)
                     drr.Close()
                 Else
+                    drr.Close()
                     hr_param(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : hr_param(1) = el + 1 : hr_param(2) = " and  [ip].hostname = " : hr_param(3) = "?" : hr_param(4) = " "
                     cmd = New OleDbCommand(String.Concat(hr_param), con)
                     cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))

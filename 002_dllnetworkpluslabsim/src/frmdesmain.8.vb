@@ -192,7 +192,7 @@ Partial Public Class frmdesmain
                         If msg_mouse = 2 Then
                             conmove = False
                             picnetwork.Controls.Remove(ShapeCon)
-                            ShapeCon.Shapes.Remove(Line1(ln))
+                            ShapeCon.Shapes.Remove(Line1(ln - 1))
                             ln = ln - 1
                             ReDim Preserve Line1(ln)
                         End If
@@ -240,7 +240,7 @@ Partial Public Class frmdesmain
 
             ' The hit box here is 50 x 50 px. The first device hit stays where it is until it is
             ' dragged: MouseMove finds its link ends around its stored corner. A model not listed
-            ' keeps the icon chosen last.
+            ' keeps its own icon.
             If xcord >= useddev(0, i) And xcord <= useddev(0, i) + 50 _
           And ycord >= useddev(1, i) And ycord <= useddev(1, i) + 50 Then
                 seldev = useddev(2, i)
@@ -258,6 +258,8 @@ Partial Public Class frmdesmain
                     strico = gstrPath & "\" & "app-server.ico"
                 ElseIf seldev = "AccessPoint" Then
                     strico = gstrPath & "\" & "access-point.ico"
+                Else
+                    strico = useddev(4, i)
                 End If
 
                 useddev(2, i) = seldev
@@ -418,16 +420,18 @@ Partial Public Class frmdesmain
                 lbl_y = useddev(1, tmpi) + 15
                 condev_label_x = tmpi
 
-                ' For Frame Relay, sub-interfaces also count. The message appears only when both
-                ' checks come up empty.
+                ' For Frame Relay, sub-interfaces also count, and their interfaces are listed in the
+                ' dialog shown below. The message appears only when both checks come up empty.
+                conaddinterface = New frminterfaces
                 intcnt = add_interfacesto_listbox(tmpi)
                 If seldev = "Frame Relay" Then
-                    ConstrSubIP = add_subinterfaceto_listbox(tmpi)
+                    ConstrSubIP = add_subinterfaceto_listbox(tmpi, conaddinterface)
                 End If
 
                 If intcnt = 0 And ConstrSubIP = False Then
 
                     MsgBox("There are no free interfaces for this device", MsgBoxStyle.Critical, Nothing)
+                    conaddinterface.Dispose()
                     booldoinvoke = False
                     picnetwork.Invalidate()
                     picnetwork.Refresh()
@@ -437,12 +441,10 @@ Partial Public Class frmdesmain
                 conmove = False
                 flag_conmove = True
 
-                conaddinterface = New frminterfaces
-
                 ' This is the same query as in add_interfacesto_listbox, so the count and the list
                 ' come from separate runs. condev already names the clicked host when ShowDialog
                 ' blocks.
-                concmd = New OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and todevice <> 'NA' ", con)
+                concmd = New OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and (todevice <> 'NA' or todevice is null) ", con)
                 AddTextParam(concmd, useddev(3, tmpi))
                 AddTextParam(concmd, int_cat)
                 conrdr = concmd.ExecuteReader
@@ -469,8 +471,7 @@ Partial Public Class frmdesmain
         strcon = flag_conmove & "#" & condev_label_x
         Return strcon
     End Function
-    Private Function add_subinterfaceto_listbox(ByVal tmpi As Integer) As Boolean
-        Dim conaddinterface As New frminterfaces
+    Private Function add_subinterfaceto_listbox(ByVal tmpi As Integer, ByVal conaddinterface As frminterfaces) As Boolean
         Dim cmdsub As OleDbCommand
         Dim rdrsub As OleDbDataReader
         Dim rrdrsub As OleDbDataReader
@@ -512,7 +513,7 @@ Partial Public Class frmdesmain
         Dim rrdr As OleDbDataReader
         Dim intcnt As Integer
 
-        rcmd = New OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and todevice <> 'NA' ", con)
+        rcmd = New OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and (todevice <> 'NA' or todevice is null) ", con)
         AddTextParam(rcmd, useddev(3, tmpi))
         AddTextParam(rcmd, int_cat)
         rrdr = rcmd.ExecuteReader
@@ -536,10 +537,9 @@ Partial Public Class frmdesmain
         ftype = New Font("Arial", 10, FontStyle.Regular)
         Drawbrush = New SolidBrush(Color.Black)
 
-        ' Paint draws once per request. Callers set booldoinvoke to False before Invalidate, and
-        ' this handler sets it back to True at the end, so any other repaint is skipped until the
-        ' next request.
-        If booldoinvoke = True Then Exit Sub
+        ' Paint draws on every repaint, so an uncovered or resized window shows the design too.
+        ' Callers set booldoinvoke to False before Invalidate, and this handler sets it back to
+        ' True at the end.
 
         ' Devices are drawn only once strico holds an icon path. Each icon is loaded from its file
         ' and disposed after drawing, and the hostname goes 30 px below it.
@@ -567,6 +567,8 @@ Partial Public Class frmdesmain
                 e.Graphics.DrawString(tmp_int_lbl(0), ftype, Drawbrush, x_lbl_int, y_lbl_int)
             Next
         End If
+        ftype.Dispose()
+        Drawbrush.Dispose()
         booldoinvoke = True
     End Sub
     Private Sub picnetwork_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picnetwork.MouseUp

@@ -18,7 +18,7 @@ Partial Public Class frmdesmain
         ' The cursor position is converted to canvas client coordinates, the same space the stored
         ' device positions use.
         localmouseposition = picnetwork.PointToClient(Cursor.Position)
-        If condfor_picdragdrop(e.X, e.Y) Then
+        If condfor_picdragdrop(localmouseposition.X, localmouseposition.Y) Then
 
             'skips the unwanted cases
         ElseIf picdrag = True Then
@@ -50,7 +50,7 @@ Partial Public Class frmdesmain
                     ' stored "100" gives 140.
                     If ((xcord > useddev(0, i)) And (xcord < useddev(0, i) + 40) And (ycord > useddev(1, i)) And (ycord < useddev(1, i) + 40)) And _
                     ((seldev <> "Serial") And (seldev <> "Ethernet") And (seldev <> "IsdnBri") And (seldev <> "Frame Relay") _
-                     And (seldev <> "Fast Ethernet") And (seldev <> "Gigabit Ethernet")) Then
+                     And (seldev <> "Fast Ethernet") And (seldev <> "Gigabit Ethernet") And (seldev <> "Console") And (seldev <> "Wireless") And (seldev <> "Cross Ethernet")) Then
 
                         picnetwork.Cursor = Cursors.Default
 
@@ -109,9 +109,9 @@ Partial Public Class frmdesmain
                 fromdevice = useddev(3, i)
 
 
-                ' Only unconnected interfaces of this host in the category are listed. Under SQL
-                ' comparison rules, rows whose todevice is null are excluded as well as 'NA'.
-                Dim freeintfcmd As New OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and todevice <> 'NA' ", con)
+                ' Only unconnected interfaces of this host in the category are listed. Rows whose
+                ' todevice is 'NA' are left out; a new row's null todevice is kept.
+                Dim freeintfcmd As New OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and (todevice <> 'NA' or todevice is null) ", con)
                 freeintfcmd.Parameters.AddWithValue("?", useddev(3, i))
                 freeintfcmd.Parameters.AddWithValue("?", int_cat)
 

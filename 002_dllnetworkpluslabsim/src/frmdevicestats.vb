@@ -91,6 +91,7 @@ Public Class frmdevicestats
                 ' stores it) is connected through its sub-interfaces.
                 If ipread.Item(5) = "" Or ipread.Item(5) = "UA" Then
                     tempconnectedto = "Please Click on the interface to view Subinterface details"
+                    connectedtoval = ""
 
                 Else
                     tempconnectedto = ipread.Item(5)

@@ -185,7 +185,7 @@ Public Class frmipv4properties
     ''' Only digits and control characters get through. Control characters cover Backspace and the
     ''' editing shortcuts.
     ''' </summary>
-    Private Sub txtaltdns1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtaltdns1.KeyPress
+    Private Sub txtaltdns1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtaltdns1.KeyPress, txtaltdns2.KeyPress
         If Not [Char].IsDigit(e.KeyChar) And Not [Char].IsControl(e.KeyChar) Then
             e.Handled = True
         End If
@@ -782,6 +782,7 @@ Public Class frmipv4properties
             AddParam(updcommand, autouseipadd)
             updcommand.ExecuteNonQuery()
         End If
+        rdfetchipv4propfrmpcipv4proptbl.Close()
     End Sub
 
     Dim strdns1 As String = ""
@@ -1333,6 +1334,7 @@ Public Class frmipv4properties
             dnsserver = rdfetchdns(7)
             insertupdatednsaddress(stdns1, stdns2)
         End If
+        rdfetchdns.Close()
     End Sub
     ''' <summary>
     ''' Marks DNS as automatic. The row check here uses host and interface, while
@@ -1466,6 +1468,7 @@ Public Class frmipv4properties
             AddParam(cmdsaveaddd, boolsaveautodns)
             cmdsaveaddd.ExecuteNonQuery()
         End If
+        rdsaveadd.Close()
     End Sub
     ''' <summary>
     ''' Disables and empties every address and DNS box. The emptied values are gone from the form,
