@@ -159,6 +159,9 @@ Public Class DesignAreaTests
         ' What Paint draws: each icon with its name at its place
         Dim useddev(,) As String = Field(frm, "useddev")
         Assert.Equal({"460", "100", "Wireless PC", "WP1", gstrpath & "\Pc04.ico"}, Enumerable.Range(0, 5).Select(Function(k) useddev(k, 7)))
+        ' A device dropped on a placed one is not placed: no hostname is asked
+        Drop("PC", 45, 105)
+        Assert.Equal(8, Rows("select * from devicenames").Count)
     End Sub
 
     <Fact>
@@ -190,6 +193,18 @@ Public Class DesignAreaTests
         End Using
         Assert.Equal({"Ethernet0:Ethernet", "Console0:Console", "Slot 0/Serial0:Serial", "Slot 0/Serial1:Serial", "Slot 0/Serial2:Serial", "Slot 0/Serial3:Serial"},
                      Rows("select interfacetype,int_category from ip where hostname='R1'").Select(Function(r) String.Join(":", r)))
+        ' A model with five WAN slots: the module chosen in the fifth is created too
+        For Each slot As String In {"Slot 2", "Slot 3", "Slot 4"}
+            Execute("insert into slot_info(ref, slot_number) values(2, ?)", slot)
+            Execute("insert into interface_info(ref, interface_type, interface_num) values(last_insert_rowid(), 'Serial', '2')")
+        Next
+        Using New Dialogs(Dialogs.Press("OK"), Sub(f)
+                                                   Dialogs.Find(Of ComboBox)(f).Last(Function(c) c.Visible).Text = "2 Serial"
+                                                   Dialogs.Press("OK")(f)
+                                               End Sub, Sub(f) f.Close())
+            Drop("3620", 140, 40)
+        End Using
+        Assert.Equal({"Slot 4/Serial0", "Slot 4/Serial1"}, Rows("select interfacetype from ip where hostname='R2' and interfacetype like 'Slot%'").Select(Function(r) r(0)))
     End Sub
 
     <Fact>
@@ -210,6 +225,12 @@ Public Class DesignAreaTests
             frm.picnetwork.DrawToBitmap(picture, New Rectangle(Point.Empty, picture.Size))
             Assert.Equal(Color.Red.ToArgb(), picture.GetPixel(150, 50).ToArgb())
         End Using
+        ' A repaint the system asks for (the window uncovered) draws the devices and their names too
+        booldoinvoke = True
+        Using picture As New Bitmap(frm.picnetwork.Width, frm.picnetwork.Height)
+            frm.picnetwork.DrawToBitmap(picture, New Rectangle(Point.Empty, picture.Size))
+            Assert.Contains(Color.Black.ToArgb(), From x In Enumerable.Range(40, 30) From y In Enumerable.Range(70, 15) Select picture.GetPixel(x, y).ToArgb())
+        End Using
     End Sub
 
     <Fact>
@@ -227,6 +248,14 @@ Public Class DesignAreaTests
         End Using
         Assert.Equal(Enumerable.Range(2, 11).Select(Function(n) "FastEthernet0/" & n), offered)
         Assert.Equal(1, ln)
+        offered.Clear()
+        Using New Dialogs(Sub(f)
+                              offered.AddRange(CType(f, frminterfaces).lstFreeInterfaces.Items.Cast(Of String)())
+                              Dialogs.Press("cmdclose")(f)
+                          End Sub)
+            Drop("Console", 250, 50)
+        End Using
+        Assert.Equal({"Console0"}, offered)
     End Sub
 
     <Fact>
@@ -258,6 +287,11 @@ Public Class DesignAreaTests
                                    a.txtipaddress.Text = "10.0.0.1"
                                    a.cmdipassign.PerformClick()
                                    listed = a.lstipaddress.Items(1)
+                                   ' The arrow keys move the selection without a click
+                                   a.lstintname.SelectedItem = "Serial1"
+                                   a.txtipaddress.Text = "10.0.0.5"
+                                   a.txtmaskaddress.Text = "255.0.0.0"
+                                   a.cmdipassign.PerformClick()
                                    a.cmdclose.PerformClick()
                                End Sub, Dialogs.Press("OK"), Dialogs.Press("OK"))
             Menu(45, 45, frm.mnuconfigdev)
@@ -278,7 +312,7 @@ Public Class DesignAreaTests
                 Menu(CInt(sw.Split(" "c)(0)), 45, frm.mnuconfigdev)
             End Using
         Next
-        Assert.Equal({"R1:Serial0:10.0.0.1:255.0.0.0", "SW1:FastEthernet1:192.168.1.2:255.255.255.0", "SW2:FastEthernet1:192.168.1.3:255.255.255.0"},
+        Assert.Equal({"R1:Serial0:10.0.0.1:255.0.0.0", "R1:Serial1:10.0.0.5:255.0.0.0", "SW1:FastEthernet1:192.168.1.2:255.255.255.0", "SW2:FastEthernet1:192.168.1.3:255.255.255.0"},
                      Rows("select hostname,interfacetype,ipadd,maskadd from ip where ipadd like '1%' order by hostname").Select(Function(r) String.Join(":", r)))
     End Sub
 
@@ -365,6 +399,31 @@ Public Class DesignAreaTests
         End Using
         Assert.Equal("R2 R3", far)
         FirstLinkRemoved()
+        ' Serial0 itself, still joined to R3 through Serial0.2, is removed: the line to R3 stays
+        Using New Dialogs(Sub(f)
+                              Dim r As frmremcon = f
+                              r.lstRemInt.SelectedItem = "Serial0"
+                              r.cmdremove.PerformClick()
+                          End Sub, Dialogs.Press("Yes"), Dialogs.Press("OK"))
+            Menu(105, 105, frm.mnuremcon)
+        End Using
+        Assert.Equal(1, ln)
+        Assert.Equal("130,115,280,315,True", Line(0))
+    End Sub
+
+    <Fact>
+    Public Sub AddAFrameRelayLinkToAnInterfaceWithSubInterfaces()
+        OpenFrameRelayLab()
+        Dim offered As String = ""
+        Using New Dialogs(Pick("Serial1"), Sub(f)
+                                               offered = String.Join(" ", CType(f, frminterfaces).lstFreeInterfaces.Items.Cast(Of Object)())
+                                               Pick("Serial0")(f)
+                                           End Sub)
+            Drop("Frame Relay", 410, 110)
+            Mouse("picnetwork_MouseDown", MouseButtons.Left, 110, 110)
+        End Using
+        Assert.Equal("Serial0 Serial1", offered)
+        Assert.Equal({"1:R2:Serial0", "2:R3:Serial0", "3:R2:Serial1"}, Rows("select sun_int_num,todevice,tointerface from sub_int_det where ref = 2 order by sun_int_num").Select(Function(r) String.Join(":", r)))
     End Sub
 
     <Fact>
@@ -402,6 +461,25 @@ Public Class DesignAreaTests
         Assert.Equal({"E0", "E0"}, Labels())
     End Sub
 
+    ' R3 (line 2) from the Frame Relay lab, then, from the lab again, R1 with both its links
+    <Fact>
+    Public Sub RemoveADeviceWithSubInterfaceLinks()
+        OpenFrameRelayLab()
+        Using New Dialogs(Dialogs.Press("Yes"), Dialogs.Press("OK"))
+            Menu(255, 305, frm.mnuremdev)
+        End Using
+        Assert.Equal(1, ln)
+        Assert.Equal("130,115,430,115,True", Line(0))
+        Assert.Equal(2, Rows("select * from sub_int_det").Count)
+        OpenFrameRelayLab()
+        Using New Dialogs(Dialogs.Press("Yes"), Dialogs.Press("OK"))
+            Menu(105, 105, frm.mnuremdev)
+        End Using
+        Assert.Equal(0, ln)
+        Assert.Empty(Rows("select * from sub_int_det"))
+        Assert.Empty(Rows("select * from ip where connected=true"))
+    End Sub
+
     <Fact>
     Public Sub MoveADevice()
         Place("2501", 40, 40, "2501", 240, 40)
@@ -415,6 +493,12 @@ Public Class DesignAreaTests
         Dim label() As String = Rows("select label_x,label_y from ip where hostname='R1' and interfacetype='Serial0'")(0)
         Assert.InRange(CInt(label(0)), 250, 350)
         Assert.InRange(CInt(label(1)), 150, 250)
+        ' R3, placed just above R2's end of the line, is dragged away
+        Place("2501", 240, 20)
+        Mouse("picnetwork_MouseDown", MouseButtons.Left, 245, 25)
+        Mouse("picnetwork_MouseMove", MouseButtons.Left, 100, 300)
+        Mouse("picnetwork_MouseUp", MouseButtons.Left, 100, 300)
+        Assert.Equal({"100", "300"}, Rows("select xpos,ypos from devicenames where hostname='R3'")(0))
     End Sub
 
     <Fact>
@@ -422,6 +506,11 @@ Public Class DesignAreaTests
         Place("2501", 40, 40, "2501", 240, 40)
         Connect("Serial", 40, 40, "Serial0", 240, 40, "Serial0")
         Using New Dialogs(Dialogs.Press("Cancel"))
+            frm.mnunew.PerformClick()
+        End Using
+        Assert.Equal(2, Rows("select * from devicenames").Count)
+        Assert.Equal(1, ln)
+        Using New Dialogs(Dialogs.Press("Yes"), Dialogs.Press("Cancel"))
             frm.mnunew.PerformClick()
         End Using
         Assert.Equal(2, Rows("select * from devicenames").Count)
@@ -435,11 +524,13 @@ Public Class DesignAreaTests
         Place("2501", 40, 40)
         Assert.Equal("R1", Rows("select hostname from devicenames")(0)(0))
 
-        Using d As New Dialogs(Dialogs.Press("Cancel"))
+        Using d As New Dialogs(Dialogs.Press("Cancel"), Dialogs.Press("Yes"), Dialogs.Press("Cancel"))
             frm.cmdexit.PerformClick()
             Assert.Equal("MessageBoxForm: Do you want to save the network", d.Seen.Single())
+            frm.cmdexit.PerformClick()
         End Using
         Assert.False(frm.IsDisposed)
+        Assert.Equal(1, Rows("select * from devicenames").Count)
         Try
             frm.Bounds = New Rectangle(30, 40, 900, 600)
             frm.cmdcancel.PerformClick()

@@ -77,9 +77,9 @@ Public Class frmIPassign
         dr.Close()
     End Sub
 
-    Private Sub lstintname_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstintname.Click
+    Private Sub lstintname_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstintname.Click, lstintname.SelectedIndexChanged
         ' Click also fires on empty space in the list, so the handler only acts when an item is
-        ' really selected.
+        ' really selected. A selection moved with the arrow keys updates the label too.
         If lstintname.Text <> "" And lstintname.SelectedIndex > -1 Then
             lblintname.Text = lstintname.Text
             list_sel_index = lstintname.SelectedIndex
@@ -102,7 +102,7 @@ Public Class frmIPassign
 
         If validate_data() = False Then Exit Sub
 
-        If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" Then
+        If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" And ipassign_dev <> "2970G-24T" Then
             strintname = lblintname.Text
             Dim cmd As OleDbCommand
             Dim dr As OleDbDataReader
@@ -126,7 +126,7 @@ Public Class frmIPassign
                 strintname = "Ethernet0"
             ElseIf ipassign_dev = "2960-24TT-L" Then
                 strintname = "FastEthernet1"
-            ElseIf ipassign_dev = "2960-8TC-L" Then
+            ElseIf ipassign_dev = "2960-8TC-L" Or ipassign_dev = "2970G-24T" Then
                 strintname = "FastEthernet1"
             End If
         End If
@@ -155,7 +155,7 @@ Public Class frmIPassign
             Call update_ip_table(stipadd, strmaskadd, strintname)
             txtipaddress.Text = ""
             txtmaskaddress.Text = ""
-            If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" Then
+            If ipassign_dev <> "2950" And ipassign_dev <> "1912" And ipassign_dev <> "2960-24TT-L" And ipassign_dev <> "2960-8TC-L" And ipassign_dev <> "2970G-24T" Then
                 If lstipaddress.Items(list_sel_index) <> "" Then
                     lstipaddress.Items.Remove(list_sel_index)
                 End If

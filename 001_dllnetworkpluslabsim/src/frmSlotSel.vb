@@ -17,7 +17,7 @@ Public Class frmSlotSel
         Dim j As Integer
         Dim sub_index_val As Integer
 
-        For i = 0 To UBound(cmbwanslot) - 1
+        For i = 0 To UBound(cmbwanslot)
             remseltext = cmbwanslot(i).Text
             ' Items built on load look like "0 Serial and 1", which splits into "0 Serial " and "
             ' 1". For slot "Slot 0" that gives "Slot 0/0 Serial" and "Slot 0/1".

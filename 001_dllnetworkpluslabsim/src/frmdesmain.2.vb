@@ -72,8 +72,7 @@ Partial Public Class frmdesmain
             Dim strmsg As Integer
             If picedit = True And mnusave_file = False Then
                 strmsg = MsgBox("Do you want to save the network", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Save the Network?")
-                If strmsg = MsgBoxResult.Yes Then
-                    proctoquitwith_saving()
+                If strmsg = MsgBoxResult.Yes AndAlso proctoquitwith_saving() Then
                     checkfor_netdefileexists()
                     Thread.Sleep(5000)
                     Me.Cursor = Cursors.Default
@@ -86,9 +85,9 @@ Partial Public Class frmdesmain
                     Me.Cursor = Cursors.Default
                     Me.Dispose()
                     e.Cancel = False
-                ElseIf strmsg = MsgBoxResult.Cancel Then
-                    ' Keeping the close cancelled leaves the form open and the working tables
-                    ' untouched.
+                Else
+                    ' Cancel, or a dismissed save dialog, keeps the close cancelled, which leaves
+                    ' the form open and the working tables untouched.
                     e.Cancel = True
                     blncancelit = e.Cancel
                     Me.Cursor = Cursors.Default
@@ -118,7 +117,7 @@ Partial Public Class frmdesmain
         End If
     End Sub
 
-    Private Sub proctoquitwith_saving()
+    Private Function proctoquitwith_saving() As Boolean
         Dim SaveFileDialog As New SaveFileDialog()
         Dim strm As Stream
         Dim strmsg As String = ""
@@ -134,11 +133,13 @@ Partial Public Class frmdesmain
                     savenetmap(writer)
                 End Using
             End If
+        Else
+            ' Cancelling the dialog keeps the lab and its working tables.
+            Return False
         End If
-        ' The tables are cleared even when the save dialog is dismissed, so unsaved devices are
-        ' lost either way.
         pgmexit()
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' Empties every working table on the shared connection, which must already be open. The rows
@@ -220,7 +221,7 @@ Partial Public Class frmdesmain
             Dim len = dr.FieldCount
             For j = 0 To len - 1
                 t = ""
-                t = dr(j)
+                t = IIf(IsDBNull(dr(j)), "", dr(j))
                 ' An empty interface type is saved as "UA" rather than a blank line.
                 If dr.GetName(j) = "interfacetype" And t = "" Then t = "UA"
                 sw.WriteLine(t)
@@ -238,29 +239,30 @@ Partial Public Class frmdesmain
     Private Sub save_devcatdet(ByVal sw As StreamWriter)
         Dim com As OleDbCommand
         'First write the devicedetails which belong to a particular category
-        com = New OleDbCommand("SELECT devicetemplate.device, devicenames.hostname, ip.interfacetype, ip.ipadd, ip.maskadd,ip.connected,ip.todevice,ip.tointerface,ip.lineno,ip.int_category,ip.label_x,ip.label_y,ip.ip_index,devicenames.xpos,devicenames.ypos FROM (devicetemplate INNER JOIN devicenames ON devicetemplate.dev_index = devicenames.ref) INNER JOIN ip ON devicenames.hostname = ip.hostname", con)
+        com = New OleDbCommand("SELECT devicetemplate.device, devicenames.hostname, ip.interfacetype, ip.ipadd, ip.maskadd,ip.connected,ip.todevice,ip.tointerface,ip.lineno,ip.int_category,ip.label_x,ip.label_y,ip.ip_index,devicenames.xpos,devicenames.ypos FROM (devicetemplate INNER JOIN devicenames ON devicetemplate.dev_index = devicenames.ref) INNER JOIN ip ON devicenames.hostname = ip.hostname ORDER BY devicenames.dev_id, ip.ip_index", con)
         Dim dr As OleDbDataReader
         Dim a, b, g, h, s As String, i As Integer
         dr = com.ExecuteReader
         ' The first row is read ahead so the first category and host headers are written before
-        ' the loop. This needs at least one joined row.
-        dr.Read()
-        a = dr(0)
-        b = "<" & a & ">"
-        g = dr(1)
-        h = "[" & g & "]"
-        sw.WriteLine(b)
-        sw.WriteLine(h)
-        sw.WriteLine(dr(13))
-        sw.WriteLine(dr(14))
+        ' the loop. With no joined rows there is nothing to write.
+        If dr.Read() Then
+            a = dr(0)
+            b = "<" & a & ">"
+            g = dr(1)
+            h = "[" & g & "]"
+            sw.WriteLine(b)
+            sw.WriteLine(h)
+            sw.WriteLine(dr(13))
+            sw.WriteLine(dr(14))
+        End If
         dr.Close()
         ' The same query is run again from the start. Its first row matches a and g, so only its
         ' interface lines are added.
-        com = New OleDbCommand("SELECT devicetemplate.device, devicenames.hostname, ip.interfacetype, ip.ipadd, ip.maskadd,ip.connected,ip.todevice,ip.tointerface,ip.lineno,ip.int_category,ip.label_x,ip.label_y,ip.ip_index, devicenames.xpos,devicenames.ypos FROM (devicetemplate INNER JOIN devicenames ON devicetemplate.dev_index = devicenames.ref) INNER JOIN ip ON devicenames.hostname = ip.hostname", con)
+        com = New OleDbCommand("SELECT devicetemplate.device, devicenames.hostname, ip.interfacetype, ip.ipadd, ip.maskadd,ip.connected,ip.todevice,ip.tointerface,ip.lineno,ip.int_category,ip.label_x,ip.label_y,ip.ip_index, devicenames.xpos,devicenames.ypos FROM (devicetemplate INNER JOIN devicenames ON devicetemplate.dev_index = devicenames.ref) INNER JOIN ip ON devicenames.hostname = ip.hostname ORDER BY devicenames.dev_id, ip.ip_index", con)
         dr = com.ExecuteReader
         While dr.Read
-            ' Headers are compared only with the previous row, so a device is grouped only while
-            ' its rows arrive one after another.
+            ' Headers are compared only with the previous row. The rows come ordered by device, so
+            ' all rows of one host come together under a single header.
             If a = dr(0) Then
                 If g = dr(1) Then
                     For i = 2 To 12 Step 1

@@ -509,6 +509,7 @@ Partial Public Class frmdesmain
                 ' The drag carries only the icon bitmap. The drop side has to read seldev to know
                 ' what was dragged.
                 TrV.DoDragDrop(img, DragDropEffects.Copy)
+                img.Dispose()
 
             End If
         Catch excpt As Exception

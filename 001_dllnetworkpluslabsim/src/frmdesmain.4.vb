@@ -279,7 +279,7 @@ Partial Public Class frmdesmain
 
                 End If
 
-                While 1
+                While sr.Peek <> -1
                     str = sr.ReadLine
                     str = Trim(str)
                     If str = "<connectors>" Then Exit While

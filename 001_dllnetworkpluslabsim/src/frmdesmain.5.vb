@@ -205,7 +205,7 @@ Partial Public Class frmdesmain
 
         ' The picture box now shows the snapshot bitmap in place of its earlier image.
         picnetwork.Image = bmpx
-        picnetwork.Image.Save(tmpnewjpeg)
+        picnetwork.Image.Save(tmpnewjpeg, Imaging.ImageFormat.Jpeg)
 
         picnetwork.Refresh()
     End Sub

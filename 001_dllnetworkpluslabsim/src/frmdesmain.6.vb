@@ -46,6 +46,7 @@ Partial Public Class frmdesmain
 
             outstring = "[" & dr.GetName(c) & "]"
             sw.WriteLine(outstring)
+            dr.Close()
             cmd = New OleDbCommand("select * from configdata ", con)
             dr = cmd.ExecuteReader
 
@@ -451,9 +452,9 @@ Partial Public Class frmdesmain
                     savenetmap(dgmbw)
                 End Using
             End If
+            ' The flag is set only when the dialog was confirmed.
+            mnusave_file = True
         End If
-        ' The flag is set whether or not the dialog was confirmed.
-        mnusave_file = True
 
     End Sub
     Private Sub remove_interfaceconnection()
@@ -492,42 +493,46 @@ Partial Public Class frmdesmain
             Dim pos As Integer
             Dim neg As Integer
             Dim j As Integer
-            ' Line numbers are 1-based and line n is held in Line1(n-1). Each slot from the
-            ' removed line onward takes the geometry and colour of the next one. For example, with
-            ' ln = 4 and lineno = 2, Line1(1) gets Line1(2) and Line1(2) gets Line1(3). The last
-            ' slot is then dropped.
-            For i = lineno To ln - 1
-                pos = i - 1
-                neg = lineno + 1
-                j = lineno
-                cmd = New OleDbCommand("UPDATE ip SET lineno = " & j & " where lineno = " & neg, con)
-                cmd.ExecuteNonQuery()
+            ' Line number 0 (an interface that is not connected, or is connected through its
+            ' sub-interfaces) has no line of its own, so no line is removed and none renumbered.
+            If lineno > 0 Then
+                ' Line numbers are 1-based and line n is held in Line1(n-1). Each slot from the
+                ' removed line onward takes the geometry and colour of the next one. For example,
+                ' with ln = 4 and lineno = 2, Line1(1) gets Line1(2) and Line1(2) gets Line1(3).
+                ' The last slot is then dropped.
+                For i = lineno To ln - 1
+                    pos = i - 1
+                    neg = lineno + 1
+                    j = lineno
+                    cmd = New OleDbCommand("UPDATE ip SET lineno = " & j & " where lineno = " & neg, con)
+                    cmd.ExecuteNonQuery()
 
-                If Not (Line1(pos + 1) Is Nothing) Then
+                    If Not (Line1(pos + 1) Is Nothing) Then
 
-                    If Not Line1(pos + 1).Name = "" And Line1(pos + 1).Visible = True Then
-                        Line1(pos).X1 = Line1(pos + 1).X1
-                        Line1(pos).X2 = Line1(pos + 1).X2
-                        Line1(pos).Y1 = Line1(pos + 1).Y1
-                        Line1(pos).Y2 = Line1(pos + 1).Y2
-                        Line1(pos).BorderColor = Line1(pos + 1).BorderColor
+                        If Not Line1(pos + 1).Name = "" And Line1(pos + 1).Visible = True Then
+                            Line1(pos).X1 = Line1(pos + 1).X1
+                            Line1(pos).X2 = Line1(pos + 1).X2
+                            Line1(pos).Y1 = Line1(pos + 1).Y1
+                            Line1(pos).Y2 = Line1(pos + 1).Y2
+                            Line1(pos).BorderColor = Line1(pos + 1).BorderColor
+                        End If
+
                     End If
 
-                End If
-
-            Next
-            booldoinvoke = False
-            picnetwork.Invalidate()
-            picnetwork.Refresh()
-            ShapeCon.Shapes.Remove(Line1(ln - 1))
-            Line1(ln - 1).Visible = False
-            Line1(ln - 1).Name = ""
-            ln = ln - 1
-            ReDim Preserve Line1(UBound(Line1) - 1)
-            ' Lowers every later line number by one so that the stored numbers keep matching the
-            ' shortened Line1 array.
-            cmd = New OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & lineno, con)
-            cmd.ExecuteNonQuery()
+                Next
+                booldoinvoke = False
+                picnetwork.Invalidate()
+                picnetwork.Refresh()
+                ShapeCon.Shapes.Remove(Line1(ln - 1))
+                Line1(ln - 1).Visible = False
+                Line1(ln - 1).Name = ""
+                ln = ln - 1
+                ReDim Preserve Line1(UBound(Line1) - 1)
+                ' Lowers every later line number by one so that the stored numbers keep matching
+                ' the shortened Line1 array.
+                cmd = New OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & lineno, con)
+                cmd.ExecuteNonQuery()
+            End If
 
             MsgBox("The Connection has been removed successfully", vbOKOnly, "Connection Removal Success")
         End If

@@ -44,6 +44,7 @@ Partial Public Class frmdesmain
             rs.Close()
 
         Else
+            rs.Close()
             ' With no direct ip row for this line, it is looked up through sub_int_det. The join
             ' puts the ip columns first, which shifts the position columns to 17 and 18 and the
             ' name to 14.
@@ -107,16 +108,19 @@ Partial Public Class frmdesmain
             rs.Close()
 
         Else
+            rs.Close()
             cmd = New OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = ? and  [ip].hostname = ? ", con)
             cmd.Parameters.AddWithValue("@lineno", line_num)
             cmd.Parameters.AddWithValue("@hostname", If(hname, ""))
 
             rs = cmd.ExecuteReader()
-            rs.Read()
-            xpos = rs.Item(17)
-            ypos = rs.Item(18)
-            strip = rs.Item(0)
-            hname = rs.Item(14)
+            If rs.HasRows Then
+                rs.Read()
+                xpos = rs.Item(17)
+                ypos = rs.Item(18)
+                strip = rs.Item(0)
+                hname = rs.Item(14)
+            End If
             rs.Close()
 
         End If
@@ -290,6 +294,7 @@ Partial Public Class frmdesmain
                         If e.X >= useddev(0, i) And e.X <= (useddev(0, i) + 50) And e.Y >= useddev(1, i) And e.Y <= (useddev(1, i) + 50) Then
                             gg = New MemoryStream(My.Resources.CROSS03)
                             picnetwork.Cursor = New Cursor(gg)
+                            Exit For
 
                         Else
                             picnetwork.Cursor = Cursors.Default
@@ -364,12 +369,17 @@ Partial Public Class frmdesmain
                     lab = rds.Item(6)
                     rds.Close()
                 Else
+                    rds.Close()
                     sql = New OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = ? and  [ip].hostname = ? ", con)
                     sql.Parameters.AddWithValue("@lineno", rt + 1)
                     sql.Parameters.AddWithValue("@hostname", If(dtname, ""))
                     rds = sql.ExecuteReader()
                     frame_connection = True
-                    rds.Read()
+                    If Not rds.Read() Then
+                        ' No row of the dragged host for this line: the end is another device's.
+                        rds.Close()
+                        Continue For
+                    End If
                     linktype = rds.Item(0)
                     ether = rds.Item(14)
                     lab = rds.Item(15)
@@ -408,6 +418,7 @@ Partial Public Class frmdesmain
                     lab = rds.Item(6)
                     rds.Close()
                 Else
+                    rds.Close()
                     sql = New OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = ? and  [ip].hostname = ? ", con)
                     sql.Parameters.AddWithValue("@lineno", rt + 1)
                     sql.Parameters.AddWithValue("@hostname", If(dtname, ""))
@@ -449,11 +460,16 @@ Partial Public Class frmdesmain
                     lab = rds.Item(6)
                     rds.Close()
                 Else
+                    rds.Close()
                     sql = New OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = ? and  [ip].hostname = ? ", con)
                     sql.Parameters.AddWithValue("@lineno", rt + 1)
                     sql.Parameters.AddWithValue("@hostname", If(dtname, ""))
                     rds = sql.ExecuteReader()
-                    rds.Read()
+                    If Not rds.Read() Then
+                        ' No row of the dragged host for this line: the end is another device's.
+                        rds.Close()
+                        Continue For
+                    End If
                     linktype = rds.Item(0)
                     ether = rds.Item(14)
                     lab = rds.Item(15)
@@ -485,6 +501,7 @@ Partial Public Class frmdesmain
                     lab = rds.Item(6)
                     rds.Close()
                 Else
+                    rds.Close()
                     sql = New OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = ? and  [ip].hostname = ? ", con)
                     sql.Parameters.AddWithValue("@lineno", rt + 1)
                     sql.Parameters.AddWithValue("@hostname", If(dtname, ""))

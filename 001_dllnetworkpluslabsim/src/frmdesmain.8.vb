@@ -271,7 +271,7 @@ Partial Public Class frmdesmain
 
                         conmove = False
                         picnetwork.Controls.Remove(ShapeCon)
-                        ShapeCon.Shapes.Remove(Line1(ln))
+                        ShapeCon.Shapes.Remove(Line1(ln - 1))
                         ln = ln - 1
                         ReDim Preserve Line1(ln)
 
@@ -329,8 +329,7 @@ Partial Public Class frmdesmain
                 seldev = useddev(2, tmpi)
                 devicenet = useddev(3, tmpi)
 
-                ' A model that matches none of these leaves strico at its previous value, so the
-                ' last icon set is stored.
+                ' A model that matches none of these keeps its own icon.
                 If (seldev = "2501") Or (seldev = "2503") Or (seldev = "2610") Or (seldev = "2620") Or _
                 (seldev = "805") Or (seldev = "806") Or (seldev = "1710") Or (seldev = "1720") Or _
                 (seldev = "2621") Or (seldev = "3620") Or (seldev = "3640") Then
@@ -344,6 +343,8 @@ Partial Public Class frmdesmain
                     strico = gstrpath & "\app-server.ico"
                 ElseIf (seldev = "AccessPoint") Then
                     strico = gstrpath & "\access-point.ico"
+                Else
+                    strico = useddev(4, tmpi)
                 End If
                 ' The device's top-left corner jumps to the click point.
                 useddev(0, tmpi) = xcord
@@ -486,16 +487,19 @@ Partial Public Class frmdesmain
                     s_lblx = useddev(0, tmpi) + 30
                     s_lbly = useddev(1, tmpi) + 15
                     lblindex = tmpi
+                    Dim frmint As New frminterfaces
                     num = add_interfacesto_listbox(tmpi)
                     If seldev = "Frame Relay" Then
-                        blvl_select = add_subinterfaceto_listbox(tmpi)
+                        blvl_select = add_subinterfaceto_listbox(tmpi, frmint)
                     End If
 
 
-                    ' Frame Relay devices also count sub-interface rows. Only when both are absent
-                    ' does this report no free interfaces, leaving fvalue False.
+                    ' Frame Relay devices also count sub-interface rows, and their interfaces are
+                    ' listed in the dialog shown below. Only when both are absent does this report
+                    ' no free interfaces, leaving fvalue False.
                     If num = 0 And Not blvl_select Then
                         MsgBox("There are no free interfaces for this device", MsgBoxStyle.Critical)
+                        frmint.Dispose()
                         booldoinvoke = False
                         picnetwork.Invalidate()
                         picnetwork.Refresh()
@@ -507,10 +511,8 @@ Partial Public Class frmdesmain
                     conmove = False
                     fvalue = True
 
-                    Dim frmint As New frminterfaces
 
-
-                    cmd = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and todevice <> 'NA' ", con)
+                    cmd = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and (todevice <> 'NA' or todevice is null) ", con)
                     cmd.Parameters.AddWithValue("@hostname", If(useddev(3, tmpi), ""))
                     cmd.Parameters.AddWithValue("@int_category", If(int_cat, ""))
                     rs = cmd.ExecuteReader
@@ -530,6 +532,7 @@ Partial Public Class frmdesmain
 
                     ' Blocks until the interface dialog closes.
                     frmint.ShowDialog()
+                    frmint.Dispose()
 
                     Exit For
 
@@ -546,12 +549,11 @@ Partial Public Class frmdesmain
 
 
     End Function
-    Private Function add_subinterfaceto_listbox(ByVal tmpi As Integer) As Boolean
+    Private Function add_subinterfaceto_listbox(ByVal tmpi As Integer, ByVal frmint As frminterfaces) As Boolean
         Dim temp_cmd As OleDb.OleDbCommand
         Dim rstemp1 As OleDb.OleDbDataReader
         Dim rstemp2 As OleDb.OleDbDataReader
         Dim tempint As Integer
-        Dim frmint As New frminterfaces
         Dim tempref As Integer = 0
         Dim bol_connected_or_not As Boolean
         bol_connected_or_not = False
@@ -592,7 +594,7 @@ Partial Public Class frmdesmain
         Dim num As Integer
         ' Same filter as the dialog list in conmove_istrue, but this only counts rows. Rows whose
         ' todevice is 'NA' are excluded.
-        cmd = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and todevice <> 'NA' ", con)
+        cmd = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and (todevice <> 'NA' or todevice is null) ", con)
         cmd.Parameters.AddWithValue("@hostname", If(useddev(3, tmpi), ""))
         cmd.Parameters.AddWithValue("@int_category", If(int_cat, ""))
         rs = cmd.ExecuteReader

@@ -12,14 +12,13 @@ Partial Public Class frmdesmain
         Dim devheight As Integer
         Dim macwidth As Integer
         Dim macheight As Integer
+
+
+        ' Paint draws on every repaint, so an uncovered or resized window shows the design too.
+        ' Every caller that wants the canvas redrawn clears booldoinvoke first, and Paint sets it
+        ' True at the end.
         Dim macfont As Font = New Font("Arial", 10, FontStyle.Regular)
         Dim macbrush As SolidBrush = New SolidBrush(Color.Black)
-
-
-        ' Paint draws only while booldoinvoke is False and sets it True at the end. Every caller
-        ' that wants the canvas redrawn clears it first. Any other repaint leaves the devices and
-        ' labels undrawn.
-        If ModNwdes.booldoinvoke = True Then Exit Sub
         If strico <> "" Then
             ' This loop includes the empty slot at dv, which the empty-coordinate check skips.
             For i As Integer = 0 To dv
@@ -44,14 +43,16 @@ Partial Public Class frmdesmain
                 e.Graphics.DrawString(device_int(0), macfont, macbrush, CType(macwidth, Single), CType(macheight, Single))
             Next
         End If
+        macfont.Dispose()
+        macbrush.Dispose()
         ModNwdes.booldoinvoke = True
     End Sub
     Private Sub picnetwork_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles picnetwork.DragDrop
-        ' DragEventArgs X and Y are in screen coordinates. The interface and device handlers use
-        ' this client-relative point instead.
+        ' DragEventArgs X and Y are in screen coordinates. The drop check and the interface and
+        ' device handlers use this client-relative point instead.
         localmouseposition = picnetwork.PointToClient(Cursor.Position)
         ' A drop onto an existing device does nothing beyond the cursor reset done in the check.
-        If condfor_picdragdrop(e.X, e.Y) = True Then
+        If condfor_picdragdrop(localmouseposition.X, localmouseposition.Y) = True Then
         ElseIf picdrag = True Then
             condfor_picdragtrue(e.X, e.Y)
         ElseIf seldev = "Serial" Or seldev = "Ethernet" Or seldev = "IsdnBri" Or seldev = "Frame Relay" Or seldev = "Fast Ethernet" Or seldev = "Gigabit Ethernet" Or seldev = "Console" Or seldev = "Wireless" Or seldev = "Cross Ethernet" Then
@@ -69,7 +70,7 @@ Partial Public Class frmdesmain
             If useddev(0, r) <> "" And useddev(1, r) <> "" Then
                 If seldev <> "" Then
                     If xcord > useddev(0, r) And xcord < useddev(0, r) + 40 And ycord > useddev(1, r) And ycord < useddev(1, r) + 40 Then
-                        If seldev <> "Serial" And seldev <> "Ethernet" And seldev <> "IsdnBri" And seldev <> "Frame Relay" And seldev <> "Fast Ethernet" And seldev <> "Gigabit Ethernet" Then
+                        If seldev <> "Serial" And seldev <> "Ethernet" And seldev <> "IsdnBri" And seldev <> "Frame Relay" And seldev <> "Fast Ethernet" And seldev <> "Gigabit Ethernet" And seldev <> "Console" And seldev <> "Wireless" And seldev <> "Cross Ethernet" Then
                             picnetwork.Cursor = Cursors.Default
                             Return True
                         End If
@@ -130,7 +131,7 @@ Partial Public Class frmdesmain
                     ModNwdes.fromdevice = useddev(3, indexint)
                     ' A null hostname is sent as an empty string. Only unconnected interfaces of
                     ' the mapped category are listed.
-                    cmd = New OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and todevice <> 'NA' ", ModNwdes.con)
+                    cmd = New OleDbCommand("select * from ip where hostname = ? and connected = false and int_category = ? and (todevice <> 'NA' or todevice is null) ", ModNwdes.con)
                     cmd.Parameters.AddWithValue("?", If(useddev(3, indexint), ""))
                     cmd.Parameters.AddWithValue("?", ModNwdes.int_cat)
                     myreader2 = cmd.ExecuteReader
@@ -269,12 +270,16 @@ Partial Public Class frmdesmain
                 ' opens.
                 genandsavemacadd()
                 ff.ShowDialog()
+                ff.Dispose()
             ElseIf seldev = "Server" Then
                 frs.ShowDialog()
+                frs.Dispose()
             ElseIf seldev = "AccessPoint" Then
                 fap.ShowDialog()
+                fap.Dispose()
             Else
                 frm.ShowDialog()
+                frm.Dispose()
             End If
 
             ModNwdes.booldoinvoke = False

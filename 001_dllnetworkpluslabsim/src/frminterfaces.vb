@@ -121,9 +121,9 @@ Public Class frminterfaces
         End If
         rs.Close()
         Dim lno As Integer
-        ' lno is the first sun_int_num in ascending order for this interface, or 0 when it has no
-        ' sub-interfaces. The new row gets lno + 1.
-        cmd = New OleDbCommand("SELECT sun_int_num,lineno FROM sub_int_det where ref = " & ip_index & " ORDER BY sun_int_num ", Con)
+        ' lno is the highest sun_int_num of this interface, or 0 when it has no sub-interfaces. The
+        ' new row gets lno + 1.
+        cmd = New OleDbCommand("SELECT sun_int_num,lineno FROM sub_int_det where ref = " & ip_index & " ORDER BY sun_int_num DESC ", Con)
         rs = cmd.ExecuteReader
         If rs.HasRows Then
             rs.Read()
@@ -246,7 +246,8 @@ Public Class frminterfaces
             If rs.Item(0) <> "UA" And rs.Item(0) <> "" And rs.Item(0) <> "NA" Then
                 MsgBox("I.P Address Configured on this Interface will be removed", MsgBoxStyle.Information)
                 ' Both address and mask are reset to "UA" so the interface holds no IP settings
-                ' once it carries frame relay.
+                ' once it carries frame relay. The reader is closed before the update.
+                rs.Close()
                 cmd = New OleDbCommand("UPDATE ip SET ipadd = 'UA',maskadd = 'UA' where hostname = ? and interfacetype = ?", Con)
                 AddTextParameter(cmd, condev)
                 AddTextParameter(cmd, selinterface)
@@ -267,6 +268,7 @@ Public Class frminterfaces
             rs.Read()
             If rs.Item(0) <> "UA" And rs.Item(0) <> "" Then
                 MsgBox("I.P Address Configured on this Interface will be removed", MsgBoxStyle.Information)
+                rs.Close()
                 cmd = New OleDbCommand("UPDATE ip SET ipadd = 'UA',maskadd = 'UA' where hostname = ? and interfacetype = ?", Con)
                 AddTextParameter(cmd, fromdevice)
                 AddTextParameter(cmd, frominterface)

@@ -43,9 +43,9 @@ Public Class frmremcon
             frm.lbltext.Text = "Please select the Subinterface to remove"
             from_rem_con = True
             frm.ShowDialog()
-            frm.Dispose()
 
         End If
+        frm.Dispose()
 
     End Sub
 
@@ -75,7 +75,7 @@ Public Class frmremcon
             Else
                 selinterface = remint_val
                 cmdremove.Enabled = False
-                lstRemInt.Items.Remove(lstRemInt.SelectedIndex)
+                lstRemInt.Items.RemoveAt(lstRemInt.SelectedIndex)
                 Me.Close()
             End If
         End If
