@@ -221,7 +221,7 @@ Partial Public Class frmdesmain
             colcount = rd.FieldCount - 1
             For i As Integer = 0 To colcount
                 myvar = ""
-                myvar = rd(i)
+                myvar = IIf(IsDBNull(rd(i)), "", rd(i))
                 ' An empty interfacetype is written as "UA" so it does not appear as a blank line.
                 If rd.GetName(i) = "interfacetype" And myvar = "" Then
                     myvar = "UA"
