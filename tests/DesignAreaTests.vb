@@ -66,6 +66,17 @@ Public Class DesignAreaTests
                End Sub
     End Function
 
+    ' Remove Connection on the device at (x, y): the interface picked, Remove confirmed
+    Private Sub RemoveConnection(ByVal x As Integer, ByVal y As Integer, ByVal name As String)
+        Using New Dialogs(Sub(f)
+                              Dim r As frmremcon = f
+                              r.lstRemInt.SelectedItem = name
+                              r.cmdremove.PerformClick()
+                          End Sub, Dialogs.Press("Yes"), Dialogs.Press("OK"))
+            Menu(x, y, frm.mnuremcon)
+        End Using
+    End Sub
+
     ' A cable dropped on the device at (x1, y1), then a click on the one at (x2, y2)
     Private Sub Connect(ByVal cable As String, ByVal x1 As Integer, ByVal y1 As Integer, ByVal if1 As String, ByVal x2 As Integer, ByVal y2 As Integer, ByVal if2 As String)
         Using New Dialogs(Pick(if1), Pick(if2))
@@ -367,13 +378,7 @@ Public Class DesignAreaTests
     Public Sub RemoveAConnection()
         Place("2501", 40, 40, "2501", 240, 40)
         Connect("Serial", 40, 40, "Serial0", 240, 40, "Serial0")
-        Using New Dialogs(Sub(f)
-                              Dim r As frmremcon = f
-                              r.lstRemInt.SelectedItem = "Serial0"
-                              r.cmdremove.PerformClick()
-                          End Sub, Dialogs.Press("Yes"), Dialogs.Press("OK"))
-            Menu(45, 45, frm.mnuremcon)
-        End Using
+        RemoveConnection(45, 45, "Serial0")
         Assert.Equal({"R1:False:UA:0", "R2:False:UA:0"}, Rows("select hostname,connected,todevice,lineno from ip where interfacetype='Serial0' order by hostname").Select(Function(r) String.Join(":", r)))
         Assert.Equal(0, ln)
         Assert.False(frm.Line1(0).Visible)
@@ -400,13 +405,7 @@ Public Class DesignAreaTests
         Assert.Equal("R2 R3", far)
         FirstLinkRemoved()
         ' Serial0 itself, still joined to R3 through Serial0.2, is removed: the line to R3 stays
-        Using New Dialogs(Sub(f)
-                              Dim r As frmremcon = f
-                              r.lstRemInt.SelectedItem = "Serial0"
-                              r.cmdremove.PerformClick()
-                          End Sub, Dialogs.Press("Yes"), Dialogs.Press("OK"))
-            Menu(105, 105, frm.mnuremcon)
-        End Using
+        RemoveConnection(105, 105, "Serial0")
         Assert.Equal(1, ln)
         Assert.Equal("130,115,280,315,True", Line(0))
     End Sub
@@ -430,13 +429,7 @@ Public Class DesignAreaTests
     Public Sub RemovingALinkRenumbersTheLaterOnes()
         ThreeRouters()
         Dim third As String = Line(2)
-        Using New Dialogs(Sub(f)
-                              Dim r As frmremcon = f
-                              r.lstRemInt.SelectedItem = "Serial1"
-                              r.cmdremove.PerformClick()
-                          End Sub, Dialogs.Press("Yes"), Dialogs.Press("OK"))
-            Menu(245, 45, frm.mnuremcon)
-        End Using
+        RemoveConnection(245, 45, "Serial1")
         Assert.Equal({"R1:Serial0:1", "R1:Ethernet0:2", "R2:Serial0:1", "R3:Ethernet0:2"},
                      Rows("select hostname,interfacetype,lineno from ip where lineno<>0 order by hostname,lineno").Select(Function(r) String.Join(":", r)))
         Assert.Equal(2, ln)
