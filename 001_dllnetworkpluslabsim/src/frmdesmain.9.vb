@@ -327,6 +327,11 @@ Partial Public Class frmdesmain
             picnetwork.Invalidate()
             picnetwork.Refresh()
         End If
+        ' The dialogs that were not shown are disposed too; the shown one is already.
+        frm.Dispose()
+        ff.Dispose()
+        frs.Dispose()
+        fap.Dispose()
 
     End Sub
     ''' <summary>

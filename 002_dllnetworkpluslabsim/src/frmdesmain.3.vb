@@ -446,10 +446,12 @@ Partial Public Class frmdesmain
                     strico = gstrpath & "\wireless.ico"
                 End If
 
-                b = New Bitmap(File.OpenRead(strico))
+                Dim icostream As FileStream = File.OpenRead(strico)
+                b = New Bitmap(icostream)
                 ' DoDragDrop does not return until the drop ends or is cancelled.
                 tree.DoDragDrop(b, DragDropEffects.Copy)
                 b.Dispose()
+                icostream.Close()
 
             End If
         Catch ex As Exception

@@ -541,17 +541,19 @@ Partial Public Class frmdesmain
         ' Callers set booldoinvoke to False before Invalidate, and this handler sets it back to
         ' True at the end.
 
-        ' Devices are drawn only once strico holds an icon path. Each icon is loaded from its file
-        ' and disposed after drawing, and the hostname goes 30 px below it.
+        ' Devices are drawn only once strico holds an icon path. Each icon is loaded from its file,
+        ' and the bitmap and the file are closed after drawing. The hostname goes 30 px below it.
         If strico <> "" Then
             For i = 0 To DeviceCount
                 If useddev(0, i) <> "" And useddev(1, i) <> "" Then
-                    Dim bmp As New Bitmap(File.OpenRead(useddev(4, i)))
+                    Dim icostream As FileStream = File.OpenRead(useddev(4, i))
+                    Dim bmp As New Bitmap(icostream)
                     x_int = useddev(0, i)
                     y_int = useddev(1, i)
                     e.Graphics.DrawImage(bmp, x_int, y_int)
                     e.Graphics.DrawString(useddev(3, i), ftype, Drawbrush, x_int, y_int + 30)
                     bmp.Dispose()
+                    icostream.Close()
                 End If
             Next
         End If

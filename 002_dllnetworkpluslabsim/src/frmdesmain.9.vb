@@ -366,6 +366,12 @@ spaddturn1:
 
         End If
 
+        ' The dialogs that were not shown are disposed too; the shown one is already.
+        ipassignfrm.Dispose()
+        ipv4propfrm.Dispose()
+        dhcpserversettings.Dispose()
+        friendlydevoptions.Dispose()
+
     End Sub
 
     Private Sub genandsavemacadd()
