@@ -23,9 +23,9 @@ Partial Public Class frmdesmain
     ''' <summary>
     ''' Declared without bounds, so it stays Nothing until ReDim sizes it.
     ''' </summary>
-    Private useddev(,) As String 'Array containing the location of a device in terms of bclickx, bclicky and hexdec (DeviceCount)
-    Private DeviceCount As Int32 'Used to read the hex value of a device
-    Private CursorRow, CursorColumn, DevicePort As Int32
+    Private useddev(,) As String 'One column a device: x, y, model, hostname and icon path (rows 0 to 4)
+    Private DeviceCount As Int32 'Number of devices on the design area, the next free column of useddev
+    Private _routerCount, _switchCount, _pcCount As Int32 'numbers behind the default hostnames R1, SW1, PC1
     Private linex, liney As Int32
     Private dbclickx, dbclicky As Int32
     Private conmove As Boolean
@@ -49,9 +49,9 @@ Partial Public Class frmdesmain
     Public ShapeCon As ShapeContainer
 
     'Minimizing from form code
-    Private _savedRow, _accessPointCount, _wirePort As Int32
+    Private _serverCount, _accessPointCount, _wirelessPcCount As Int32 'and SR1, AP1, WP1
     Private localmouseposition As Point
-    Private Const SC_RESTORE As Integer = 0
+    Private Const SIZE_RESTORED As Integer = 0
     ''' <summary>
     ''' WM_SIZE, SIZE_MINIMIZED and SIZE_MAXIMIZED hold the Win32 values of the WM_SIZE message and
     ''' its wParam codes, so they must not be renumbered.

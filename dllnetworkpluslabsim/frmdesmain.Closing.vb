@@ -7,13 +7,12 @@ Partial Public Class frmdesmain
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
 
-        ' Message 5 is WM_SIZE. For it, wParam 2 means maximized and 0 means restored, and both
-        ' redraw the diagram. Minimized (1) draws nothing.
-        If m.Msg = 5 Then
+        ' Maximized and restored both redraw the diagram; minimized draws nothing.
+        If m.Msg = WM_SIZE Then
             Select Case m.WParam.ToInt64
-                Case 1
+                Case SIZE_MINIMIZED
 
-                Case 2
+                Case SIZE_MAXIMIZED
                     If DeviceCount > 0 Then
                         ' The flag is cleared before redrawing so the check after MyBase.WndProc
                         ' does not repaint a second time for the same message.
@@ -22,7 +21,7 @@ Partial Public Class frmdesmain
                         picnetwork.Refresh()
                     End If
 
-                Case 0
+                Case SIZE_RESTORED
                     If DeviceCount > 0 Then
                         booldoinvoke = False
                         picnetwork.Invalidate()
@@ -47,7 +46,6 @@ Partial Public Class frmdesmain
 
         Dim res As Integer
         Me.Cursor = Cursors.WaitCursor
-        Dim evth As Boolean = e.Cancel
         ' Runs before any branch, so the window position is stored even when the close is
         ' cancelled.
         saveform_settings()
@@ -64,14 +62,11 @@ Partial Public Class frmdesmain
             Thread.Sleep(5000)
             Me.Cursor = Cursors.Default
             Me.Dispose()
-            evth = False
         Else
             Select Case e.CloseReason
                 Case System.Windows.Forms.CloseReason.UserClosing
                     If picedit And mnusave_file = False Then
-                        ' OkCancel (1) plus AbortRetryIgnore (2) gives style 3, the Yes/No/Cancel
-                        ' set, which is why the result is compared with vbYes, vbNo and vbCancel.
-                        res = MsgBox("Do you want to save the network", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question, "Save the Network?")
+                        res = MsgBox("Do you want to save the network", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "Save the Network?")
                         If res = vbYes AndAlso proctoquitwith_saving() Then
                             checkfor_netdefileexists()
                             Thread.Sleep(5000)
@@ -90,7 +85,6 @@ Partial Public Class frmdesmain
                             ' Cancel, or a dismissed save dialog, keeps the form open. Exit Sub
                             ' skips Dispose, and the tables are left as they are.
                             e.Cancel = True
-                            evth = e.Cancel
                             Me.Cursor = Cursors.Default
 
                             Exit Sub
@@ -189,9 +183,9 @@ Partial Public Class frmdesmain
         save_devcatdet(sw)
         add_subinterface_table_entries(sw)
         sw.WriteLine("<deviceindex>")
-        sw.WriteLine(CursorRow)
-        sw.WriteLine(CursorColumn)
-        sw.WriteLine(DevicePort)
+        sw.WriteLine(_routerCount)
+        sw.WriteLine(_switchCount)
+        sw.WriteLine(_pcCount)
         sw.WriteLine("<description>")
         ' The '#' separator and the label are written only when a label exists.
         If txtnetlabel.Text <> "" Then
@@ -311,9 +305,9 @@ Partial Public Class frmdesmain
             Else 'if the subsequent record has a different device index than the previous record
                 ' For example, device "Router" with host "R1" writes "<Router>", "[R1]", xpos,
                 ' ypos, then the 11 interface lines.
-                dev_index = myrd(0) ' step 1
+                dev_index = myrd(0)
                 scat = "<" & dev_index & ">"
-                hname = myrd(1) ' step 2
+                hname = myrd(1)
                 sname = "[" & hname & "]"
                 sw.WriteLine(scat)
                 sw.WriteLine(sname)

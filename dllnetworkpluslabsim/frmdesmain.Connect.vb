@@ -188,8 +188,8 @@ Partial Public Class frmdesmain
                         Dim msg_mouse As Integer
 
                         msg_mouse = MsgBox("Please select the appropriate place to make the Connection." & vbCrLf & "Click on Cancel to cancel this connection", MsgBoxStyle.OkCancel, "Improper Selection")
-                        ' 2 is Cancel. It drops the pending line and leaves connect mode.
-                        If msg_mouse = 2 Then
+                        ' Cancel drops the pending line and leaves connect mode.
+                        If msg_mouse = vbCancel Then
                             conmove = False
                             picnetwork.Controls.Remove(ShapeCon)
                             ShapeCon.Shapes.Remove(Line1(ln - 1))

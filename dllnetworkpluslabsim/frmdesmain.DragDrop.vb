@@ -346,17 +346,17 @@ spaddturn1:
             ReDim Preserve useddev(4, DeviceCount)
 
         ElseIf seldev = "2501" Or seldev = "2503" Or seldev = "2610" Or seldev = "2620" Or seldev = "805" Or seldev = "806" Or seldev = "1710" Or seldev = "1720" Or seldev = "2621" Or seldev = "3620" Or seldev = "3640" Then
-            CursorRow = CursorRow - 1
+            _routerCount = _routerCount - 1
         ElseIf seldev = "2950" Or seldev = "1912" Or seldev = "2960-24TT-L" Or seldev = "2960-8TC-L" Or seldev = "2970G-24T" Then
-            CursorColumn = CursorColumn - 1
+            _switchCount = _switchCount - 1
         ElseIf seldev = "PC" Then
-            DevicePort = DevicePort - 1
+            _pcCount = _pcCount - 1
         ElseIf seldev = "Server" Then
-            _savedRow = _savedRow - 1
+            _serverCount = _serverCount - 1
         ElseIf seldev = "AccessPoint" Then
             _accessPointCount = _accessPointCount - 1
         ElseIf seldev = "Wireless PC" Then
-            _wirePort = _wirePort - 1
+            _wirelessPcCount = _wirelessPcCount - 1
         End If
 
         If DeviceCount > 0 Then
@@ -429,24 +429,24 @@ spaddturn1:
         If seldev = "2501" Or seldev = "2503" Or seldev = "2610" Or seldev = "2620" Or seldev = "805" Or seldev = "806" Or seldev = "1710" Or seldev = "1720" Or seldev = "2621" Or seldev = "3620" _
 Or seldev = "3640" Then
             ' Each family keeps its own counter for default names: the third router becomes "R3".
-            CursorRow = CursorRow + 1
-            devicenet = "R" & CursorRow
+            _routerCount = _routerCount + 1
+            devicenet = "R" & _routerCount
             strico = gstrpath & "\router.ico"
 
         ElseIf seldev = "2950" Or seldev = "1912" Or seldev = "2960-24TT-L" Or seldev = "2960-8TC-L" Or seldev = "2970G-24T" Then
-            CursorColumn = CursorColumn + 1
-            devicenet = "SW" & CursorColumn
+            _switchCount = _switchCount + 1
+            devicenet = "SW" & _switchCount
             strico = gstrpath & "\switch.ico"
 
 
         ElseIf seldev = "PC" Then
-            DevicePort = DevicePort + 1
-            devicenet = "PC" & DevicePort
+            _pcCount = _pcCount + 1
+            devicenet = "PC" & _pcCount
             strico = gstrpath & "\Pc04.ico"
 
         ElseIf seldev = "Server" Then
-            _savedRow = _savedRow + 1
-            devicenet = "SR" & _savedRow
+            _serverCount = _serverCount + 1
+            devicenet = "SR" & _serverCount
             strico = gstrpath & "\app-server.ico"
 
         ElseIf seldev = "AccessPoint" Then
@@ -455,8 +455,8 @@ Or seldev = "3640" Then
             strico = gstrpath & "\access-point.ico"
 
         ElseIf seldev = "Wireless PC" Then
-            _wirePort = _wirePort + 1
-            devicenet = "WP" & _wirePort
+            _wirelessPcCount = _wirelessPcCount + 1
+            devicenet = "WP" & _wirelessPcCount
             strico = gstrpath & "\Pc04.ico"
 
         End If

@@ -13,11 +13,11 @@ Partial Public Class frmdesmain
         picedit = False
         init_txtclk = False
         init_txtclk1 = False
-        CursorRow = 0
+        _routerCount = 0
         ' The tables are cleared before anything else, so each opening of this window starts from
         ' an empty topology. This needs con to be open already.
         delete_tableentries()
-        DeviceCount = 0 : CursorColumn = 0 : DevicePort = 0 : ln = 0
+        DeviceCount = 0 : _switchCount = 0 : _pcCount = 0 : ln = 0
         ' With DeviceCount 0 this makes a 5 by 1 array. Each column is one device and rows 0 to 4
         ' hold its fields.
         ReDim useddev(4, DeviceCount)

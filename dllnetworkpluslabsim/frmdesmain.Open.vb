@@ -236,13 +236,13 @@ Partial Public Class frmdesmain
                     If sr = "<deviceindex>" Then
                         sr = rr.ReadLine()
                         sr = Trim(sr)
-                        CursorRow = CInt(sr)
+                        _routerCount = CInt(sr)
                         sr = rr.ReadLine()
                         sr = Trim(sr)
-                        CursorColumn = CInt(sr)
+                        _switchCount = CInt(sr)
                         sr = rr.ReadLine()
                         sr = Trim(sr)
-                        DevicePort = CInt(sr)
+                        _pcCount = CInt(sr)
                         Exit Do
                     End If
                 Loop

@@ -243,10 +243,10 @@ Partial Public Class frmdesmain
         If n = 0 Then
             ' With no devices left, the cursor and port reset and picedit goes False, so New will
             ' not ask to save.
-            CursorRow = 0
+            _routerCount = 0
 
-            CursorColumn = 0
-            DevicePort = 0
+            _switchCount = 0
+            _pcCount = 0
             picedit = False
         End If
     End Sub
@@ -385,11 +385,11 @@ Partial Public Class frmdesmain
         picedit = False
         init_txtclk = False
         init_txtclk1 = False
-        CursorRow = 0
+        _routerCount = 0
         pgmexit()
         DeviceCount = 0
-        CursorColumn = 0
-        DevicePort = 0
+        _switchCount = 0
+        _pcCount = 0
         ln = 0
         ' useddev keeps five rows per device, with one empty column to start.
         ReDim useddev(4, DeviceCount)

@@ -16,7 +16,7 @@ Partial Public Class SaveOpenExportTests
             Dim useddev = CType(Field(frm, "useddev"), String(,))
             Assert.Equal({"100 80 2501 R1", "400 80 2501 R-2", "100 300 2950 SW1"},
                          Enumerable.Range(0, Field(frm, "DeviceCount")).Select(Function(i) String.Join(" ", useddev(0, i), useddev(1, i), useddev(2, i), useddev(3, i))))
-            Assert.Equal({2, 1, 0}, {Field(frm, "CursorRow"), Field(frm, "CursorColumn"), Field(frm, "DevicePort")})
+            Assert.Equal({2, 1, 0}, {Field(frm, "_routerCount"), Field(frm, "_switchCount"), Field(frm, "_pcCount")})
             Assert.Equal("Lab one", frm.txtnetlabel.Text)
             Assert.Equal("Two routers and a switch", frm.txtnetdes.Text)
         End Using

@@ -20,22 +20,20 @@ Partial Public Class frmdesmain
 
 #End Region
     ''' <summary>
-    ''' Repaints the network picture after the window is sized. WM_SIZE is 5, and its wParam is 0
-    ''' for restored, 1 for minimized and 2 for maximized. Nothing is redrawn while no device is
-    ''' placed (dv = 0).
+    ''' Repaints the network picture after the window is sized. Nothing is redrawn while no device
+    ''' is placed (dv = 0).
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        Const WM_SIZE As Integer = 5
         If m.Msg = WM_SIZE Then
             ' A minimized window has nothing visible, so no redraw is done here.
-            If m.WParam.ToInt64() = 1 Then
-            ElseIf m.WParam.ToInt64() = 2 Then
+            If m.WParam.ToInt64() = SIZE_MINIMIZED Then
+            ElseIf m.WParam.ToInt64() = SIZE_MAXIMIZED Then
                 If dv > 0 Then
                     booldoinvoke = False
                     Me.picnetwork.Invalidate()
                     Me.picnetwork.Refresh()
                 End If
-            ElseIf m.WParam.ToInt64() = 0 Then
+            ElseIf m.WParam.ToInt64() = SIZE_RESTORED Then
                 If dv > 0 Then
                     booldoinvoke = False
                     Me.picnetwork.Invalidate()
@@ -71,7 +69,7 @@ Partial Public Class frmdesmain
         ElseIf e.CloseReason = CloseReason.UserClosing Then
             Dim strmsg As Integer
             If picedit = True And mnusave_file = False Then
-                strmsg = MsgBox("Do you want to save the network", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Save the Network?")
+                strmsg = MsgBox("Do you want to save the network", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Save the Network?")
                 If strmsg = MsgBoxResult.Yes AndAlso proctoquitwith_saving() Then
                     checkfor_netdefileexists()
                     Thread.Sleep(5000)

@@ -224,9 +224,8 @@ Partial Public Class frmdesmain
         If dv > 0 Then
             Dim restoreondel As Integer
             restoreondel = MsgBox("Are you sure you want to remove the Device", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Confirm Remove Device")
-            ' 6 is the Yes result of MsgBox. The canvas below is cleared and repainted even when
-            ' the user answers No.
-            If restoreondel = 6 Then
+            ' The canvas below is cleared and repainted even when the user answers No.
+            If restoreondel = vbYes Then
                 procto_remcon()
                 procto_remsubinterface()
                 procto_remove_allinterfaces()

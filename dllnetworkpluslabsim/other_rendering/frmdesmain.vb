@@ -58,7 +58,7 @@ Partial Public Class frmdesmain
     Dim ap As Integer
     Dim wp As Integer
     Dim localmouseposition As Point
-    Const SC_RESTORE As Integer = 0
+    Const SIZE_RESTORED As Integer = 0
     ''' <summary>
     ''' WM_SIZE is the Windows resize message, and SIZE_MINIMIZED and SIZE_MAXIMIZED are values its
     ''' wParam carries.
