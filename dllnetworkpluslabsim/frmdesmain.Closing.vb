@@ -230,7 +230,7 @@ Partial Public Class frmdesmain
         rd.Close()
     End Sub
     Private Sub save_devcatdet(ByVal sw As StreamWriter)
-        Dim dev_index As String
+        Dim devmodel As String
         Dim scat As String
         Dim hname As String
         Dim sname As String
@@ -242,8 +242,8 @@ Partial Public Class frmdesmain
         ' query starts again at that row, which matches both headers and so gets no repeated
         ' header. With no rows there is nothing to write.
         If myrd.Read() Then
-            dev_index = myrd(0)
-            scat = "<" & dev_index & ">"
+            devmodel = myrd(0)
+            scat = "<" & devmodel & ">"
             hname = myrd(1)
             sname = "[" & hname & "]"
             sw.WriteLine(scat)
@@ -258,7 +258,7 @@ Partial Public Class frmdesmain
         Do While myrd.Read
             ' A header is written whenever device or host differs from the previous row. The rows
             ' come ordered by device, so all rows of one host come together under a single header.
-            If dev_index = myrd(0) Then 'if the subsequent record have the same device index as the previous record
+            If devmodel = myrd(0) Then 'if the subsequent record have the same device model as the previous record
                 If hname = myrd(1) Then 'if the subsequent record have the same hostname as the previous record
                     ' Columns 2 to 12 give 11 lines per interface, interfacetype through ip_index.
                     For i As Integer = 2 To 12
@@ -302,11 +302,11 @@ Partial Public Class frmdesmain
                     Next
                 End If
 
-            Else 'if the subsequent record has a different device index than the previous record
+            Else 'if the subsequent record has a different device model than the previous record
                 ' For example, device "Router" with host "R1" writes "<Router>", "[R1]", xpos,
                 ' ypos, then the 11 interface lines.
-                dev_index = myrd(0)
-                scat = "<" & dev_index & ">"
+                devmodel = myrd(0)
+                scat = "<" & devmodel & ">"
                 hname = myrd(1)
                 sname = "[" & hname & "]"
                 sw.WriteLine(scat)

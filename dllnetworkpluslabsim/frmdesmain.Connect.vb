@@ -278,32 +278,20 @@ Partial Public Class frmdesmain
 
     Private Sub condfor_clkin_true(ByVal xcord As Integer, ByVal ycord As Integer, ByVal lbl_dev As Integer)
         'connection to the other Interface
-        Dim connecteddevice As String
-
-        connecteddevice = condev
-        Dim ConnectedDeviceInterfaceType As String
-        ConnectedDeviceInterfaceType = selinterface
-        Dim frmdeviceconnections As String
-        Dim fromtodevice As String
-        fromtodevice = fromdevice
         Dim act_dev As Integer
         'gets actual index in array of ip table for the selected device
         For act_dev = 0 To DeviceCount
             If useddev(3, act_dev) <> "" Then
-                If useddev(3, act_dev) = fromtodevice Then
+                If useddev(3, act_dev) = fromdevice Then
                     Exit For
                 End If
             End If
         Next
-        Dim respectivelabelx As Integer
-        Dim respectivelabely As Integer
         Dim x_respect As Integer
         Dim y_respect As Integer
         Dim label_x As Integer = 0
         Dim label_y As Integer = 0
         Dim subintid As Integer = 0
-        respectivelabelx = xcord
-        respectivelabely = ycord
 
         Dim con_label As OleDbCommand
         Dim con_lbl_read As OleDbDataReader
@@ -312,7 +300,7 @@ Partial Public Class frmdesmain
         ' the click point, then the fromdevice interface from that device's corner. Each call
         ' appends one entry to strint_text.
         If new_connection Then
-            Call drawlbl_move(ln, lbl_dev, act_dev, selinterface, respectivelabelx, respectivelabely, fromdevice, frominterface)
+            Call drawlbl_move(ln, lbl_dev, act_dev, selinterface, xcord, ycord, fromdevice, frominterface)
         Else
 
             con_label = New OleDbCommand("SELECT [sub_int_det].[label_x],[sub_int_det].[label_y] FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref]" & _
@@ -350,13 +338,11 @@ Partial Public Class frmdesmain
             con_label.ExecuteNonQuery()
 
         End If
-        frmdeviceconnections = fromdevice
-        ConnectedDeviceInterfaceType = frominterface
         x_respect = useddev(0, act_dev)
         y_respect = useddev(1, act_dev)
 
         If new_connection Then
-            Call drawlbl_move(ln, act_dev, lbl_dev, ConnectedDeviceInterfaceType, x_respect, y_respect, condev, selinterface)
+            Call drawlbl_move(ln, act_dev, lbl_dev, frominterface, x_respect, y_respect, condev, selinterface)
         Else
 
             con_label = New OleDbCommand("SELECT [sub_int_det].[label_x],[sub_int_det].[label_y] FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref]" & _
@@ -396,13 +382,12 @@ Partial Public Class frmdesmain
         Dim conaddinterface As frminterfaces
         Dim ConstrSubIP As Boolean = False
 
-        Dim strcon As String
         Dim intcnt As Integer
         Dim concmd As OleDbCommand
         Dim conrdr As OleDbDataReader
         Dim flag_conmove As Boolean
         flag_conmove = False
-        Dim condev_label_x As Integer
+        Dim condev_index As Integer
         Dim tmpi As Integer
         Dim intercon As String
         intercon = ""
@@ -418,7 +403,7 @@ Partial Public Class frmdesmain
             And ycord >= useddev(1, tmpi) And ycord <= useddev(1, tmpi) + 30) Then
                 lbl_x = useddev(0, tmpi) + 30
                 lbl_y = useddev(1, tmpi) + 15
-                condev_label_x = tmpi
+                condev_index = tmpi
 
                 ' For Frame Relay, sub-interfaces also count, and their interfaces are listed in the
                 ' dialog shown below. The message appears only when both checks come up empty.
@@ -468,8 +453,7 @@ Partial Public Class frmdesmain
                 conmove = True
             End If
         Next
-        strcon = flag_conmove & "#" & condev_label_x
-        Return strcon
+        Return flag_conmove & "#" & condev_index
     End Function
     Private Function add_subinterfaceto_listbox(ByVal tmpi As Integer, ByVal conaddinterface As frminterfaces) As Boolean
         Dim cmdsub As OleDbCommand
@@ -478,7 +462,6 @@ Partial Public Class frmdesmain
         Dim rcmdsub As OleDbCommand
         Dim constrSubIP As Boolean
         Dim previd, id As Integer
-        Dim formid As Boolean
 
         previd = 0
         ' Rows are ordered by ref, so repeated refs are adjacent and previd lets each interface be
@@ -504,11 +487,9 @@ Partial Public Class frmdesmain
 
         End While
         rdrsub.Close()
-        formid = constrSubIP
-        Return formid
+        Return constrSubIP
     End Function
     Private Function add_interfacesto_listbox(ByVal tmpi As Integer) As Integer
-        Dim formid As Integer
         Dim rcmd As OleDbCommand
         Dim rrdr As OleDbDataReader
         Dim intcnt As Integer
@@ -523,8 +504,7 @@ Partial Public Class frmdesmain
             intcnt = intcnt + 1
         End While
         rrdr.Close()
-        formid = intcnt
-        Return formid
+        Return intcnt
 
     End Function
     Private Sub picnetwork_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picnetwork.Paint

@@ -132,15 +132,15 @@ Partial Public Class frmdesmain
                 frdr.Close()
 
                 Dim linkname As String
-                Dim blnoframerelaysub As Boolean = False
+                Dim blnframerelaysub As Boolean = False
 
                 If seldev = "Frame Relay" Then
 
-                    Dim blncompname As Integer
-                    blncompname = 0
+                    Dim previd As Integer
+                    previd = 0
                     Dim ipindex As Integer
 
-                    ' Ordering by ref keeps repeated parents adjacent. blncompname remembers the
+                    ' Ordering by ref keeps repeated parents adjacent. previd remembers the
                     ' last ref so each parent interface is listed once. It starts at 0, so a ref
                     ' of 0 would be treated as already seen.
                     Dim framerelaysub As New OleDbCommand("SELECT [sub_int_det].ref FROM " _
@@ -151,9 +151,9 @@ Partial Public Class frmdesmain
 
                     While fdr.Read()
 
-                        blnoframerelaysub = True
+                        blnframerelaysub = True
 
-                        If blncompname <> fdr.Item(0) Then
+                        If previd <> fdr.Item(0) Then
 
                             ipindex = CType(fdr.Item(0), Integer)
 
@@ -167,7 +167,7 @@ Partial Public Class frmdesmain
                             End If
                             frdr1.Close()
 
-                            blncompname = ipindex
+                            previd = ipindex
 
                         End If
 
@@ -177,17 +177,17 @@ Partial Public Class frmdesmain
 
                 End If
 
-                ' spaddturn1 is used because the no-interface path has already repainted.
-                If (freeintfinlist = 0 And blnoframerelaysub = False And seldev = "Cloud") Then
+                ' skiprepaint is used because the no-interface path has already repainted.
+                If (freeintfinlist = 0 And blnframerelaysub = False And seldev = "Cloud") Then
                     linkname = gstrpath & "\imgCloud.ico"
 
-                    GoTo spaddturn1
-                ElseIf freeintfinlist = 0 And blnoframerelaysub = False Then
+                    GoTo skiprepaint
+                ElseIf freeintfinlist = 0 And blnframerelaysub = False Then
                     MsgBox("There are no free interfaces for this device", MsgBoxStyle.Critical)
                     booldoinvoke = False
                     picnetwork.Invalidate()
                     picnetwork.Refresh()
-                    GoTo spaddturn1
+                    GoTo skiprepaint
                 End If
 
                 booldoinvoke = False
@@ -205,7 +205,7 @@ Partial Public Class frmdesmain
                     picnetwork.Invalidate()
                     picnetwork.Refresh()
                     concancel = False
-                    GoTo spaddturn1
+                    GoTo skiprepaint
                 End If
 
                 booldoinvoke = False
@@ -231,16 +231,16 @@ Partial Public Class frmdesmain
                 conmove = True
 
                 ' Only the first device in array order whose box contains the point is linked.
-                GoTo spaddturn
+                GoTo repaintarea
 
             End If
 
         Next
-spaddturn:
+repaintarea:
         booldoinvoke = False
         picnetwork.Invalidate()
         picnetwork.Refresh()
-spaddturn1:
+skiprepaint:
 
     End Sub
     ''' <summary>
@@ -259,15 +259,15 @@ spaddturn1:
 
         friendlydevoptions = New frmaccesspoint
 
-        Dim delacts As Boolean
+        Dim hostexists As Boolean
 
         condfor_hostname()
 
-        delacts = checkfor_hostnameexists()
+        hostexists = checkfor_hostnameexists()
 
 
         'Send in the selected device and get the particular  device name
-        If devicenet <> "" And delacts = False Then
+        If devicenet <> "" And hostexists = False Then
 
 
             insert_devicenamestable()
@@ -578,8 +578,8 @@ Or seldev = "3640" Then
 
             dr.Read()
 
-            Dim confim As Boolean
-            confim = dr.Item(0)
+            Dim blnconfigurable As Boolean
+            blnconfigurable = dr.Item(0)
 
             Dim maxind As Integer
 
@@ -652,7 +652,7 @@ Or seldev = "3640" Then
                 MsgBox("error")
             End Try
 
-            If confim = True Then
+            If blnconfigurable = True Then
                 condfor_configurabledev()
             Else
                 condfor_nonconfigurabledev()

@@ -236,34 +236,34 @@ Partial Public Class frmdesmain
     Public Sub portsadd_ip(ByVal host_name As String)
         Dim strport As String = ""
         Dim cmd As OleDbCommand
-        Dim macad As Integer
+        Dim ipindex As Integer
         If ipassign_dev = "2950" Then
             ' Port indexes continue from the highest ip_index already stored. If the maximum is
             ' 40, a 2950 gets FastEthernet0/1 to 0/12 as 41 to 52, then re-reads the maximum and
             ' gives the FastEthernet1 uplink 53.
-            macad = fetch_maxindex
+            ipindex = fetch_maxindex
             For z As Integer = 1 To 12
                 strport = "FastEthernet0/" & z
-                macad = macad + 1
+                ipindex = ipindex + 1
                 ' strport is built only from fixed text and the loop counter.
-                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & macad & ")", con)
+                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
                 cmd.Parameters.AddWithValue("?", If(host_name, ""))
                 cmd.ExecuteNonQuery()
             Next
-            macad = fetch_maxindex
-            macad = macad + 1
+            ipindex = fetch_maxindex
+            ipindex = ipindex + 1
             ' Uplink rows fill todevice and tointerface with 'NA' and leave ipadd and maskadd
             ' unset. Port rows do the reverse. The 2950 uplink is categorised 'Ethernet', while
             ' the other models use 'FastEthernet'.
-            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('FastEthernet1',?,'NA','NA', 'Ethernet'," & macad & ")", con)
+            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('FastEthernet1',?,'NA','NA', 'Ethernet'," & ipindex & ")", con)
             cmd.Parameters.AddWithValue("?", If(host_name, ""))
             cmd.ExecuteNonQuery()
         ElseIf ipassign_dev = "2970G-24T" Then
-            macad = fetch_maxindex
+            ipindex = fetch_maxindex
             For z As Integer = 1 To 24
                 strport = "FastEthernet0/" & z
-                macad = macad + 1
-                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & macad & ")", con)
+                ipindex = ipindex + 1
+                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
                 cmd.Parameters.AddWithValue("?", If(host_name, ""))
                 cmd.ExecuteNonQuery()
             Next
@@ -271,78 +271,78 @@ Partial Public Class frmdesmain
             ' at 41 to 64 are followed by Gigabit ports at 65 and 66.
             For z As Integer = 1 To 2
                 strport = "Gigabit Ethernet0/" & z
-                macad = macad + 1
-                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & macad & ")", con)
+                ipindex = ipindex + 1
+                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
                 cmd.Parameters.AddWithValue("?", If(host_name, ""))
                 cmd.ExecuteNonQuery()
             Next
-            macad = fetch_maxindex
-            macad = macad + 1
-            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('FastEthernet1',?,'NA','NA', 'FastEthernet'," & macad & ")", con)
+            ipindex = fetch_maxindex
+            ipindex = ipindex + 1
+            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('FastEthernet1',?,'NA','NA', 'FastEthernet'," & ipindex & ")", con)
             cmd.Parameters.AddWithValue("?", If(host_name, ""))
             cmd.ExecuteNonQuery()
         ElseIf ipassign_dev = "2960-24TT-L" Then
-            macad = fetch_maxindex
+            ipindex = fetch_maxindex
             For z As Integer = 1 To 24
                 strport = "FastEthernet0/" & z
-                macad = macad + 1
-                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & macad & ")", con)
+                ipindex = ipindex + 1
+                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
                 cmd.Parameters.AddWithValue("?", If(host_name, ""))
                 cmd.ExecuteNonQuery()
             Next
             For z As Integer = 1 To 2
                 strport = "Gigabit Ethernet0/" & z
-                macad = macad + 1
-                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & macad & ")", con)
+                ipindex = ipindex + 1
+                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
                 cmd.Parameters.AddWithValue("?", If(host_name, ""))
                 cmd.ExecuteNonQuery()
             Next
-            macad = fetch_maxindex
-            macad = macad + 1
-            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('FastEthernet1',?,'NA','NA', 'FastEthernet'," & macad & ")", con)
+            ipindex = fetch_maxindex
+            ipindex = ipindex + 1
+            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('FastEthernet1',?,'NA','NA', 'FastEthernet'," & ipindex & ")", con)
             cmd.Parameters.AddWithValue("?", If(host_name, ""))
             cmd.ExecuteNonQuery()
         ElseIf ipassign_dev = "2960-8TC-L" Then
-            macad = fetch_maxindex
+            ipindex = fetch_maxindex
             For z As Integer = 1 To 8
                 strport = "FastEthernet0/" & z
-                macad = macad + 1
-                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & macad & ")", con)
+                ipindex = ipindex + 1
+                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
                 cmd.Parameters.AddWithValue("?", If(host_name, ""))
                 cmd.ExecuteNonQuery()
             Next
-            macad = fetch_maxindex
-            macad = macad + 1
-            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('Gigabit Ethernet0/1','NA','NA',?, 'Ethernet'," & macad & ")", con)
+            ipindex = fetch_maxindex
+            ipindex = ipindex + 1
+            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('Gigabit Ethernet0/1','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
             cmd.Parameters.AddWithValue("?", If(host_name, ""))
             cmd.ExecuteNonQuery()
-            macad = fetch_maxindex
-            macad = macad + 1
-            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('FastEthernet1',?,'NA','NA', 'FastEthernet'," & macad & ")", con)
+            ipindex = fetch_maxindex
+            ipindex = ipindex + 1
+            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('FastEthernet1',?,'NA','NA', 'FastEthernet'," & ipindex & ")", con)
             cmd.Parameters.AddWithValue("?", If(host_name, ""))
             cmd.ExecuteNonQuery()
         ElseIf ipassign_dev = "1912" Then
-            macad = fetch_maxindex
+            ipindex = fetch_maxindex
             For z As Integer = 1 To 12
                 strport = "Ethernet0/" & z
-                macad = macad + 1
-                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & macad & ")", con)
+                ipindex = ipindex + 1
+                cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('" & strport & "','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
                 cmd.Parameters.AddWithValue("?", If(host_name, ""))
                 cmd.ExecuteNonQuery()
             Next
-            macad = fetch_maxindex
-            macad = macad + 1
+            ipindex = fetch_maxindex
+            ipindex = ipindex + 1
             ' The two uplinks and Ethernet0 take consecutive indexes after one re-read of the
             ' maximum. With a maximum of 12, they get 13, 14 and 15.
-            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('FastEthernet0/26','NA','NA',?, 'Ethernet'," & macad & ")", con)
+            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('FastEthernet0/26','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
             cmd.Parameters.AddWithValue("?", If(host_name, ""))
             cmd.ExecuteNonQuery()
-            macad = macad + 1
-            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('FastEthernet0/27','NA','NA',?, 'Ethernet'," & macad & ")", con)
+            ipindex = ipindex + 1
+            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,ipadd,maskadd,hostname,int_category,ip_index) VALUES ('FastEthernet0/27','NA','NA',?, 'Ethernet'," & ipindex & ")", con)
             cmd.Parameters.AddWithValue("?", If(host_name, ""))
             cmd.ExecuteNonQuery()
-            macad = macad + 1
-            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('Ethernet0',?,'NA','NA', 'Ethernet'," & macad & ")", con)
+            ipindex = ipindex + 1
+            cmd = New OleDbCommand("INSERT INTO ip (interfacetype,hostname,todevice,tointerface,int_category,ip_index) VALUES ('Ethernet0',?,'NA','NA', 'Ethernet'," & ipindex & ")", con)
             cmd.Parameters.AddWithValue("?", If(host_name, ""))
             cmd.ExecuteNonQuery()
         End If

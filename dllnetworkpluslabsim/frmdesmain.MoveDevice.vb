@@ -63,12 +63,12 @@ Partial Public Class frmdesmain
     ''' </summary>
     Public Sub move_drawint(ByVal line_num As Integer, ByVal h_name As String)
         Dim cmd As OleDbCommand
-        Dim line_st As String = ""
+        Dim int_name As String = ""
         Dim dstring() As String
         Dim pstring, sstring, p1st, p2nd As String
         Dim drr As OleDbDataReader
         Dim pri, sec As Integer
-        Dim ip_na As String = ""
+        Dim todev As String = ""
         Dim temp_arry() As String
         Dim head As String = ""
         Dim ss As String = ""
@@ -76,16 +76,16 @@ Partial Public Class frmdesmain
         sstring = ""
         p1st = ""
         p2nd = ""
-        Dim string_num() As String = New String(4) {}
-        string_num(0) = "select * from ip where lineno = "
+        Dim sqlparts() As String = New String(4) {}
+        sqlparts(0) = "select * from ip where lineno = "
         ' The line number is inlined as text and the hostname goes through the ? placeholder. OLE
         ' DB binds parameters by position, so the name "@hostname" plays no part in matching and
         ' the AddWithValue order must follow the order of the ? marks.
-        string_num(1) = line_num
-        string_num(2) = " and hostname = "
-        string_num(3) = "?"
-        string_num(4) = " "
-        cmd = New OleDbCommand(String.Concat(string_num), con)
+        sqlparts(1) = line_num
+        sqlparts(2) = " and hostname = "
+        sqlparts(3) = "?"
+        sqlparts(4) = " "
+        cmd = New OleDbCommand(String.Concat(sqlparts), con)
         ' A null hostname is sent as an empty string.
         cmd.Parameters.AddWithValue("@hostname", If(h_name, ""))
         drr = cmd.ExecuteReader
@@ -96,28 +96,28 @@ Partial Public Class frmdesmain
             ' in either table shifts them.
             pri = CType(drr.Item(9), Integer)
             sec = CType(drr.Item(10), Integer)
-            line_st = CType(drr.Item(0), String)
-            ip_na = CType(drr.Item(5), String)
+            int_name = CType(drr.Item(0), String)
+            todev = CType(drr.Item(5), String)
             drr.Close()
         Else
             drr.Close()
-            string_num = New String(4) {}
+            sqlparts = New String(4) {}
             ' Fallback when ip has no row for this line number and host: the line number is looked
             ' up in sub_int_det, whose ref column points at ip.ip_index.
-            string_num(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = "
-            string_num(1) = line_num
-            string_num(2) = " and  [ip].hostname = "
-            string_num(3) = "?"
-            string_num(4) = " "
-            cmd = New OleDbCommand(String.Concat(string_num), con)
+            sqlparts(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = "
+            sqlparts(1) = line_num
+            sqlparts(2) = " and  [ip].hostname = "
+            sqlparts(3) = "?"
+            sqlparts(4) = " "
+            cmd = New OleDbCommand(String.Concat(sqlparts), con)
             cmd.Parameters.AddWithValue("@hostname", If(h_name, ""))
             drr = cmd.ExecuteReader
             If drr.HasRows Then
                 drr.Read()
                 pri = CType(drr.Item(17), Integer)
                 sec = CType(drr.Item(18), Integer)
-                line_st = CType(drr.Item(0), String)
-                ip_na = CType(drr.Item(14), String)
+                int_name = CType(drr.Item(0), String)
+                todev = CType(drr.Item(14), String)
             End If
             drr.Close()
         End If
@@ -125,27 +125,27 @@ Partial Public Class frmdesmain
         ' Shortens the name from column 0: the part before "/" becomes its first and last
         ' characters. Example: "Serial0/1" gives head "S0" and "1", so sstring is "S0/1";
         ' "Ethernet0" with no slash gives "E0".
-        dstring = Split(line_st, "/")
+        dstring = Split(int_name, "/")
         If UBound(dstring) > 0 Then
             head = Strings.Left(dstring(0), 1)
             ss = Strings.Right(dstring(0), 1)
             head = head & ss
-            line_st = dstring(1)
+            int_name = dstring(1)
 
         End If
 
-        If Len(line_st) > 1 Then
-            sstring = Strings.Left(line_st, 1)
+        If Len(int_name) > 1 Then
+            sstring = Strings.Left(int_name, 1)
 
-            pstring = Strings.Right(line_st, 1)
+            pstring = Strings.Right(int_name, 1)
             ss = Strings.Left(pstring, 1)
             If Not (Asc(ss) >= 49 And Asc(ss) <= 57) Then
-                pstring = Strings.Right(line_st, 1)
+                pstring = Strings.Right(int_name, 1)
             End If
 
             p1st = sstring & pstring
         Else
-            p1st = line_st
+            p1st = int_name
         End If
 
         If head <> "" Then
@@ -154,67 +154,67 @@ Partial Public Class frmdesmain
             sstring = p1st
         End If
 
-        string_num = New String(4) {}
-        string_num(0) = "select * from ip where lineno = "
-        string_num(1) = line_num
-        string_num(2) = " and hostname = "
-        string_num(3) = "?"
-        string_num(4) = " "
-        cmd = New OleDbCommand(String.Concat(string_num), con)
-        ' Repeats the same lookup and shortening keyed by ip_na, the host at the other end of the
+        sqlparts = New String(4) {}
+        sqlparts(0) = "select * from ip where lineno = "
+        sqlparts(1) = line_num
+        sqlparts(2) = " and hostname = "
+        sqlparts(3) = "?"
+        sqlparts(4) = " "
+        cmd = New OleDbCommand(String.Concat(sqlparts), con)
+        ' Repeats the same lookup and shortening keyed by todev, the host at the other end of the
         ' link as read from the first row.
-        cmd.Parameters.AddWithValue("@hostname", If(ip_na, ""))
+        cmd.Parameters.AddWithValue("@hostname", If(todev, ""))
         drr = cmd.ExecuteReader
         If drr.HasRows Then
             drr.Read()
             pri = CType(drr.Item(9), Integer)
             sec = CType(drr.Item(10), Integer)
-            line_st = CType(drr.Item(0), String)
+            int_name = CType(drr.Item(0), String)
             drr.Close()
         Else
             drr.Close()
-            string_num = New String(4) {}
-            string_num(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = "
-            string_num(1) = line_num
-            string_num(2) = " and  [ip].hostname = "
-            string_num(3) = "?"
-            string_num(4) = " "
-            cmd = New OleDbCommand(String.Concat(string_num), con)
-            cmd.Parameters.AddWithValue("@hostname", If(ip_na, ""))
+            sqlparts = New String(4) {}
+            sqlparts(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = "
+            sqlparts(1) = line_num
+            sqlparts(2) = " and  [ip].hostname = "
+            sqlparts(3) = "?"
+            sqlparts(4) = " "
+            cmd = New OleDbCommand(String.Concat(sqlparts), con)
+            cmd.Parameters.AddWithValue("@hostname", If(todev, ""))
             drr = cmd.ExecuteReader
             If drr.HasRows Then
                 drr.Read()
                 pri = CType(drr.Item(17), Integer)
                 sec = CType(drr.Item(18), Integer)
-                line_st = CType(drr.Item(0), String)
-                ip_na = CType(drr.Item(14), String)
+                int_name = CType(drr.Item(0), String)
+                todev = CType(drr.Item(14), String)
             End If
             drr.Close()
         End If
 
 
-        temp_arry = Split(line_st, "/")
+        temp_arry = Split(int_name, "/")
         head = ""
         If UBound(temp_arry) > 0 Then
             head = Strings.Left(temp_arry(0), 1)
             ss = Strings.Right(temp_arry(0), 1)
             head = head & ss
-            line_st = temp_arry(1)
+            int_name = temp_arry(1)
 
         End If
 
-        If Len(line_st) > 1 Then
+        If Len(int_name) > 1 Then
 
-            sstring = Strings.Left(line_st, 1)
-            pstring = Strings.Right(line_st, 1)
+            sstring = Strings.Left(int_name, 1)
+            pstring = Strings.Right(int_name, 1)
             ss = Strings.Left(pstring, 1)
             If Not (Asc(ss) >= 49 And Asc(ss) <= 57) Then
-                pstring = Strings.Right(line_st, 1)
+                pstring = Strings.Right(int_name, 1)
             End If
 
             p1st = sstring & pstring
         Else
-            p1st = line_st
+            p1st = int_name
         End If
 
         If head <> "" Then
@@ -286,9 +286,9 @@ Partial Public Class frmdesmain
             useddev(2, rec) = seldev
             useddev(3, rec) = devicenet
 
-            Dim afd(6) As String
-            afd(0) = "UPDATE devicenames SET xpos = " : afd(1) = e.X : afd(2) = ", ypos = " : afd(3) = e.Y : afd(4) = " WHERE hostname = " : afd(5) = "?" : afd(6) = " "
-            cmd = New OleDbCommand(String.Concat(afd), con)
+            Dim updatesqlparts(6) As String
+            updatesqlparts(0) = "UPDATE devicenames SET xpos = " : updatesqlparts(1) = e.X : updatesqlparts(2) = ", ypos = " : updatesqlparts(3) = e.Y : updatesqlparts(4) = " WHERE hostname = " : updatesqlparts(5) = "?" : updatesqlparts(6) = " "
+            cmd = New OleDbCommand(String.Concat(updatesqlparts), con)
             cmd.Parameters.AddWithValue("@hostname", If(devicenet, ""))
             ' This UPDATE runs after the one inside condfor_picdragtrue, so the stored position
             ' ends as e.X and e.Y.
@@ -340,8 +340,8 @@ Partial Public Class frmdesmain
         Dim lx1, ly1 As Integer
         Dim hostna As String
         Dim drr As OleDbDataReader
-        Dim line_st, ip_na_des, ip_na As String
-        Dim offx, offy, offset_x, offset_y, el, a As Integer
+        Dim int_name, toint, todev As String
+        Dim offx, offy, new_x, new_y, el, a As Integer
 
         For el = 0 To ln - 1
             ' An end counts as attached when it lies in the 50 px box from the device's stored
@@ -362,24 +362,24 @@ Partial Public Class frmdesmain
                 move_drawint(el + 1, hostna)
 
                 hostna = useddev(3, rec)
-                Dim gf(4) As String
-                gf(0) = "select * from ip where lineno = " : gf(1) = el + 1 : gf(2) = " and hostname = " : gf(3) = "?" : gf(4) = " "
-                cmd = New OleDbCommand(String.Concat(gf), con)
+                Dim sqlparts(4) As String
+                sqlparts(0) = "select * from ip where lineno = " : sqlparts(1) = el + 1 : sqlparts(2) = " and hostname = " : sqlparts(3) = "?" : sqlparts(4) = " "
+                cmd = New OleDbCommand(String.Concat(sqlparts), con)
                 cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                 drr = cmd.ExecuteReader
                 ' frame_connection is True only when the row came from the sub_int_det join.
                 frame_connection = False
                 If drr.HasRows Then
                     drr.Read()
-                    line_st = CType(drr.Item(0), String)
-                    ip_na = CType(drr.Item(5), String)
-                    ip_na_des = CType(drr.Item(6), String)
+                    int_name = CType(drr.Item(0), String)
+                    todev = CType(drr.Item(5), String)
+                    toint = CType(drr.Item(6), String)
                     drr.Close()
 
                 Else
                     drr.Close()
-                    gf(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : gf(1) = el + 1 : gf(2) = " and  [ip].hostname = " : gf(3) = "?" : gf(4) = " "
-                    cmd = New OleDbCommand(String.Concat(gf), con)
+                    sqlparts(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : sqlparts(1) = el + 1 : sqlparts(2) = " and  [ip].hostname = " : sqlparts(3) = "?" : sqlparts(4) = " "
+                    cmd = New OleDbCommand(String.Concat(sqlparts), con)
                     cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                     drr = cmd.ExecuteReader
 
@@ -390,9 +390,9 @@ Partial Public Class frmdesmain
                         drr.Close()
                         Continue For
                     End If
-                    line_st = CType(drr.Item(0), String)
-                    ip_na = CType(drr.Item(14), String)
-                    ip_na_des = CType(drr.Item(15), String)
+                    int_name = CType(drr.Item(0), String)
+                    todev = CType(drr.Item(14), String)
+                    toint = CType(drr.Item(15), String)
                     drr.Close()
                 End If
 
@@ -402,49 +402,49 @@ Partial Public Class frmdesmain
                 For a = 0 To DeviceCount
                     If Not useddev(3, a) = "" Then
 
-                        If useddev(3, a) = ip_na Then
+                        If useddev(3, a) = todev Then
                             Exit For
                         End If
                     End If
                 Next a
 
-                offset_x = localmouseposition.X
-                offset_y = localmouseposition.Y
+                new_x = localmouseposition.X
+                new_y = localmouseposition.Y
                 ' Labels are redrawn for both ends: here with the dragged device first and the
                 ' mouse position, below with the peer first and its stored position.
-                drawlbl_move(el + 1, rec, a, line_st, offset_x, offset_y, ip_na, ip_na_des)
+                drawlbl_move(el + 1, rec, a, int_name, new_x, new_y, todev, toint)
 
                 ' Re-reads the link row keyed by the peer's hostname, so the second label call
                 ' gets that end's values.
                 hostna = useddev(3, a)
-                Dim hr_param(4) As String
-                hr_param(0) = "select * from ip where lineno = " : hr_param(1) = el + 1 : hr_param(2) = " and hostname = " : hr_param(3) = "?" : hr_param(4) = " "
-                cmd = New OleDbCommand(String.Concat(hr_param), con)
+                Dim peersqlparts(4) As String
+                peersqlparts(0) = "select * from ip where lineno = " : peersqlparts(1) = el + 1 : peersqlparts(2) = " and hostname = " : peersqlparts(3) = "?" : peersqlparts(4) = " "
+                cmd = New OleDbCommand(String.Concat(peersqlparts), con)
                 cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                 drr = cmd.ExecuteReader
                 frame_connection = False
                 If drr.HasRows Then
                     drr.Read()
-                    line_st = CType(drr.Item(0), String)
-                    ip_na = CType(drr.Item(5), String)
-                    ip_na_des = CType(drr.Item(6), String)
+                    int_name = CType(drr.Item(0), String)
+                    todev = CType(drr.Item(5), String)
+                    toint = CType(drr.Item(6), String)
                     drr.Close()
                 Else
                     drr.Close()
-                    hr_param(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : hr_param(1) = el + 1 : hr_param(2) = " and  [ip].hostname = " : hr_param(3) = "?" : hr_param(4) = " "
-                    cmd = New OleDbCommand(String.Concat(hr_param), con)
+                    peersqlparts(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : peersqlparts(1) = el + 1 : peersqlparts(2) = " and  [ip].hostname = " : peersqlparts(3) = "?" : peersqlparts(4) = " "
+                    cmd = New OleDbCommand(String.Concat(peersqlparts), con)
                     cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                     drr = cmd.ExecuteReader
                     frame_connection = True
                     drr.Read()
-                    line_st = CType(drr.Item(0), String)
-                    ip_na = CType(drr.Item(14), String)
-                    ip_na_des = CType(drr.Item(15), String)
+                    int_name = CType(drr.Item(0), String)
+                    todev = CType(drr.Item(14), String)
+                    toint = CType(drr.Item(15), String)
                     drr.Close()
                 End If
-                offset_x = useddev(0, a)
-                offset_y = useddev(1, a)
-                drawlbl_move(el + 1, a, rec, line_st, offset_x, offset_y, ip_na, ip_na_des)
+                new_x = useddev(0, a)
+                new_y = useddev(1, a)
+                drawlbl_move(el + 1, a, rec, int_name, new_x, new_y, todev, toint)
 
 
             ElseIf Line1(el).X2 >= useddev(0, rec) And Line1(el).X2 <= useddev(0, rec) + 50 And Line1(el).Y2 >= useddev(1, rec) And Line1(el).Y2 <= useddev(1, rec) + 50 Then
@@ -459,23 +459,23 @@ Partial Public Class frmdesmain
                 move_drawint(el + 1, hostna)
 
                 hostna = useddev(3, rec)
-                Dim gf(4) As String
-                gf(0) = "select * from ip where lineno = " : gf(1) = el + 1 : gf(2) = " and hostname = " : gf(3) = "?" : gf(4) = " "
-                cmd = New OleDbCommand(String.Concat(gf), con)
+                Dim sqlparts(4) As String
+                sqlparts(0) = "select * from ip where lineno = " : sqlparts(1) = el + 1 : sqlparts(2) = " and hostname = " : sqlparts(3) = "?" : sqlparts(4) = " "
+                cmd = New OleDbCommand(String.Concat(sqlparts), con)
                 cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                 drr = cmd.ExecuteReader
 
                 If drr.HasRows Then
                     drr.Read()
-                    line_st = CType(drr.Item(0), String)
-                    ip_na = CType(drr.Item(5), String)
-                    ip_na_des = CType(drr.Item(6), String)
+                    int_name = CType(drr.Item(0), String)
+                    todev = CType(drr.Item(5), String)
+                    toint = CType(drr.Item(6), String)
                     drr.Close()
 
                 Else
                     drr.Close()
-                    gf(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : gf(1) = el + 1 : gf(2) = " and  [ip].hostname = " : gf(3) = "?" : gf(4) = " "
-                    cmd = New OleDbCommand(String.Concat(gf), con)
+                    sqlparts(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : sqlparts(1) = el + 1 : sqlparts(2) = " and  [ip].hostname = " : sqlparts(3) = "?" : sqlparts(4) = " "
+                    cmd = New OleDbCommand(String.Concat(sqlparts), con)
                     cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                     drr = cmd.ExecuteReader
                     If Not drr.Read() Then
@@ -483,9 +483,9 @@ Partial Public Class frmdesmain
                         drr.Close()
                         Continue For
                     End If
-                    line_st = CType(drr.Item(0), String)
-                    ip_na = CType(drr.Item(14), String)
-                    ip_na_des = CType(drr.Item(15), String)
+                    int_name = CType(drr.Item(0), String)
+                    todev = CType(drr.Item(14), String)
+                    toint = CType(drr.Item(15), String)
                     drr.Close()
                 End If
 
@@ -493,45 +493,45 @@ Partial Public Class frmdesmain
                 For a = 0 To DeviceCount
                     If Not useddev(3, a) = "" Then
 
-                        If useddev(3, a) = ip_na Then
+                        If useddev(3, a) = todev Then
                             Exit For
                         End If
                     End If
                 Next a
 
-                offset_x = localmouseposition.X
-                offset_y = localmouseposition.Y
-                drawlbl_move(el + 1, rec, a, line_st, offset_x, offset_y, ip_na, ip_na_des)
+                new_x = localmouseposition.X
+                new_y = localmouseposition.Y
+                drawlbl_move(el + 1, rec, a, int_name, new_x, new_y, todev, toint)
 
                 hostna = useddev(3, a)
-                Dim hr_param(4) As String
-                hr_param(0) = "select * from ip where lineno = " : hr_param(1) = el + 1 : hr_param(2) = " and hostname = " : hr_param(3) = "?" : hr_param(4) = " "
-                cmd = New OleDbCommand(String.Concat(hr_param), con)
+                Dim peersqlparts(4) As String
+                peersqlparts(0) = "select * from ip where lineno = " : peersqlparts(1) = el + 1 : peersqlparts(2) = " and hostname = " : peersqlparts(3) = "?" : peersqlparts(4) = " "
+                cmd = New OleDbCommand(String.Concat(peersqlparts), con)
                 cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                 drr = cmd.ExecuteReader
 
                 If drr.HasRows Then
                     drr.Read()
-                    line_st = CType(drr.Item(0), String)
-                    ip_na = CType(drr.Item(5), String)
-                    ip_na_des = CType(drr.Item(6), String)
+                    int_name = CType(drr.Item(0), String)
+                    todev = CType(drr.Item(5), String)
+                    toint = CType(drr.Item(6), String)
                     drr.Close()
                 Else
                     drr.Close()
-                    hr_param(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : hr_param(1) = el + 1 : hr_param(2) = " and  [ip].hostname = " : hr_param(3) = "?" : hr_param(4) = " "
-                    cmd = New OleDbCommand(String.Concat(hr_param), con)
+                    peersqlparts(0) = "SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].[lineno] = " : peersqlparts(1) = el + 1 : peersqlparts(2) = " and  [ip].hostname = " : peersqlparts(3) = "?" : peersqlparts(4) = " "
+                    cmd = New OleDbCommand(String.Concat(peersqlparts), con)
                     cmd.Parameters.AddWithValue("@hostname", If(hostna, ""))
                     drr = cmd.ExecuteReader
 
                     drr.Read()
-                    line_st = CType(drr.Item(0), String)
-                    ip_na = CType(drr.Item(14), String)
-                    ip_na_des = CType(drr.Item(15), String)
+                    int_name = CType(drr.Item(0), String)
+                    todev = CType(drr.Item(14), String)
+                    toint = CType(drr.Item(15), String)
                     drr.Close()
                 End If
-                offset_x = useddev(0, a)
-                offset_y = useddev(1, a)
-                drawlbl_move(el + 1, a, rec, line_st, offset_x, offset_y, ip_na, ip_na_des)
+                new_x = useddev(0, a)
+                new_y = useddev(1, a)
+                drawlbl_move(el + 1, a, rec, int_name, new_x, new_y, todev, toint)
             End If
         Next el
         rix = localmouseposition.X
@@ -542,9 +542,9 @@ Partial Public Class frmdesmain
         useddev(2, rec) = seldev
         useddev(3, rec) = devicenet
 
-        Dim afd(6) As String
-        afd(0) = "UPDATE devicenames SET xpos = " : afd(1) = rix : afd(2) = ", ypos = " : afd(3) = riy : afd(4) = " WHERE hostname = " : afd(5) = "?" : afd(6) = " "
-        cmd = New OleDbCommand(String.Concat(afd), con)
+        Dim updatesqlparts(6) As String
+        updatesqlparts(0) = "UPDATE devicenames SET xpos = " : updatesqlparts(1) = rix : updatesqlparts(2) = ", ypos = " : updatesqlparts(3) = riy : updatesqlparts(4) = " WHERE hostname = " : updatesqlparts(5) = "?" : updatesqlparts(6) = " "
+        cmd = New OleDbCommand(String.Concat(updatesqlparts), con)
         cmd.Parameters.AddWithValue("@hostname", If(devicenet, ""))
         cmd.ExecuteNonQuery()
         ' The slot's x and y stay empty until MouseMove stores the new position, so hover checks

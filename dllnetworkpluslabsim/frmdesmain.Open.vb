@@ -49,15 +49,15 @@ Partial Public Class frmdesmain
     End Sub
     Private Sub procto_openconf()
         Dim opencfile As New OpenFileDialog
-        Dim str1Laout As String = ""
+        Dim strfname As String = ""
         opencfile.Filter = "netmap(*.dgm)|*.dgm"
         opencfile.InitialDirectory = gstrpath & "\user_conf\"
         opencfile.Title = "Open Network File"
         Dim result = opencfile.ShowDialog()
         If result = DialogResult.OK Then
-            str1Laout = opencfile.FileName
+            strfname = opencfile.FileName
         End If
-        If str1Laout <> "" Then
+        If strfname <> "" Then
             ReDim useddev(4, 0)
             init_txtclk = True
             init_txtclk1 = True
@@ -70,10 +70,10 @@ Partial Public Class frmdesmain
                 Line1(i).Visible = False
                 Line1(i).Name = ""
             Next
-            Me.opennetmap(str1Laout)
-            Me.subint_infofromfile(str1Laout)
+            Me.opennetmap(strfname)
+            Me.subint_infofromfile(strfname)
             Me.picnetwork.Image = Nothing
-            Me.paintpic(str1Laout)
+            Me.paintpic(strfname)
             Exit Sub
         End If
 
@@ -147,7 +147,6 @@ Partial Public Class frmdesmain
         Dim dbcon As OleDbCommand
         Dim rd As OleDbDataReader
         Dim cnt As Integer
-        Dim asstr As String
         Dim rr As StreamReader
         If pic_refresh = False Then
             If File.Exists(fname) Then
@@ -176,9 +175,9 @@ Partial Public Class frmdesmain
                             sr = Trim(sr)
                             If InStr(sr, "Color") > 0 Then
                                 strcolor = Trim(sr)
-                                Dim asstr1() As String
-                                asstr1 = Split(strcolor, " ")
-                                strcolor = asstr1(1)
+                                Dim colorparts() As String
+                                colorparts = Split(strcolor, " ")
+                                strcolor = colorparts(1)
                                 strcolor = Microsoft.VisualBasic.Left(strcolor, Len(strcolor) - 1)
                                 strcolor = Microsoft.VisualBasic.Right(strcolor, Len(strcolor) - 1)
                                 procto_assignbordercolorto_line(strcolor)
@@ -262,8 +261,7 @@ Partial Public Class frmdesmain
                 sr = rr.ReadLine()
                 sr = Trim(sr)
                 If sr <> "<connectors>" Then
-                    asstr = sr
-                    Me.checkfornetlable(asstr)
+                    Me.checkfornetlable(sr)
                 End If
                 Do While rr.Peek <> -1
                     sr = rr.ReadLine()
@@ -351,7 +349,7 @@ Partial Public Class frmdesmain
         Dim sinput1 As String
         Dim strfields() As String
         Dim fieldtype() As String
-        Dim isrecord As Integer
+        Dim lastcol As Integer
         Dim cnt As Integer
         Dim sr As StreamReader
         Dim tempstr As String
@@ -373,9 +371,9 @@ Partial Public Class frmdesmain
         sqlinst = New OleDbCommand("select * from sub_int_det", con)
         rdinst = sqlinst.ExecuteReader
         rdinst.Read()
-        isrecord = rdinst.FieldCount - 1
-        ReDim fieldtype(isrecord)
-        For cnt = 0 To isrecord
+        lastcol = rdinst.FieldCount - 1
+        ReDim fieldtype(lastcol)
+        For cnt = 0 To lastcol
             tempstr = rdinst.GetName(cnt)
             fieldname = fieldname & tempstr & ","
             fieldtype(cnt) = rdinst.GetFieldType(cnt).ToString

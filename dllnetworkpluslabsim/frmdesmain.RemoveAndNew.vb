@@ -10,36 +10,36 @@ Partial Public Class frmdesmain
     ''' </summary>
     Private Sub condfor_configurabledev()
         For e = 0 To 9
-            Dim strededev As New OleDb.OleDbCommand
-            Dim intedit As Integer, intlen As Integer, intn As Integer, strntnme As String, strlnname As String, strstr() As String
-            Dim strmaxind As Integer, strinter As String, strcat As String
+            Dim cmd As New OleDb.OleDbCommand
+            Dim intcount As Integer, intlen As Integer, intn As Integer, strslot As String, strinttype As String, strstr() As String
+            Dim maxind As Integer, strinter As String, strcat As String
 
             strinter = ModNwdes.interfaces_selected(e)
 
             strstr = Split(strinter, "/")
             If UBound(strstr) > 0 Then
-                strntnme = strstr(0)
+                strslot = strstr(0)
                 strstr = Split(strstr(1), " ")
 
                 If UBound(strstr) > 0 Then
-                    intedit = CInt(strstr(0))
-                    strlnname = strstr(1)
+                    intcount = CInt(strstr(0))
+                    strinttype = strstr(1)
                     ' The "FastEthernet" type is stored with the category "Ethernet". Every other
                     ' type name is stored as its own category.
-                    If strlnname = "FastEthernet" Then strcat = "Ethernet" Else strcat = strlnname
+                    If strinttype = "FastEthernet" Then strcat = "Ethernet" Else strcat = strinttype
 
                     ' New rows take ip_index values that continue from fetch_maxindex(), going up
                     ' by one per row.
-                    strmaxind = fetch_maxindex()
+                    maxind = fetch_maxindex()
 
-                    For n = 0 To (intedit - 1)
-                        strinter = strntnme & "/" & strlnname & n
-                        strmaxind = strmaxind + 1
-                        strededev = New OleDb.OleDbCommand("INSERT into ip (interfacetype,hostname,int_category,ip_index) values(?, ?, ?," & CStr(strmaxind) & ")", ModNwdes.con)
-                        strededev.Parameters.AddWithValue("?", strinter)
-                        strededev.Parameters.AddWithValue("?", ModNwdes.devicenet)
-                        strededev.Parameters.AddWithValue("?", strcat)
-                        strededev.ExecuteNonQuery()
+                    For n = 0 To (intcount - 1)
+                        strinter = strslot & "/" & strinttype & n
+                        maxind = maxind + 1
+                        cmd = New OleDb.OleDbCommand("INSERT into ip (interfacetype,hostname,int_category,ip_index) values(?, ?, ?," & maxind & ")", ModNwdes.con)
+                        cmd.Parameters.AddWithValue("?", strinter)
+                        cmd.Parameters.AddWithValue("?", ModNwdes.devicenet)
+                        cmd.Parameters.AddWithValue("?", strcat)
+                        cmd.ExecuteNonQuery()
                     Next
                 End If
             End If
@@ -106,8 +106,8 @@ Partial Public Class frmdesmain
         End Try
     End Sub
     Private Sub procto_remcon()
-        Dim strts As New OleDb.OleDbCommand
-        Dim strreco As OleDb.OleDbDataReader
+        Dim cmd As New OleDb.OleDbCommand
+        Dim rdcon As OleDb.OleDbDataReader
         Dim inti As Integer
         Dim strtodev As String
         Dim strlineno As Integer
@@ -115,21 +115,21 @@ Partial Public Class frmdesmain
         Dim intdrawcount As Integer
         ' Line numbers start at 1, and lineno 0 means the interface is not drawn. The line for
         ' lineno n sits at Line1(n - 1).
-        strts = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = true and lineno <> 0 order by lineno ", ModNwdes.con)
-        strts.Parameters.AddWithValue("?", ModNwdes.devicenet)
-        strreco = strts.ExecuteReader
-        While strreco.Read
-            strts = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = true and lineno <> 0 order by lineno ", ModNwdes.con)
-            strts.Parameters.AddWithValue("?", ModNwdes.devicenet)
-            Dim strredio As OleDb.OleDbDataReader
-            Dim struninterto As String
+        cmd = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = true and lineno <> 0 order by lineno ", ModNwdes.con)
+        cmd.Parameters.AddWithValue("?", ModNwdes.devicenet)
+        rdcon = cmd.ExecuteReader
+        While rdcon.Read
+            cmd = New OleDb.OleDbCommand("select * from ip where hostname = ? and connected = true and lineno <> 0 order by lineno ", ModNwdes.con)
+            cmd.Parameters.AddWithValue("?", ModNwdes.devicenet)
+            Dim rdfirst As OleDb.OleDbDataReader
+            Dim strinterface As String
             ' Each pass queries again and takes the first row, which is the lowest remaining
             ' lineno, because the previous pass deleted its own row.
-            strredio = strts.ExecuteReader
-            strredio.Read()
+            rdfirst = cmd.ExecuteReader
+            rdfirst.Read()
             ' Columns are read by position, so the ip table must keep its column order.
-            strlineno = CInt(strredio(7))
-            struninterto = CStr(strredio(0))
+            strlineno = CInt(rdfirst(7))
+            strinterface = CStr(rdfirst(0))
             If strlineno <> 0 Then
                 move_drawint(strlineno, ModNwdes.devicenet)
 
@@ -163,50 +163,50 @@ Partial Public Class frmdesmain
                         ModNwdes.ln = ModNwdes.ln - 1
                         ReDim Preserve Line1(UBound(Line1) - 1)
                     End If
-                    Dim struninter As String
+                    Dim strtoint As String
                     ' The far end is read before the reader is closed, because the statements
                     ' below need these values.
-                    strtodev = CStr(strredio("todevice"))
-                    struninter = CStr(strredio("tointerface"))
-                    strredio.Close()
+                    strtodev = CStr(rdfirst("todevice"))
+                    strtoint = CStr(rdfirst("tointerface"))
+                    rdfirst.Close()
                     ' The far interface is reset to unconnected rather than deleted, so it stays
                     ' in the lab.
-                    strts = New OleDb.OleDbCommand("UPDATE ip SET connected = False,todevice = 'UA',tointerface = 'UA',lineno = 0,label_x = 0,label_y = 0 where hostname = ? and interfacetype = ? ", ModNwdes.con)
-                    strts.Parameters.AddWithValue("?", strtodev)
-                    strts.Parameters.AddWithValue("?", struninter)
-                    strts.ExecuteNonQuery()
+                    cmd = New OleDb.OleDbCommand("UPDATE ip SET connected = False,todevice = 'UA',tointerface = 'UA',lineno = 0,label_x = 0,label_y = 0 where hostname = ? and interfacetype = ? ", ModNwdes.con)
+                    cmd.Parameters.AddWithValue("?", strtodev)
+                    cmd.Parameters.AddWithValue("?", strtoint)
+                    cmd.ExecuteNonQuery()
                     ' The delete must run before renumbering. Otherwise the rows of the next line
                     ' would move down to this lineno and be deleted too.
-                    strts = New OleDb.OleDbCommand("delete * from ip where hostname = ? and lineno = " & CStr(strlineno) & " ", ModNwdes.con)
-                    strts.Parameters.AddWithValue("?", ModNwdes.devicenet)
-                    strts.ExecuteNonQuery()
+                    cmd = New OleDb.OleDbCommand("delete * from ip where hostname = ? and lineno = " & strlineno & " ", ModNwdes.con)
+                    cmd.Parameters.AddWithValue("?", ModNwdes.devicenet)
+                    cmd.ExecuteNonQuery()
                     ' The ip and sub_int_det line numbers move down by one, matching the shift of
                     ' Line1 above.
-                    strts = New OleDb.OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & CStr(strlineno), ModNwdes.con)
-                    strts.ExecuteNonQuery()
+                    cmd = New OleDb.OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & strlineno, ModNwdes.con)
+                    cmd.ExecuteNonQuery()
 
-                    strts = New OleDb.OleDbCommand("UPDATE sub_int_det SET lineno = lineno - 1 where lineno > 0 and lineno > " & CStr(strlineno), ModNwdes.con)
-                    strts.ExecuteNonQuery()
+                    cmd = New OleDb.OleDbCommand("UPDATE sub_int_det SET lineno = lineno - 1 where lineno > 0 and lineno > " & strlineno, ModNwdes.con)
+                    cmd.ExecuteNonQuery()
                 End If
             End If
         End While
-        strreco.Close()
+        rdcon.Close()
     End Sub
     Private Sub procto_remove_allinterfaces()
-        Dim stredares As New OleDb.OleDbCommand
+        Dim cmd As New OleDb.OleDbCommand
         Dim y As Integer
         Dim i As Integer, x As Integer
         Dim strri As Integer, strrj As Integer
         Dim c As Integer
         Dim n As Integer
         ' All interface rows of the device and its name row are removed.
-        stredares = New OleDb.OleDbCommand("delete * from ip where hostname = ?", ModNwdes.con)
-        stredares.Parameters.AddWithValue("?", ModNwdes.devicenet)
-        stredares.ExecuteNonQuery()
+        cmd = New OleDb.OleDbCommand("delete * from ip where hostname = ?", ModNwdes.con)
+        cmd.Parameters.AddWithValue("?", ModNwdes.devicenet)
+        cmd.ExecuteNonQuery()
 
-        stredares = New OleDb.OleDbCommand("delete * from devicenames where hostname = ?", ModNwdes.con)
-        stredares.Parameters.AddWithValue("?", ModNwdes.devicenet)
-        stredares.ExecuteNonQuery()
+        cmd = New OleDb.OleDbCommand("delete * from devicenames where hostname = ?", ModNwdes.con)
+        cmd.Parameters.AddWithValue("?", ModNwdes.devicenet)
+        cmd.ExecuteNonQuery()
         y = Me.useddev(0, rec)
         x = Me.useddev(1, rec)
         strri = CInt(Me.useddev(0, rec) + 140)
@@ -230,16 +230,16 @@ Partial Public Class frmdesmain
         Me.useddev(4, DeviceCount - 1) = ""
         DeviceCount = DeviceCount - 1
         MsgBox("The device and all its connections have been removed successfully", , "Device Removal Success")
-        stredares = New OleDb.OleDbCommand("select hostname from devicenames", ModNwdes.con)
-        Dim streddr As OleDb.OleDbDataReader
-        streddr = stredares.ExecuteReader
+        cmd = New OleDb.OleDbCommand("select hostname from devicenames", ModNwdes.con)
+        Dim rd As OleDb.OleDbDataReader
+        rd = cmd.ExecuteReader
         n = 0
         ' The loop only checks whether any device remains, so it stops after the first row.
-        While streddr.Read()
+        While rd.Read()
             n = n + 1
             Exit While
         End While
-        streddr.Close()
+        rd.Close()
         If n = 0 Then
             ' With no devices left, the cursor and port reset and picedit goes False, so New will
             ' not ask to save.
@@ -252,39 +252,39 @@ Partial Public Class frmdesmain
     End Sub
 
     Private Sub procto_remsubinterface()
-        Dim strt As New OleDb.OleDbCommand
-        Dim streddr, streddr1 As OleDb.OleDbDataReader
-        Dim u As Integer, strlineno As Integer
-        Dim c1 As Integer
+        Dim cmd As New OleDb.OleDbCommand
+        Dim rd, rd1 As OleDb.OleDbDataReader
+        Dim tosubintnum As Integer, strlineno As Integer
+        Dim subintnum As Integer
         Dim intref As Integer
         Dim strdevice, strint As String
         Dim cnt As Integer
 
-        strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true and [sub_int_det].[lineno] <> 0 order by [sub_int_det].[lineno] ", ModNwdes.con)
-        strt.Parameters.AddWithValue("?", ModNwdes.devicenet)
-        streddr = strt.ExecuteReader
-        While streddr.Read()
-            strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true and [sub_int_det].[lineno] <> 0 order by [sub_int_det].[lineno] ", ModNwdes.con)
-            strt.Parameters.AddWithValue("?", ModNwdes.devicenet)
-            Dim streddr2 As OleDb.OleDbDataReader
+        cmd = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true and [sub_int_det].[lineno] <> 0 order by [sub_int_det].[lineno] ", ModNwdes.con)
+        cmd.Parameters.AddWithValue("?", ModNwdes.devicenet)
+        rd = cmd.ExecuteReader
+        While rd.Read()
+            cmd = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[connected] = true and [sub_int_det].[lineno] <> 0 order by [sub_int_det].[lineno] ", ModNwdes.con)
+            cmd.Parameters.AddWithValue("?", ModNwdes.devicenet)
+            Dim rd2 As OleDb.OleDbDataReader
             Dim intli As Integer
 
-            streddr2 = strt.ExecuteReader
-            streddr2.Read()
+            rd2 = cmd.ExecuteReader
+            rd2.Read()
             ' Columns of the joined row are read by position, so both tables must keep their
             ' column order.
-            strlineno = CInt(streddr2(16))
-            c1 = CInt(streddr2(13))
+            strlineno = CInt(rd2(16))
+            subintnum = CInt(rd2(13))
 
             If strlineno <> 0 Then
-                Dim strinit As New OleDb.OleDbCommand
-                strinit = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].lineno = " & strlineno & " ", ModNwdes.con)
-                streddr1 = strinit.ExecuteReader
+                Dim cmdcount As New OleDb.OleDbCommand
+                cmdcount = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [sub_int_det].lineno = " & strlineno & " ", ModNwdes.con)
+                rd1 = cmdcount.ExecuteReader
                 cnt = 0
-                While streddr1.Read()
+                While rd1.Read()
                     cnt = cnt + 1
                 End While
-                streddr1.Close()
+                rd1.Close()
 
 
                 If cnt <= 2 Then
@@ -309,53 +309,53 @@ Partial Public Class frmdesmain
 
                     End If
                 End If
-                strdevice = CStr(streddr2(14))
-                strint = CStr(streddr2(15))
-                u = CInt(streddr2(21))
-                streddr2.Close()
+                strdevice = CStr(rd2(14))
+                strint = CStr(rd2(15))
+                tosubintnum = CInt(rd2(21))
+                rd2.Close()
                 ' If no row matches, intref keeps its value from an earlier pass, or 0.
-                strt = New OleDb.OleDbCommand("SELECT ip_index FROM ip where hostname = ? and interfacetype = ? ", ModNwdes.con)
-                strt.Parameters.AddWithValue("?", strdevice)
-                strt.Parameters.AddWithValue("?", strint)
-                streddr1 = strt.ExecuteReader
-                If streddr1.HasRows Then
-                    streddr1.Read()
-                    intref = CInt(streddr1(0))
+                cmd = New OleDb.OleDbCommand("SELECT ip_index FROM ip where hostname = ? and interfacetype = ? ", ModNwdes.con)
+                cmd.Parameters.AddWithValue("?", strdevice)
+                cmd.Parameters.AddWithValue("?", strint)
+                rd1 = cmd.ExecuteReader
+                If rd1.HasRows Then
+                    rd1.Read()
+                    intref = CInt(rd1(0))
                 End If
-                streddr1.Close()
+                rd1.Close()
 
-                strt = New OleDb.OleDbCommand("delete * from sub_int_det where ref = " & intref & " and sun_int_num = " & u, ModNwdes.con)
-                strt.ExecuteNonQuery()
+                cmd = New OleDb.OleDbCommand("delete * from sub_int_det where ref = " & intref & " and sun_int_num = " & tosubintnum, ModNwdes.con)
+                cmd.ExecuteNonQuery()
 
-                strt = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[interfacetype] = ? ", ModNwdes.con)
-                strt.Parameters.AddWithValue("?", strdevice)
-                strt.Parameters.AddWithValue("?", strint)
-                streddr1 = strt.ExecuteReader
+                cmd = New OleDb.OleDbCommand("SELECT * FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].hostname = ? and [ip].[interfacetype] = ? ", ModNwdes.con)
+                cmd.Parameters.AddWithValue("?", strdevice)
+                cmd.Parameters.AddWithValue("?", strint)
+                rd1 = cmd.ExecuteReader
                 ' The far interface is marked unconnected only once none of its sub-interface rows
                 ' remain. Otherwise it stays connected for the others.
-                If Not (streddr1.HasRows) Then
-                    strt = New OleDb.OleDbCommand("UPDATE ip SET connected = False where hostname = ? and interfacetype = ? ", ModNwdes.con)
-                    strt.Parameters.AddWithValue("?", strdevice)
-                    strt.Parameters.AddWithValue("?", strint)
-                    strt.ExecuteNonQuery()
+                If Not (rd1.HasRows) Then
+                    cmd = New OleDb.OleDbCommand("UPDATE ip SET connected = False where hostname = ? and interfacetype = ? ", ModNwdes.con)
+                    cmd.Parameters.AddWithValue("?", strdevice)
+                    cmd.Parameters.AddWithValue("?", strint)
+                    cmd.ExecuteNonQuery()
                 End If
-                streddr1.Close()
+                rd1.Close()
 
-                strt = New OleDb.OleDbCommand("delete * from sub_int_det where lineno = " & CStr(strlineno) & " and sun_int_num =  " & CStr(c1), ModNwdes.con)
-                strt.ExecuteNonQuery()
+                cmd = New OleDb.OleDbCommand("delete * from sub_int_det where lineno = " & strlineno & " and sun_int_num =  " & subintnum, ModNwdes.con)
+                cmd.ExecuteNonQuery()
                 ' Renumbering happens only when the line was taken off the canvas, which keeps the
                 ' stored numbers in step with the Line1 indexes.
                 If cnt <= 2 Then
-                    strt = New OleDb.OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & CStr(strlineno), ModNwdes.con)
-                    strt.ExecuteNonQuery()
+                    cmd = New OleDb.OleDbCommand("UPDATE ip SET lineno = lineno - 1 where lineno > 0 and lineno > " & strlineno, ModNwdes.con)
+                    cmd.ExecuteNonQuery()
 
-                    strt = New OleDb.OleDbCommand("UPDATE sub_int_det SET lineno = lineno - 1 where lineno > 0 and lineno > " & CStr(strlineno), ModNwdes.con)
-                    strt.ExecuteNonQuery()
+                    cmd = New OleDb.OleDbCommand("UPDATE sub_int_det SET lineno = lineno - 1 where lineno > 0 and lineno > " & strlineno, ModNwdes.con)
+                    cmd.ExecuteNonQuery()
                 End If
 
             End If
         End While
-        streddr.Close()
+        rd.Close()
     End Sub
     Private Sub mnunew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnunew.Click
         Dim msgdlg As Integer
@@ -363,9 +363,9 @@ Partial Public Class frmdesmain
         ' goes on to clear the lab and Cancel, or a dismissed save dialog, leaves it as it is.
         If picedit And (Not mnusave_file) Then
             msgdlg = MsgBox("Do you want to save the network", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Save the Network?")
-            If CBool(msgdlg = MsgBoxResult.Yes) Then
+            If msgdlg = MsgBoxResult.Yes Then
                 If Not proctoquitwith_saving() Then Exit Sub
-            ElseIf CBool(msgdlg = MsgBoxResult.Cancel) Then
+            ElseIf msgdlg = MsgBoxResult.Cancel Then
                 Exit Sub
             End If
         End If

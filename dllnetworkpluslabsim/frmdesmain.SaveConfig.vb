@@ -27,35 +27,35 @@ Partial Public Class frmdesmain
 			' give "fa0/0.1". The peer name is built the same way.
 			intname = dtr1.Item(1) & "." & dtr1.Item(2)
 
-			Dim nextip As String
+			Dim nextdevname As String
 			Dim nextintname As String
 			nextintname = dtr1.Item(4) & "." & dtr1.Item(5)
-			nextip = dtr1.Item(3)
+			nextdevname = dtr1.Item(3)
 			' The same row goes into all four protocol tables. Only dindex is placed in the SQL
 			' text, and it is an Integer.
 			cmd = New OleDbCommand("INSERT into route_ip (int_name,next_hop_devname,next_hop_intname,ref)" & _
 							" values(?,?,?," & dindex & ")", con)
 			cmd.Parameters.AddWithValue("@int_name", intname)
-			cmd.Parameters.AddWithValue("@next_hop_devname", nextip)
+			cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
 			cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
 			cmd.ExecuteNonQuery()
 
 			cmd = New OleDbCommand("INSERT into ospf_ip (int_name,next_hop_devname,next_hop_intname,ref)" & _
 					" values(?,?,?," & dindex & ")", con)
 			cmd.Parameters.AddWithValue("@int_name", intname)
-			cmd.Parameters.AddWithValue("@next_hop_devname", nextip)
+			cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
 			cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
 			cmd.ExecuteNonQuery()
 			cmd = New OleDbCommand("INSERT into eigrp_ip (int_name,next_hop_devname,next_hop_intname,ref) values(" & _
 						   "?,?,?," & dindex & ")", con)
 			cmd.Parameters.AddWithValue("@int_name", intname)
-			cmd.Parameters.AddWithValue("@next_hop_devname", nextip)
+			cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
 			cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
 			cmd.ExecuteNonQuery()
 			cmd = New OleDbCommand("insert into bgp_ip(int_name,next_hop_devname,next_hop_intname,ref) values(" & _
 									"?,?,?," & dindex & ")", con)
 			cmd.Parameters.AddWithValue("@int_name", intname)
-			cmd.Parameters.AddWithValue("@next_hop_devname", nextip)
+			cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
 			cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
 			cmd.ExecuteNonQuery()
 		End While
@@ -133,7 +133,7 @@ Partial Public Class frmdesmain
 		Dim intname As String
 		Dim ipadd As String
 		Dim ipmask As String
-		Dim nextipadd As String
+		Dim nextdevname As String
 		Dim nextintname As String
 		Dim dindex As String
 		Dim iptabindex As Integer = 0
@@ -161,14 +161,14 @@ Partial Public Class frmdesmain
 			' named. Otherwise both next-hop fields get "UA".
 			If (dtr1.Item(4) = True) Then
 				If (dtr1.Item(5) = "") Then
-					nextipadd = "UA"
+					nextdevname = "UA"
 					nextintname = "UA"
 				Else
-					nextipadd = dtr1.Item(5)
+					nextdevname = dtr1.Item(5)
 					nextintname = dtr1.Item(6)
 				End If
 			Else
-				nextipadd = "UA"
+				nextdevname = "UA"
 				nextintname = "UA"
 			End If
 			If ipadd = "" Then
@@ -187,7 +187,7 @@ Partial Public Class frmdesmain
 			cmd.Parameters.AddWithValue("@int_name", intname)
 			cmd.Parameters.AddWithValue("@ip", ipadd)
 			cmd.Parameters.AddWithValue("@mask", ipmask)
-			cmd.Parameters.AddWithValue("@next_hop_devname", nextipadd)
+			cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
 			cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
 			cmd.ExecuteNonQuery()
 			If ipadd <> "UA" And ipadd <> "NA" Then
@@ -210,7 +210,7 @@ Partial Public Class frmdesmain
 			cmd.Parameters.AddWithValue("@int_name", intname)
 			cmd.Parameters.AddWithValue("@ip", ipadd)
 			cmd.Parameters.AddWithValue("@mask", ipmask)
-			cmd.Parameters.AddWithValue("@next_hop_devname", nextipadd)
+			cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
 			cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
 			cmd.ExecuteNonQuery()
 			cmd = New OleDbCommand("INSERT into eigrp_ip (int_name,ip,mask,next_hop_devname,next_hop_intname,ref,eiip_index)" & _
@@ -219,7 +219,7 @@ Partial Public Class frmdesmain
 			cmd.Parameters.AddWithValue("@int_name", intname)
 			cmd.Parameters.AddWithValue("@ip", ipadd)
 			cmd.Parameters.AddWithValue("@mask", ipmask)
-			cmd.Parameters.AddWithValue("@next_hop_devname", nextipadd)
+			cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
 			cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
 			cmd.ExecuteNonQuery()
 			cmd = New OleDbCommand("insert into bgp_ip(int_name,ip_add,mask_add,next_hop_devname,next_hop_intname,ref)" & _
@@ -228,7 +228,7 @@ Partial Public Class frmdesmain
 			cmd.Parameters.AddWithValue("@int_name", intname)
 			cmd.Parameters.AddWithValue("@ip_add", ipadd)
 			cmd.Parameters.AddWithValue("@mask_add", ipmask)
-			cmd.Parameters.AddWithValue("@next_hop_devname", nextipadd)
+			cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
 			cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
 			cmd.ExecuteNonQuery()
 		End While
@@ -238,41 +238,41 @@ Partial Public Class frmdesmain
         Dim cmd As OleDbCommand = New OleDbCommand("select * from ip ", con)
         Dim dtr1 As OleDbDataReader = cmd.ExecuteReader
         While dtr1.Read
-            Dim devname As String
-            devname = dtr1.Item(0)
-            Dim ipadd As String
-            Dim ipadd1 As String = devname & "_ip_address"
+            Dim intname As String
+            intname = dtr1.Item(0)
             Dim ipmask As String
-            Dim ipmask1 As String = devname & "_dec_mask"
+            Dim ipadd1 As String = intname & "_ip_address"
+            Dim ipadd As String
+            Dim ipmask1 As String = intname & "_dec_mask"
             ' Columns are read by position. Item 1 is written to the "<item 0>_ip_address" row and
             ' item 2 to the "<item 0>_dec_mask" row, in the column named by item 3. For example,
             ' item 0 "fa0/0" and item 3 "R1" update [R1] where Config_Variable =
             ' 'fa0/0_ip_address'.
-            ipmask = IIf(IsDBNull(dtr1.Item(1)) = True, "", dtr1.Item(1))
-            ipadd = IIf(IsDBNull(dtr1.Item(2)) = True, "", dtr1.Item(2))
-            Dim intname As String
-            intname = dtr1.Item(3)
+            ipadd = IIf(IsDBNull(dtr1.Item(1)) = True, "", dtr1.Item(1))
+            ipmask = IIf(IsDBNull(dtr1.Item(2)) = True, "", dtr1.Item(2))
+            Dim hostname As String
+            hostname = dtr1.Item(3)
             ' Only item 1 decides the branch. When it is empty, both rows become 'Unassigned' even
             ' if item 2 has a value.
-            If ipmask <> "" Then
-                cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(intname) & " = ? where Config_Variable = ? ", con)
-                cmd.Parameters.AddWithValue("@value", ipmask)
+            If ipadd <> "" Then
+                cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(hostname) & " = ? where Config_Variable = ? ", con)
+                cmd.Parameters.AddWithValue("@value", ipadd)
                 cmd.Parameters.AddWithValue("@Config_Variable", ipadd1)
                 cmd.ExecuteNonQuery()
-                cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(intname) & " = ? where Config_Variable = ? ", con)
-                cmd.Parameters.AddWithValue("@value", ipadd)
+                cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(hostname) & " = ? where Config_Variable = ? ", con)
+                cmd.Parameters.AddWithValue("@value", ipmask)
                 cmd.Parameters.AddWithValue("@Config_Variable", ipmask1)
                 cmd.ExecuteNonQuery()
             Else
-                cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(intname) & " = 'Unassigned' where Config_Variable = ? ", con)
+                cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(hostname) & " = 'Unassigned' where Config_Variable = ? ", con)
                 cmd.Parameters.AddWithValue("@Config_Variable", ipadd1)
                 cmd.ExecuteNonQuery()
-                cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(intname) & " = 'Unassigned' where Config_Variable = ? ", con)
+                cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(hostname) & " = 'Unassigned' where Config_Variable = ? ", con)
                 cmd.Parameters.AddWithValue("@Config_Variable", ipmask1)
                 cmd.ExecuteNonQuery()
             End If
-            cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(intname) & " = ? where Config_Variable = 'hostname' ", con)
-            cmd.Parameters.AddWithValue("@value", intname)
+            cmd = New OleDbCommand("UPDATE configdata SET " & quote_column(hostname) & " = ? where Config_Variable = 'hostname' ", con)
+            cmd.Parameters.AddWithValue("@value", hostname)
             cmd.ExecuteNonQuery()
         End While
         dtr1.Close()
@@ -333,7 +333,6 @@ Partial Public Class frmdesmain
 		Dim cmd As OleDbCommand = New OleDbCommand("select hostname from devicenames ", con)
 		Dim dtr As OleDbDataReader = cmd.ExecuteReader
 		Dim totalrows As Integer = 0
-		Dim temp() As String
 		Dim name() As String
 		While dtr.Read
 			totalrows = totalrows + 1
@@ -350,8 +349,7 @@ Partial Public Class frmdesmain
 			totalrows = totalrows + 1
 		End While
 		dtr.Close()
-		temp = name
-		Return temp
+		Return name
 	End Function
 
 

@@ -13,11 +13,11 @@ Partial Public Class frmdesmain
     ''' </summary>
     Private Sub insert_iptable(ByRef objread As StreamReader, ByVal devname As String, ByVal itype As String)
         Dim cmdIp As OleDbCommand
-        Dim intadd, msksbnt, linecat, labx As String
-        Dim mapint As String
+        Dim intadd, msksbnt, todevice, tointerface As String
+        Dim intcategory As String
         Dim intconnected As Boolean
         Dim ipindex, linenum, lx, ly As Integer
-        mapint = ""
+        intcategory = ""
         Dim rdline As String = objread.ReadLine
         rdline = Trim(rdline)
         intadd = rdline
@@ -38,14 +38,14 @@ Partial Public Class frmdesmain
         rdline = Trim(rdline)
 
 
-        linecat = rdline
-        If linecat = "" Then linecat = "UA"
+        todevice = rdline
+        If todevice = "" Then todevice = "UA"
         rdline = objread.ReadLine
         rdline = Trim(rdline)
 
 
-        labx = rdline
-        If labx = "" Then labx = "UA"
+        tointerface = rdline
+        If tointerface = "" Then tointerface = "UA"
         rdline = objread.ReadLine
         rdline = Trim(rdline)
 
@@ -57,8 +57,8 @@ Partial Public Class frmdesmain
         rdline = objread.ReadLine
         rdline = Trim(rdline)
 
-        mapint = rdline
-        If mapint = "" Then mapint = "UA"
+        intcategory = rdline
+        If intcategory = "" Then intcategory = "UA"
 
         rdline = objread.ReadLine
         rdline = Trim(rdline)
@@ -81,10 +81,10 @@ Partial Public Class frmdesmain
         cmdIp.Parameters.AddWithValue("@maskadd", msksbnt)
         cmdIp.Parameters.AddWithValue("@hostname", If(devname, ""))
         cmdIp.Parameters.AddWithValue("@connected", intconnected)
-        cmdIp.Parameters.AddWithValue("@todevice", linecat)
-        cmdIp.Parameters.AddWithValue("@tointerface", labx)
+        cmdIp.Parameters.AddWithValue("@todevice", todevice)
+        cmdIp.Parameters.AddWithValue("@tointerface", tointerface)
         cmdIp.Parameters.AddWithValue("@lineno", linenum)
-        cmdIp.Parameters.AddWithValue("@int_category", mapint)
+        cmdIp.Parameters.AddWithValue("@int_category", intcategory)
         cmdIp.Parameters.AddWithValue("@label_x", lx)
         cmdIp.Parameters.AddWithValue("@label_y", ly)
         cmdIp.Parameters.AddWithValue("@ip_index", ipindex)
@@ -180,12 +180,12 @@ Partial Public Class frmdesmain
     ''' </summary>
     Private Sub savethenetdgm(ByVal flname As String)
         Dim flnametmp(), nw, nwimg As String
-        Dim dotpos As Integer
+        Dim slashpos As Integer
         Dim ptmp, pexttemp As String
 
-        dotpos = InStrRev(flname, "\")
-        ptmp = Strings.Left(flname, dotpos)
-        pexttemp = Strings.Right(flname, Len(flname) - dotpos)
+        slashpos = InStrRev(flname, "\")
+        ptmp = Strings.Left(flname, slashpos)
+        pexttemp = Strings.Right(flname, Len(flname) - slashpos)
         flnametmp = Split(pexttemp, ".")
         nw = flnametmp(0)
 
