@@ -11,12 +11,12 @@ Public Class frmIPassign
 
     Private Sub txtipaddress_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtipaddress.KeyPress
 
-        ' Chr(8) is Backspace, so deleting still works; every other key except digits and dots is
+        ' Backspace is let through, so deleting still works; every other key except digits and dots is
         ' dropped. Pasted text does not raise KeyPress, so the final value is checked again on
         ' assign.
         Dim stritem As String
         'allowed key characters
-        stritem = "0123456789." & Chr(8) & "."
+        stritem = "0123456789." & ControlChars.Back & "."
 
         'Check for allowed characters to insert in thr textbox
         If stritem.Contains(CStr(e.KeyChar)) = False Then e.Handled = True
@@ -27,7 +27,7 @@ Public Class frmIPassign
         Dim stritem As String
 
         'allowed key characters
-        stritem = "0123456789." & Chr(8) & "."
+        stritem = "0123456789." & ControlChars.Back & "."
 
 
         'Check for allowed characters to insert in the textbox
@@ -259,10 +259,8 @@ Public Class frmIPassign
     ''' row matches.
     ''' </summary>
     Private Sub update_ip_table(ByVal stripadd As String, ByVal strmaskadd As String, ByVal strintname As String)
-        Dim q As String
         Dim ipassign_cmd As OleDbCommand
-        q = "UPDATE ip SET  ipadd  = ?, maskadd = ? where hostname = ? and interfacetype = ?"
-        ipassign_cmd = New OleDbCommand(q, con)
+        ipassign_cmd = New OleDbCommand("UPDATE ip SET  ipadd  = ?, maskadd = ? where hostname = ? and interfacetype = ?", con)
         ipassign_cmd.Parameters.AddWithValue("@ipadd", stripadd)
         ipassign_cmd.Parameters.AddWithValue("@maskadd", strmaskadd)
         ipassign_cmd.Parameters.AddWithValue("@hostname", devicenet)

@@ -38,9 +38,9 @@ Public Class frmSubintProp
             Exit Sub
         End If
         Dim cmd As OleDbCommand
-        Dim stfrmdev, stfrmint As String
-        stfrmdev = ""
-        stfrmint = ""
+        Dim sttodev, sttoint As String
+        sttodev = ""
+        sttoint = ""
         ' The open design, whose lines are shifted and hidden below.
         Dim frmobjtmp As frmdesmain = Application.OpenForms("frmdesmain")
         Dim strsplit, stint() As String
@@ -53,7 +53,7 @@ Public Class frmSubintProp
         ' This is 0 when the interface has no ip row.
         ipindex = fetch_ipindex()
         Dim dr As OleDbDataReader
-        ' Only the first matching row is read. With none, stfrmdev and stfrmint stay "" and ln
+        ' Only the first matching row is read. With none, sttodev and sttoint stay "" and ln
         ' stays 0.
         cmd = New OleDbCommand("SELECT todevice,tointerface,to_sub_int_num,lineno FROM sub_int_det WHERE sun_int_num = " & istinval & " and ref = " & ipindex & " ", con)
         dr = cmd.ExecuteReader
@@ -61,8 +61,8 @@ Public Class frmSubintProp
         Dim ln As Integer
         If dr.HasRows = True Then
             dr.Read()
-            stfrmdev = dr(0)
-            stfrmint = dr(1)
+            sttodev = dr(0)
+            sttoint = dr(1)
             stsubintnum = dr(2)
             ln = dr(3)
         End If
@@ -70,7 +70,7 @@ Public Class frmSubintProp
         Dim iconn As Integer
         ' This counts the links from this interface to the same far interface, which all share one
         ' diagram line.
-        iconn = functoret_connnum(stfrmdev, stfrmint)
+        iconn = functoret_connnum(sttodev, sttoint)
         ' Under 2 means this is the last link on that line, so the line is removed and the later
         ' lines are renumbered. Otherwise the line stays in place.
         If iconn < 2 Then
@@ -80,8 +80,8 @@ Public Class frmSubintProp
             cmd = New OleDbCommand("DELETE * FROM sub_int_det WHERE sun_int_num = " & istinval & " and ref = " & ipindex, con)
             cmd.ExecuteNonQuery()
             cmd = New OleDbCommand("SELECT ip_index FROM ip where hostname = ? and interfacetype = ? ", con)
-            cmd.Parameters.AddWithValue("?", stfrmdev)
-            cmd.Parameters.AddWithValue("?", stfrmint)
+            cmd.Parameters.AddWithValue("?", sttodev)
+            cmd.Parameters.AddWithValue("?", sttoint)
             dr = cmd.ExecuteReader
             If dr.HasRows = True Then
                 dr.Read()
@@ -120,8 +120,8 @@ Public Class frmSubintProp
             cmd = New OleDbCommand("DELETE * FROM sub_int_det WHERE sun_int_num = " & istinval & " and ref = " & ipindex & " ", con)
             cmd.ExecuteNonQuery()
             cmd = New OleDbCommand("SELECT ip_index FROM ip where hostname = ? and interfacetype = ? ", con)
-            cmd.Parameters.AddWithValue("?", stfrmdev)
-            cmd.Parameters.AddWithValue("?", stfrmint)
+            cmd.Parameters.AddWithValue("?", sttodev)
+            cmd.Parameters.AddWithValue("?", sttoint)
             dr = cmd.ExecuteReader
             If dr.HasRows = True Then
                 dr.Read()
@@ -134,7 +134,7 @@ Public Class frmSubintProp
             MsgBox("The Connection has been removed successfully", , "Connection Removal Success")
         End If
         ' This runs after both branches, once the rows for both ends are gone.
-        update_iptablefor_connectionfield(stfrmdev, stfrmint)
+        update_iptablefor_connectionfield(sttodev, sttoint)
     End Sub
     Private Sub update_iptablefor_connectionfield(ByVal to_device As String, ByVal to_int As String)
         Dim cmd As OleDbCommand

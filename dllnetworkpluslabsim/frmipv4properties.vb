@@ -106,10 +106,8 @@ Public Class frmipv4properties
     ''' raises TextChanged, so a three-digit octet moves focus to the next box.
     ''' </summary>
     Private Sub dispipadd(ByVal pcipadd As String)
-        Dim ipaddestr As String
-        ipaddestr = pcipadd
         Dim startip() As String
-        startip = Split(ipaddestr, ".")
+        startip = Split(pcipadd, ".")
         If UBound(startip) > 0 Then
             txtstartipadd1.Text = startip(0)
             txtstartipadd2.Text = startip(1)
@@ -121,10 +119,8 @@ Public Class frmipv4properties
     ''' Same rules as dispipadd.
     ''' </summary>
     Private Sub dispipmask(ByVal pcmaskadd As String)
-        Dim maskaddestr As String
-        maskaddestr = pcmaskadd
         Dim strmask() As String
-        strmask = Split(maskaddestr, ".")
+        strmask = Split(pcmaskadd, ".")
         If UBound(strmask) > 0 Then
             txtsubnetmask1.Text = strmask(0)
             txtsubnetmask2.Text = strmask(1)
@@ -133,10 +129,8 @@ Public Class frmipv4properties
         End If
     End Sub
     Private Sub dispipdefgate(ByVal defgate As String)
-        Dim defgateadd As String
-        defgateadd = defgate
         Dim strdefgate() As String
-        strdefgate = Split(defgateadd, ".")
+        strdefgate = Split(defgate, ".")
         If UBound(strdefgate) > 0 Then
             txtdefgate1.Text = strdefgate(0)
             txtdefgate2.Text = strdefgate(1)
@@ -148,10 +142,8 @@ Public Class frmipv4properties
     ''' Same rules as dispipadd. A UA stored by savednsserveraddress shows as empty boxes.
     ''' </summary>
     Private Sub dispprefdns(ByVal prdns As String)
-        Dim prefdns As String
-        prefdns = prdns
         Dim strprefdns() As String
-        strprefdns = Split(prefdns, ".")
+        strprefdns = Split(prdns, ".")
         If UBound(strprefdns) > 0 Then
             txtprefdns1.Text = strprefdns(0)
             txtprefdns2.Text = strprefdns(1)
@@ -160,15 +152,13 @@ Public Class frmipv4properties
         End If
     End Sub
     Private Sub dispaltdns(ByVal aldns As String)
-        Dim aldnsadd As String
-        aldnsadd = aldns
-        Dim stralldns() As String
-        stralldns = Split(aldnsadd, ".")
-        If UBound(stralldns) > 0 Then
-            txtaltdns1.Text = stralldns(0)
-            txtaltdns2.Text = stralldns(1)
-            txtaltdns3.Text = stralldns(2)
-            txtaltdns4.Text = stralldns(3)
+        Dim straltdns() As String
+        straltdns = Split(aldns, ".")
+        If UBound(straltdns) > 0 Then
+            txtaltdns1.Text = straltdns(0)
+            txtaltdns2.Text = straltdns(1)
+            txtaltdns3.Text = straltdns(2)
+            txtaltdns4.Text = straltdns(3)
         End If
     End Sub
     ''' <summary>
@@ -925,39 +915,38 @@ Public Class frmipv4properties
         Return str
     End Function
     Private Sub fetchdhcpparameters(ByVal int_type As String)
-        Dim subnetmask As String
-        Dim str1, str2, str3, str4, ipadd As String
-        Dim assignedipadd, subnetadd As String
+        Dim strdhcpdefgate As String
+        Dim strservip, strservmask, strstartadd, strendadd, strdhcpmask As String
+        Dim assignedipadd As String
         ' This takes the first dhcpserver_tbl row not marked UA, whichever server the reachability
         ' search found.
         Dim cmdfetchdhcpparam As New OleDbCommand("select * from dhcpserver_tbl where hostname<>'UA'", con)
         Dim rdfetchdhcpparam As OleDbDataReader = cmdfetchdhcpparam.ExecuteReader()
         If rdfetchdhcpparam.HasRows Then
             rdfetchdhcpparam.Read()
-            str1 = rdfetchdhcpparam(0)
-            str2 = rdfetchdhcpparam(1)
-            str3 = rdfetchdhcpparam(3)
-            str4 = rdfetchdhcpparam(4)
-            ipadd = rdfetchdhcpparam(5)
-            subnetmask = rdfetchdhcpparam(6)
-            subnetadd = rdfetchdhcpparam(9)
+            strservip = rdfetchdhcpparam(0)
+            strservmask = rdfetchdhcpparam(1)
+            strstartadd = rdfetchdhcpparam(3)
+            strendadd = rdfetchdhcpparam(4)
+            strdhcpmask = rdfetchdhcpparam(5)
+            strdhcpdefgate = rdfetchdhcpparam(6)
             strdns1 = rdfetchdhcpparam(7)
             strdns2 = rdfetchdhcpparam(8)
             ' If any of these four columns is UA, no address is assigned and nothing is written.
-            If str1 <> "UA" And str2 <> "UA" And str3 <> "UA" And str4 <> "UA" Then
-                If samesubnetcheckforserveraddanddhcpscope(str1, str2, str3, ipadd) = True Then
-                    assignedipadd = assignipadd(str3, str4)
+            If strservip <> "UA" And strservmask <> "UA" And strstartadd <> "UA" And strendadd <> "UA" Then
+                If samesubnetcheckforserveraddanddhcpscope(strservip, strservmask, strstartadd, strdhcpmask) = True Then
+                    assignedipadd = assignipadd(strstartadd, strendadd)
                     ' Argument position decides where each value is stored. Column 6 goes into
                     ' defgateway of pcipv4prop, and column 5 goes into maskadd of both ip and
                     ' pcipv4prop.
-                    insertupdatepcipv4table(assignedipadd, int_type, subnetmask, ipadd)
+                    insertupdatepcipv4table(assignedipadd, int_type, strdhcpdefgate, strdhcpmask)
                 End If
             End If
         End If
         rdfetchdhcpparam.Close()
     End Sub
     Private Function samesubnetcheckforserveraddanddhcpscope(ByVal dip As String, ByVal dmask As String, ByVal sip As String, ByVal smask As String) As Boolean
-        Dim strserverdet, strdhcprangedet, spunch, dpunch As String()
+        Dim strserverdet, strservmaskdet, spunch, dpunch As String()
         Dim compush, compunch As String
         Dim cn As Integer
         compush = ""
@@ -975,10 +964,10 @@ Public Class frmipv4properties
         End If
         If dip <> "UA" Then
             strserverdet = Split(dip, ".")
-            strdhcprangedet = Split(dmask, ".")
-            compunch = strserverdet(0) And strdhcprangedet(0)
+            strservmaskdet = Split(dmask, ".")
+            compunch = strserverdet(0) And strservmaskdet(0)
             For cn = 1 To 3
-                compunch = compunch & "." & (strserverdet(cn) And strdhcprangedet(cn))
+                compunch = compunch & "." & (strserverdet(cn) And strservmaskdet(cn))
             Next
         End If
         If StrComp(compush, compunch, vbTextCompare) = 0 Then
@@ -1179,7 +1168,7 @@ Public Class frmipv4properties
         Dim banstas As Boolean
         Dim macaddrcol As String = ""
         Dim macaddrcol1 As String = ""
-        Dim sta1 As String = ""
+        Dim strdevtype As String = ""
         Dim accpoint_name As String = ""
         blncon = False
         Dim cmdidentfyssid As New OleDbCommand("select todevice from ip where hostname=? and todevice is not null", con)
@@ -1187,8 +1176,8 @@ Public Class frmipv4properties
         Dim rdidentfyssid As OleDbDataReader = cmdidentfyssid.ExecuteReader()
         While rdidentfyssid.Read()
             accpoint_name = rdidentfyssid(0)
-            sta1 = fetchdevplatform(accpoint_name)
-            If sta1 = "AccessPoint" Then
+            strdevtype = fetchdevplatform(accpoint_name)
+            If strdevtype = "AccessPoint" Then
                 blncon = True
                 Exit While
             End If
@@ -1243,7 +1232,7 @@ Public Class frmipv4properties
             rdidentfyssid = cmdidentfyssid.ExecuteReader()
             Dim macaddrfrmmacfilters As String = ""
             Dim macaddrfromswitch As String = ""
-            Dim sta2 As OleDbDataReader
+            Dim rdswitchmac As OleDbDataReader
             ' A filter row whose MAC equals this host's switch MAC overrides the SSID result.
             ' Allow sets True and ban sets False. Allow is tested first, so it wins when both
             ' flags are set. Rows for other MACs change nothing, and with no matching row the SSID
@@ -1254,12 +1243,12 @@ Public Class frmipv4properties
                 banstas = rdidentfyssid(4)
                 cmdidentfyssid = New OleDbCommand("select mac_addr from switch_macaddr where dev_name=?", con)
                 AddParam(cmdidentfyssid, devicenet)
-                sta2 = cmdidentfyssid.ExecuteReader()
-                If sta2.HasRows Then
-                    sta2.Read()
-                    macaddrfromswitch = sta2(0)
+                rdswitchmac = cmdidentfyssid.ExecuteReader()
+                If rdswitchmac.HasRows Then
+                    rdswitchmac.Read()
+                    macaddrfromswitch = rdswitchmac(0)
                 End If
-                sta2.Close()
+                rdswitchmac.Close()
                 If (macaddrfrmmacfilters = macaddrfromswitch) And allowsta = True Then
                     blncon = True
                     Exit While
@@ -1341,7 +1330,7 @@ Public Class frmipv4properties
     ''' savednsserveraddress uses host only. An insert fills only the DNS columns.
     ''' </summary>
     Private Sub insertupdatednsaddress(ByVal stdns1 As String, ByVal stdns2 As String)
-        Dim cmdard As OleDbCommand
+        Dim cmdchkdns As OleDbCommand
         Dim boolautodns As Boolean = True
         Dim strdevtype, int_type As String
         Dim rdchkdns As OleDbDataReader
@@ -1351,26 +1340,26 @@ Public Class frmipv4properties
         ElseIf strdevtype = "PC" Then
             int_type = "Ethernet0"
         End If
-        cmdard = New OleDbCommand("select * from pcipv4prop where hostname=? and interfacetype=?", con)
-        AddParam(cmdard, devicenet)
-        AddParam(cmdard, int_type)
-        rdchkdns = cmdard.ExecuteReader()
+        cmdchkdns = New OleDbCommand("select * from pcipv4prop where hostname=? and interfacetype=?", con)
+        AddParam(cmdchkdns, devicenet)
+        AddParam(cmdchkdns, int_type)
+        rdchkdns = cmdchkdns.ExecuteReader()
         If rdchkdns.HasRows Then
-            cmdard = New OleDbCommand("update pcipv4prop set pref_dns=?,alt_dns=?,dnsautomatic=? where hostname=? and interfacetype=?", con)
-            AddParam(cmdard, stdns1)
-            AddParam(cmdard, stdns2)
-            AddParam(cmdard, boolautodns)
-            AddParam(cmdard, devicenet)
-            AddParam(cmdard, int_type)
-            cmdard.ExecuteNonQuery()
+            cmdchkdns = New OleDbCommand("update pcipv4prop set pref_dns=?,alt_dns=?,dnsautomatic=? where hostname=? and interfacetype=?", con)
+            AddParam(cmdchkdns, stdns1)
+            AddParam(cmdchkdns, stdns2)
+            AddParam(cmdchkdns, boolautodns)
+            AddParam(cmdchkdns, devicenet)
+            AddParam(cmdchkdns, int_type)
+            cmdchkdns.ExecuteNonQuery()
         Else
-            cmdard = New OleDbCommand("insert into pcipv4prop(interfacetype,pref_dns,alt_dns,hostname,dnsautomatic) values(?,?,?,?,?)", con)
-            AddParam(cmdard, int_type)
-            AddParam(cmdard, stdns1)
-            AddParam(cmdard, stdns2)
-            AddParam(cmdard, devicenet)
-            AddParam(cmdard, boolautodns)
-            cmdard.ExecuteNonQuery()
+            cmdchkdns = New OleDbCommand("insert into pcipv4prop(interfacetype,pref_dns,alt_dns,hostname,dnsautomatic) values(?,?,?,?,?)", con)
+            AddParam(cmdchkdns, int_type)
+            AddParam(cmdchkdns, stdns1)
+            AddParam(cmdchkdns, stdns2)
+            AddParam(cmdchkdns, devicenet)
+            AddParam(cmdchkdns, boolautodns)
+            cmdchkdns.ExecuteNonQuery()
         End If
         rdchkdns.Close()
     End Sub

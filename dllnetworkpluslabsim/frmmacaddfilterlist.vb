@@ -73,8 +73,8 @@ Public Class frmmacaddfilterlist
     End Sub
     Private Sub txtmac_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
-        ' Backspace (8) and '.' (46) are let through so typed text can still be edited.
-        Dim macstring As String = "abcdefABCDEF0123456789:" & Chr(8) & Chr(46)
+        ' Backspace and '.' are let through so typed text can still be edited.
+        Dim macstring As String = "abcdefABCDEF0123456789:" & ControlChars.Back & Chr(46)
         If macstring.Contains(e.KeyChar) Then
         Else
             e.Handled = True

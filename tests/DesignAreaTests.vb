@@ -1,4 +1,4 @@
-' The design area (issue 4): place, connect, address, inspect, remove and move devices; New and Exit.
+' The design area: place, connect, address, inspect, remove and move devices; New and Exit.
 ' Each test works the open designer through its own handlers, as the mouse, the tree and the menus
 ' reach them; Dialogs answers the dialogs they open.
 Public Class DesignAreaTests

@@ -1,4 +1,4 @@
-' Access point, wireless and DHCP server dialogs (issue 3)
+' Access point, wireless and DHCP server dialogs
 Public Class DialogTests
     Implements IDisposable
 

@@ -1,4 +1,4 @@
-' Issue 5: save a design to .dgm and open it again, export it to .exp; lab title and description.
+' Save a design to .dgm and open it again, export it to .exp; lab title and description.
 Partial Public Class SaveOpenExportTests
 
     Private ReadOnly Dgm As String = Path.Combine(Folder, "user_conf", "lab.dgm")
