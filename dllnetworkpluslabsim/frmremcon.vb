@@ -56,11 +56,11 @@ Public Class frmremcon
 
         ' MessageBox.Show returns a DialogResult. DialogResult.Yes and vbYes are both 6, so the
         ' comparison holds.
-        Dim YesNoCancel As Integer = _
+        Dim answer As Integer = _
               MessageBox.Show("Are you sure you want to remove the connection?", _
               "End Exam", MessageBoxButtons.YesNo)
 
-        If YesNoCancel = vbYes Then
+        If answer = vbYes Then
             If lstRemInt.Items.Count = 0 Then
                 MsgBox("There is no interface to remove")
                 cmdremove.Enabled = False

@@ -141,11 +141,9 @@ Public Class frmIPassign
             MsgBox("Invalid Mask address")
             Exit Sub
         End If
-        Dim blncheck As Boolean
         ' The duplicate check runs only after both addresses pass the format check, so the
         ' database is never searched for a malformed address.
-        blncheck = check_iprepeat(stipadd, strintname)
-        If blncheck = True Then
+        If check_iprepeat(stipadd, strintname) = True Then
             MsgBox("This IP address is already assigned")
             txtipaddress.Text = ""
             txtmaskaddress.Text = ""

@@ -202,7 +202,7 @@ Partial Public Class frmdesmain
             sw.WriteLine(Line1(i).X2)
             sw.WriteLine(Line1(i).Y1)
             sw.WriteLine(Line1(i).Y2)
-            sw.WriteLine(CObj(Line1(i).BorderColor))
+            sw.WriteLine(Line1(i).BorderColor)
         Next
 
     End Sub

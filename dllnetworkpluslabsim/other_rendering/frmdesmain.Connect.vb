@@ -15,7 +15,7 @@ Partial Public Class frmdesmain
         Dim x2 As Integer
         Dim y2 As Integer
         Dim fchar As String
-        Dim devname As String
+        Dim intshort As String
         Dim dev_index As Integer
         Dim strintpart As String
 
@@ -47,15 +47,15 @@ Partial Public Class frmdesmain
             If (Not (Asc(fchar) >= 49 And Asc(fchar) <= 57)) Then
                 rchar = Strings.Right(int_name, 1)
             End If
-            devname = fnochar & rchar
+            intshort = fnochar & rchar
         Else
-            devname = strintpart
+            intshort = strintpart
         End If
 
         If pmchar <> "" Then
-            strf = pmchar & "/" & devname
+            strf = pmchar & "/" & intshort
         Else
-            strf = devname
+            strf = intshort
         End If
         x1 = 0
         ' line_num counts from 1, and Line1 is indexed from 0.
@@ -468,7 +468,7 @@ Partial Public Class frmdesmain
     End Sub
     Private Function conmove_istrue(ByVal xcord As Integer, ByVal ycord As Integer) As String
 
-        Dim blvl_select As Boolean = False
+        Dim blnhassubint As Boolean = False
         Dim fvalue As Boolean = False
         Dim cmd As OleDb.OleDbCommand
         Dim rs As OleDb.OleDbDataReader
@@ -490,14 +490,14 @@ Partial Public Class frmdesmain
                     Dim frmint As New frminterfaces
                     num = add_interfacesto_listbox(tmpi)
                     If seldev = "Frame Relay" Then
-                        blvl_select = add_subinterfaceto_listbox(tmpi, frmint)
+                        blnhassubint = add_subinterfaceto_listbox(tmpi, frmint)
                     End If
 
 
                     ' Frame Relay devices also count sub-interface rows, and their interfaces are
                     ' listed in the dialog shown below. Only when both are absent does this report
                     ' no free interfaces, leaving fvalue False.
-                    If num = 0 And Not blvl_select Then
+                    If num = 0 And Not blnhassubint Then
                         MsgBox("There are no free interfaces for this device", MsgBoxStyle.Critical)
                         frmint.Dispose()
                         booldoinvoke = False
@@ -555,15 +555,15 @@ Partial Public Class frmdesmain
         Dim rstemp2 As OleDb.OleDbDataReader
         Dim tempint As Integer
         Dim tempref As Integer = 0
-        Dim bol_connected_or_not As Boolean
-        bol_connected_or_not = False
+        Dim bol_has_subint As Boolean
+        bol_has_subint = False
 
         temp_cmd = New OleDb.OleDbCommand("SELECT [sub_int_det].ref FROM  ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].[hostname] = ?  order by ref ", con)
         temp_cmd.Parameters.AddWithValue("@hostname", If(useddev(3, tmpi), ""))
 
         rstemp1 = temp_cmd.ExecuteReader
         While rstemp1.Read
-            bol_connected_or_not = True
+            bol_has_subint = True
             ' Rows come ordered by ref, so repeats are adjacent and each interface is listed once.
             ' A ref of 0 matches the start value and is skipped.
             If tempref <> rstemp1(0) Then
@@ -582,7 +582,7 @@ Partial Public Class frmdesmain
         rstemp1.Close()
 
         ' True when the host has any sub-interface row.
-        Return bol_connected_or_not
+        Return bol_has_subint
 
     End Function
 

@@ -8,26 +8,26 @@ Partial Public Class frmdesmain
 
 
     Private Sub picnetwork_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picnetwork.Paint
-        Dim devwidth As Integer
-        Dim devheight As Integer
-        Dim macwidth As Integer
-        Dim macheight As Integer
+        Dim devx As Integer
+        Dim devy As Integer
+        Dim lblx As Integer
+        Dim lbly As Integer
 
 
         ' Paint draws on every repaint, so an uncovered or resized window shows the design too.
         ' Every caller that wants the canvas redrawn clears booldoinvoke first, and Paint sets it
         ' True at the end.
-        Dim macfont As Font = New Font("Arial", 10, FontStyle.Regular)
-        Dim macbrush As SolidBrush = New SolidBrush(Color.Black)
+        Dim lblfont As Font = New Font("Arial", 10, FontStyle.Regular)
+        Dim lblbrush As SolidBrush = New SolidBrush(Color.Black)
         If strico <> "" Then
             ' This loop includes the empty slot at dv, which the empty-coordinate check skips.
             For i As Integer = 0 To dv
                 If useddev(0, i) <> "" And useddev(1, i) <> "" Then
                     Dim bmpdev As Bitmap = New Bitmap(useddev(4, i))
-                    devwidth = useddev(0, i)
-                    devheight = useddev(1, i)
-                    e.Graphics.DrawImage(bmpdev, devwidth, devheight)
-                    e.Graphics.DrawString(useddev(3, i), macfont, macbrush, CType(devwidth, Single), CType(devheight + 30, Single))
+                    devx = useddev(0, i)
+                    devy = useddev(1, i)
+                    e.Graphics.DrawImage(bmpdev, devx, devy)
+                    e.Graphics.DrawString(useddev(3, i), lblfont, lblbrush, devx, devy + 30)
                     bmpdev.Dispose()
                 End If
             Next
@@ -38,13 +38,13 @@ Partial Public Class frmdesmain
         If UBound(strint_text) > 0 Then
             For intint As Integer = 0 To UBound(strint_text) - 1
                 Dim device_int() As String = Split(strint_text(intint), "#")
-                macwidth = device_int(1)
-                macheight = device_int(2)
-                e.Graphics.DrawString(device_int(0), macfont, macbrush, CType(macwidth, Single), CType(macheight, Single))
+                lblx = device_int(1)
+                lbly = device_int(2)
+                e.Graphics.DrawString(device_int(0), lblfont, lblbrush, lblx, lbly)
             Next
         End If
-        macfont.Dispose()
-        macbrush.Dispose()
+        lblfont.Dispose()
+        lblbrush.Dispose()
         ModNwdes.booldoinvoke = True
     End Sub
     Private Sub picnetwork_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles picnetwork.DragDrop
@@ -90,7 +90,7 @@ Partial Public Class frmdesmain
         Dim myreader1 As OleDbDataReader
         Dim myreader2 As OleDbDataReader
 
-        Dim interfacetypeinp As Integer
+        Dim lastref As Integer
 
         Dim blnser As Boolean
         Dim intforser As Integer
@@ -145,9 +145,9 @@ Partial Public Class frmdesmain
 
                     blnser = False
                     If seldev = "Frame Relay" Then
-                        interfacetypeinp = 0
+                        lastref = 0
                         ' Rows come ordered by ref so that duplicates sit together.
-                        ' interfacetypeinp holds the last ref seen, so each parent interface is
+                        ' lastref holds the last ref seen, so each parent interface is
                         ' listed once: refs 3, 3, 5 add the types of 3 and 5.
                         cmd = New OleDbCommand("SELECT [sub_int_det].ref FROM  ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] where [ip].[hostname] = ?  order by ref ", ModNwdes.con)
                         cmd.Parameters.AddWithValue("?", If(useddev(3, indexint), ""))
@@ -155,7 +155,7 @@ Partial Public Class frmdesmain
 
                         While myreader1.Read = True
                             blnser = True
-                            If (interfacetypeinp <> myreader1(0)) Then
+                            If (lastref <> myreader1(0)) Then
                                 intforser = myreader1(0)
                                 cmd = New OleDbCommand("SELECT interfacetype FROM ip where ip_index = " & intforser & " ", ModNwdes.con)
                                 myreader = cmd.ExecuteReader
@@ -163,7 +163,7 @@ Partial Public Class frmdesmain
                                     freeinterfaces.lstFreeInterfaces.Items.Add(myreader(0))
                                 End If
                                 myreader.Close()
-                                interfacetypeinp = intforser
+                                lastref = intforser
                             End If
 
                         End While
@@ -240,7 +240,7 @@ Partial Public Class frmdesmain
         Dim hostnameexists As Boolean
         Dim frm As frmIPassign = New frmIPassign
         Dim ff As frmipv4properties = New frmipv4properties
-        Dim frs As frmdhcpserver = New frmdhcpserver
+        Dim frs As DhcpServerForm = New DhcpServerForm
         Dim fap As frmaccesspoint = New frmaccesspoint
         Dim sqlupdatedev As String
 

@@ -329,9 +329,9 @@ Partial Public Class frmdesmain
         Dim dtname As String
         Dim st1 As Integer
         Dim st2 As Integer
-        Dim linktype As String
-        Dim ether As String
-        Dim lab As String
+        Dim int_name As String
+        Dim todev As String
+        Dim toint As String
         Dim wd As Integer
         Dim ht As Integer
         Dim wdx As Integer
@@ -364,9 +364,9 @@ Partial Public Class frmdesmain
                 frame_connection = False
                 If rds.HasRows Then
                     rds.Read()
-                    linktype = rds.Item(0)
-                    ether = rds.Item(5)
-                    lab = rds.Item(6)
+                    int_name = rds.Item(0)
+                    todev = rds.Item(5)
+                    toint = rds.Item(6)
                     rds.Close()
                 Else
                     rds.Close()
@@ -380,9 +380,9 @@ Partial Public Class frmdesmain
                         rds.Close()
                         Continue For
                     End If
-                    linktype = rds.Item(0)
-                    ether = rds.Item(14)
-                    lab = rds.Item(15)
+                    int_name = rds.Item(0)
+                    todev = rds.Item(14)
+                    toint = rds.Item(15)
                     rds.Close()
                 End If
 
@@ -392,7 +392,7 @@ Partial Public Class frmdesmain
                 ' index.
                 For stp = 0 To dv
                     If useddev(3, stp) <> "" Then
-                        If useddev(3, stp) = ether Then
+                        If useddev(3, stp) = todev Then
                             Exit For
                         End If
                     End If
@@ -403,7 +403,7 @@ Partial Public Class frmdesmain
 
                 ' The first call passes rec then stp with the new mouse point. The call below
                 ' swaps them and passes the other device's stored point.
-                drawlbl_move(rt + 1, rec, stp, linktype, st1, st2, ether, lab)
+                drawlbl_move(rt + 1, rec, stp, int_name, st1, st2, todev, toint)
 
                 dtname = useddev(3, stp)
                 sql = New OleDbCommand("select * from ip where lineno = ? and hostname = ? ", con)
@@ -413,9 +413,9 @@ Partial Public Class frmdesmain
                 frame_connection = False
                 If rds.HasRows Then
                     rds.Read()
-                    linktype = rds.Item(0)
-                    ether = rds.Item(5)
-                    lab = rds.Item(6)
+                    int_name = rds.Item(0)
+                    todev = rds.Item(5)
+                    toint = rds.Item(6)
                     rds.Close()
                 Else
                     rds.Close()
@@ -425,9 +425,9 @@ Partial Public Class frmdesmain
                     rds = sql.ExecuteReader()
                     frame_connection = True
                     rds.Read()
-                    linktype = rds.Item(0)
-                    ether = rds.Item(14)
-                    lab = rds.Item(15)
+                    int_name = rds.Item(0)
+                    todev = rds.Item(14)
+                    toint = rds.Item(15)
                     rds.Close()
                 End If
 
@@ -435,7 +435,7 @@ Partial Public Class frmdesmain
                 st2 = useddev(1, stp)
 
 
-                drawlbl_move(rt + 1, stp, rec, linktype, st1, st2, ether, lab)
+                drawlbl_move(rt + 1, stp, rec, int_name, st1, st2, todev, toint)
             ElseIf Line1(rt).X2 >= useddev(0, rec) And Line1(rt).X2 <= (useddev(0, rec) + 50) And Line1(rt).Y2 >= useddev(1, rec) And Line1(rt).Y2 <= (useddev(1, rec) + 50) Then
                 ss1t = Line1(rt).X2
                 ss2t = Line1(rt).Y2
@@ -455,9 +455,9 @@ Partial Public Class frmdesmain
                 rds = sql.ExecuteReader()
                 If rds.HasRows Then
                     rds.Read()
-                    linktype = rds.Item(0)
-                    ether = rds.Item(5)
-                    lab = rds.Item(6)
+                    int_name = rds.Item(0)
+                    todev = rds.Item(5)
+                    toint = rds.Item(6)
                     rds.Close()
                 Else
                     rds.Close()
@@ -470,15 +470,15 @@ Partial Public Class frmdesmain
                         rds.Close()
                         Continue For
                     End If
-                    linktype = rds.Item(0)
-                    ether = rds.Item(14)
-                    lab = rds.Item(15)
+                    int_name = rds.Item(0)
+                    todev = rds.Item(14)
+                    toint = rds.Item(15)
                     rds.Close()
                 End If
 
                 For stp = 0 To dv
                     If useddev(3, stp) <> "" Then
-                        If useddev(3, stp) = ether Then
+                        If useddev(3, stp) = todev Then
                             Exit For
                         End If
                     End If
@@ -487,7 +487,7 @@ Partial Public Class frmdesmain
                 st2 = localmouseposition.Y
 
 
-                drawlbl_move(rt + 1, rec, stp, linktype, st1, st2, ether, lab)
+                drawlbl_move(rt + 1, rec, stp, int_name, st1, st2, todev, toint)
 
                 dtname = useddev(3, stp)
                 sql = New OleDbCommand("select * from ip where lineno = ? and hostname = ? ", con)
@@ -496,9 +496,9 @@ Partial Public Class frmdesmain
                 rds = sql.ExecuteReader()
                 If rds.HasRows Then
                     rds.Read()
-                    linktype = rds.Item(0)
-                    ether = rds.Item(5)
-                    lab = rds.Item(6)
+                    int_name = rds.Item(0)
+                    todev = rds.Item(5)
+                    toint = rds.Item(6)
                     rds.Close()
                 Else
                     rds.Close()
@@ -507,9 +507,9 @@ Partial Public Class frmdesmain
                     sql.Parameters.AddWithValue("@hostname", If(dtname, ""))
                     rds = sql.ExecuteReader()
                     rds.Read()
-                    linktype = rds.Item(0)
-                    ether = rds.Item(14)
-                    lab = rds.Item(15)
+                    int_name = rds.Item(0)
+                    todev = rds.Item(14)
+                    toint = rds.Item(15)
                     rds.Close()
                 End If
 
@@ -517,7 +517,7 @@ Partial Public Class frmdesmain
                 st2 = useddev(1, stp)
 
 
-                drawlbl_move(rt + 1, stp, rec, linktype, st1, st2, ether, lab)
+                drawlbl_move(rt + 1, stp, rec, int_name, st1, st2, todev, toint)
 
             End If
         Next

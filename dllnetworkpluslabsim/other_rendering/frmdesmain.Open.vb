@@ -14,7 +14,7 @@ Partial Public Class frmdesmain
             d.ShowDialog()
         ElseIf ipassign_dev = "Server" Then
             blndevprop = True
-            Dim c As New frmdhcpserver
+            Dim c As New DhcpServerForm
             c.ShowDialog()
         ElseIf ipassign_dev = "Wireless PC" Or ipassign_dev = "PC" Then
             blndevprop = True
@@ -141,7 +141,7 @@ Partial Public Class frmdesmain
     End Sub
     Private Sub procto_paintconnectors(ByVal fname As String)
 
-        Dim tatzel_array() As String
+        Dim colorparts() As String
         Dim cmd As OleDbCommand
         Dim drdr As OleDbDataReader
         If pic_refresh = False Then
@@ -172,8 +172,8 @@ Partial Public Class frmdesmain
                             str = Trim(str)
                             If InStr(str, "Color") > 0 Then
                                 Dim newstr As String = Trim(str)
-                                tatzel_array = Split(newstr, " ")
-                                newstr = tatzel_array(1)
+                                colorparts = Split(newstr, " ")
+                                newstr = colorparts(1)
                                 newstr = Strings.Left(newstr, Strings.Len(newstr) - 1)
                                 newstr = Strings.Right(newstr, Strings.Len(newstr) - 1)
                                 procto_assignbordercolorto_line(newstr)
@@ -274,8 +274,7 @@ Partial Public Class frmdesmain
                 str = sr.ReadLine
                 str = Trim(str)
                 If str <> "<connectors>" Then
-                    Dim strtest As String = str
-                    checkfornetlable(strtest)
+                    checkfornetlable(str)
 
                 End If
 
@@ -411,9 +410,9 @@ Partial Public Class frmdesmain
                 strstringnew = ""
                 id = 0
             Else
-                Dim channel As String
-                channel = configstr(strstring, fieldtyp(id))
-                strstringnew = strstringnew & channel & ","
+                Dim sqlvalue As String
+                sqlvalue = configstr(strstring, fieldtyp(id))
+                strstringnew = strstringnew & sqlvalue & ","
                 id = id + 1
             End If
         End While

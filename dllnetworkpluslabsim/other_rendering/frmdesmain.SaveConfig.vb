@@ -6,7 +6,6 @@ Imports Microsoft.VisualBasic.PowerPacks
 Partial Public Class frmdesmain
     Inherits System.Windows.Forms.Form
 
-    'GLOBAL VARIABLE
     Private Sub savedevinfo_tofile(ByVal sw As StreamWriter)
 
         Dim des As String = ""
@@ -63,9 +62,9 @@ Partial Public Class frmdesmain
         Dim cmd As OleDbCommand
         Dim dr As OleDbDataReader
         Dim dr1 As OleDbDataReader
-        Dim delint As String
-        Dim delintname As String
-        Dim delvice As String
+        Dim intname As String
+        Dim nextintname As String
+        Dim nextdevname As String
         Dim ref As Integer
         cmd = New OleDbCommand("SELECT [ip].[hostname],[ip].[interfacetype],[sub_int_det].[sun_int_num],[sub_int_det].[todevice],[sub_int_det].[tointerface],[sub_int_det].[to_sub_int_num] FROM ip INNER JOIN sub_int_det ON [ip].[ip_index]=[sub_int_det].[ref] ", con)
         dr = cmd.ExecuteReader
@@ -83,30 +82,30 @@ Partial Public Class frmdesmain
             dr1.Close()
             ' Sub-interface names join interface and number with a dot, so interface e0 with
             ' sub-interface 1 gives "e0.1".
-            delint = dr(1) & "." & dr(2)
-            delintname = dr(4) & "." & dr(5)
-            delvice = dr(3)
+            intname = dr(1) & "." & dr(2)
+            nextintname = dr(4) & "." & dr(5)
+            nextdevname = dr(3)
             ' The same link row goes into route_ip, ospf_ip, eigrp_ip and bgp_ip so that all four
             ' routing views agree.
             cmd = New OleDbCommand("INSERT into route_ip (int_name,next_hop_devname,next_hop_intname,ref) values(?,?,?," & ref & ")", con)
-            cmd.Parameters.AddWithValue("@int_name", delint)
-            cmd.Parameters.AddWithValue("@next_hop_devname", delvice)
-            cmd.Parameters.AddWithValue("@next_hop_intname", delintname)
+            cmd.Parameters.AddWithValue("@int_name", intname)
+            cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
+            cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
             cmd.ExecuteNonQuery()
             cmd = New OleDbCommand("INSERT into ospf_ip (int_name,next_hop_devname,next_hop_intname,ref) values(?,?,?," & ref & ")", con)
-            cmd.Parameters.AddWithValue("@int_name", delint)
-            cmd.Parameters.AddWithValue("@next_hop_devname", delvice)
-            cmd.Parameters.AddWithValue("@next_hop_intname", delintname)
+            cmd.Parameters.AddWithValue("@int_name", intname)
+            cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
+            cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
             cmd.ExecuteNonQuery()
             cmd = New OleDbCommand("INSERT into eigrp_ip (int_name,next_hop_devname,next_hop_intname,ref) values(?,?,?," & ref & ")", con)
-            cmd.Parameters.AddWithValue("@int_name", delint)
-            cmd.Parameters.AddWithValue("@next_hop_devname", delvice)
-            cmd.Parameters.AddWithValue("@next_hop_intname", delintname)
+            cmd.Parameters.AddWithValue("@int_name", intname)
+            cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
+            cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
             cmd.ExecuteNonQuery()
             cmd = New OleDbCommand("insert into bgp_ip(int_name,next_hop_devname,next_hop_intname,ref) values(?,?,?," & ref & ")", con)
-            cmd.Parameters.AddWithValue("@int_name", delint)
-            cmd.Parameters.AddWithValue("@next_hop_devname", delvice)
-            cmd.Parameters.AddWithValue("@next_hop_intname", delintname)
+            cmd.Parameters.AddWithValue("@int_name", intname)
+            cmd.Parameters.AddWithValue("@next_hop_devname", nextdevname)
+            cmd.Parameters.AddWithValue("@next_hop_intname", nextintname)
             cmd.ExecuteNonQuery()
 
         End While
@@ -297,18 +296,18 @@ Partial Public Class frmdesmain
         Dim dr As OleDbDataReader
         cmd = New OleDbCommand("select * from ip ", con)
         dr = cmd.ExecuteReader()
-        Dim devname As String
+        Dim intname As String
         Dim ipaddrtext As String
         Dim maskaddrtext As String
         Dim ipadress As String
         Dim maskadress As String
         Dim dev As String
         While dr.Read = True
-            devname = dr(0)
+            intname = dr(0)
             ' Config variables are keyed by interface name. For example, interface e0 maps to
             ' "e0_ip_address" and "e0_dec_mask" in the device's own column.
-            ipaddrtext = devname & "_ip_address"
-            maskaddrtext = devname & "_dec_mask"
+            ipaddrtext = intname & "_ip_address"
+            maskaddrtext = intname & "_dec_mask"
             ipadress = IIf(IsDBNull(dr(1)), "", dr(1))
             maskadress = IIf(IsDBNull(dr(2)), "", dr(2))
             dev = dr(3)

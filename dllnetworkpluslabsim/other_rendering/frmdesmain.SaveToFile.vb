@@ -5,7 +5,7 @@ Imports Microsoft.VisualBasic.PowerPacks
 Partial Public Class frmdesmain
     Inherits System.Windows.Forms.Form
 
-#Region "gdfdf"
+#Region "Open and export"
     ''' <summary>
     ''' Reads one interface record of exactly ten lines from objread and inserts it into ip. The
     ''' reader is left positioned on the line after the record, so the caller's parsing depends on
@@ -16,81 +16,81 @@ Partial Public Class frmdesmain
 
         Dim tmpcmd As OleDbCommand
 
-        Dim tmpint_detail As String
-        Dim tmphos As String
-        Dim tmpiptype As Boolean
-        Dim tmpgroup As String
-        Dim tmppassword As String
-        Dim tmpport As Integer
-        Dim tmpid As String = ""
-        Dim tmplinetype As Integer
+        Dim tmpipadd As String
+        Dim tmpmaskadd As String
+        Dim tmpconnected As Boolean
+        Dim tmptodevice As String
+        Dim tmptointerface As String
         Dim tmplineno As Integer
-        Dim tmpfield_index As Integer
+        Dim tmpint_category As String = ""
+        Dim tmplabel_x As Integer
+        Dim tmplabel_y As Integer
+        Dim tmpip_index As Integer
 
         ' The line order is the record format: text, text, Boolean, text, text, Integer, text,
         ' Integer, Integer, Integer. Reordering these reads shifts every later value into the
         ' wrong column.
         Dim senstr As String = objread.ReadLine()
         senstr = Trim(senstr)
-        tmpint_detail = senstr
+        tmpipadd = senstr
         ' Empty text fields are stored as the placeholder "UA" rather than as an empty string. At
         ' end of stream ReadLine returns Nothing, Trim turns that into "", and the field also
         ' becomes "UA".
-        If tmpint_detail = "" Then tmpint_detail = "UA"
+        If tmpipadd = "" Then tmpipadd = "UA"
         senstr = objread.ReadLine()
         senstr = Trim(senstr)
-        tmphos = senstr
-        If tmphos = "" Then tmphos = "UA"
+        tmpmaskadd = senstr
+        If tmpmaskadd = "" Then tmpmaskadd = "UA"
 
         senstr = objread.ReadLine()
         senstr = Trim(senstr)
         ' CBool and CInt throw InvalidCastException on empty or non-numeric lines, so a short or
         ' malformed record aborts the insert.
-        tmpiptype = CBool(senstr)
+        tmpconnected = CBool(senstr)
 
         senstr = objread.ReadLine()
         senstr = Trim(senstr)
-        tmpgroup = senstr
-        If tmpgroup = "" Then tmpgroup = "UA"
+        tmptodevice = senstr
+        If tmptodevice = "" Then tmptodevice = "UA"
 
         senstr = objread.ReadLine()
         senstr = Trim(senstr)
-        tmppassword = senstr
-        If tmppassword = "" Then tmppassword = "UA"
+        tmptointerface = senstr
+        If tmptointerface = "" Then tmptointerface = "UA"
 
-        senstr = objread.ReadLine()
-        senstr = Trim(senstr)
-        tmpport = CInt(senstr)
-        senstr = objread.ReadLine()
-        senstr = Trim(senstr)
-        tmpid = senstr
-        If tmpid = "" Then tmpid = "UA"
-
-        senstr = objread.ReadLine()
-        senstr = Trim(senstr)
-        tmplinetype = CInt(senstr)
         senstr = objread.ReadLine()
         senstr = Trim(senstr)
         tmplineno = CInt(senstr)
         senstr = objread.ReadLine()
         senstr = Trim(senstr)
-        tmpfield_index = CInt(senstr)
+        tmpint_category = senstr
+        If tmpint_category = "" Then tmpint_category = "UA"
+
+        senstr = objread.ReadLine()
+        senstr = Trim(senstr)
+        tmplabel_x = CInt(senstr)
+        senstr = objread.ReadLine()
+        senstr = Trim(senstr)
+        tmplabel_y = CInt(senstr)
+        senstr = objread.ReadLine()
+        senstr = Trim(senstr)
+        tmpip_index = CInt(senstr)
 
         ' OLE DB binds "?" parameters by position, not by name. The AddWithValue calls below must
         ' stay in the same order as this column list.
         tmpcmd = New OleDbCommand("INSERT into ip(interfacetype,ipadd,maskadd,hostname,connected,todevice,tointerface,lineno,int_category,label_x,label_y,[ip_index])values(?,?,?,?,?,?,?,?,?,?,?,?)", con)
         tmpcmd.Parameters.AddWithValue("?", If(itype, ""))
-        tmpcmd.Parameters.AddWithValue("?", tmpint_detail)
-        tmpcmd.Parameters.AddWithValue("?", tmphos)
+        tmpcmd.Parameters.AddWithValue("?", tmpipadd)
+        tmpcmd.Parameters.AddWithValue("?", tmpmaskadd)
         tmpcmd.Parameters.AddWithValue("?", If(devname, ""))
-        tmpcmd.Parameters.AddWithValue("?", CBool(tmpiptype))
-        tmpcmd.Parameters.AddWithValue("?", tmpgroup)
-        tmpcmd.Parameters.AddWithValue("?", tmppassword)
-        tmpcmd.Parameters.AddWithValue("?", tmpport)
-        tmpcmd.Parameters.AddWithValue("?", tmpid)
-        tmpcmd.Parameters.AddWithValue("?", tmplinetype)
+        tmpcmd.Parameters.AddWithValue("?", tmpconnected)
+        tmpcmd.Parameters.AddWithValue("?", tmptodevice)
+        tmpcmd.Parameters.AddWithValue("?", tmptointerface)
         tmpcmd.Parameters.AddWithValue("?", tmplineno)
-        tmpcmd.Parameters.AddWithValue("?", tmpfield_index)
+        tmpcmd.Parameters.AddWithValue("?", tmpint_category)
+        tmpcmd.Parameters.AddWithValue("?", tmplabel_x)
+        tmpcmd.Parameters.AddWithValue("?", tmplabel_y)
+        tmpcmd.Parameters.AddWithValue("?", tmpip_index)
         tmpcmd.ExecuteNonQuery()
 
     End Sub
@@ -125,8 +125,7 @@ Partial Public Class frmdesmain
             MsgBox("No Network has been designed to export", MsgBoxStyle.Critical)
             Exit Sub
         End If
-        Dim chk As Boolean = procto_savelabtitandlabdes()
-        If chk = False Then Exit Sub
+        If procto_savelabtitandlabdes() = False Then Exit Sub
         Dim odlg As New SaveFileDialog
         With odlg
             .Title = "Export As"
@@ -211,7 +210,7 @@ Partial Public Class frmdesmain
     End Sub
 #End Region
 
-#Region "savexml"
+#Region "Export writers"
     Private Sub savesubintinfo_tofile(ByVal sw As IO.StreamWriter)
         ' Each record is the hostname as a <tag> line followed by interfacetype and sun_int_num,
         ' one per line. There is no [EOR] marker, so a reader must know the record is three lines.
@@ -523,8 +522,7 @@ Partial Public Class frmdesmain
         ' Every generated address is this fixed prefix followed by the text returned by
         ' CreateMacAddr.
         Dim tstr2 As String = "00A0.c914."
-        Dim tstr As String = CreateMacAddr()
-        tstr2 = tstr2 & tstr
+        tstr2 = tstr2 & CreateMacAddr()
         tmpcmd = New OleDbCommand("insert into switch_macaddr(mac_addr,dev_name) values(?,?)", con)
         tmpcmd.Parameters.AddWithValue("?", tstr2)
         tmpcmd.Parameters.AddWithValue("?", If(tmpdevname, ""))

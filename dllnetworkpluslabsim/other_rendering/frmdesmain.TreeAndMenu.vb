@@ -103,15 +103,15 @@ Partial Public Class frmdesmain
         tvbrdgp.Nodes.Add("1", "2950", 1, 1)
         tvbrdgp.Nodes.Add("1", "2970G-24T", 1, 1)
 
-        Dim tvotherdevTRCH As New TreeNode("Other devices")
-        tvotherdevTRCH.ImageIndex = 2
-        tvotherdevTRCH.SelectedImageIndex = 2
-        treDevices.Nodes.Add(tvotherdevTRCH)
+        Dim tvotherdev As New TreeNode("Other devices")
+        tvotherdev.ImageIndex = 2
+        tvotherdev.SelectedImageIndex = 2
+        treDevices.Nodes.Add(tvotherdev)
 
-        tvotherdevTRCH.Nodes.Add("2", "PC", 2, 2)
-        tvotherdevTRCH.Nodes.Add("2", "Server", 4, 4)
-        tvotherdevTRCH.Nodes.Add("2", "AccessPoint", 5, 5)
-        tvotherdevTRCH.Nodes.Add("2", "Wireless PC", 2, 2)
+        tvotherdev.Nodes.Add("2", "PC", 2, 2)
+        tvotherdev.Nodes.Add("2", "Server", 4, 4)
+        tvotherdev.Nodes.Add("2", "AccessPoint", 5, 5)
+        tvotherdev.Nodes.Add("2", "Wireless PC", 2, 2)
 
 
         Dim tvconnectors As New TreeNode("Connectors")
@@ -177,7 +177,7 @@ Partial Public Class frmdesmain
 
             Case "Server"
                 blnconfdev = True
-                Dim dhcp As New frmdhcpserver
+                Dim dhcp As New DhcpServerForm
                 dhcp.Show()
             Case "AccessPoint"
                 blnconfdev = True
